@@ -1,0 +1,50 @@
+	Namespace CLS
+Public Class DataLayer
+
+	#Region "Varaibles Globales"
+	Private cn_orcl as ADODB.Connection
+	Private SQLINS As String
+	Private StringConeccion as String
+	#end region
+
+#Region "Conecciones"
+
+	''' <summary>
+	''' Opens Database.mdb through Jet 4.0 from the program's own directory; Exec and DisConnect
+	''' need this call first.
+	''' </summary>
+	Public Sub Connect()
+		Try           
+            cn_orcl = new ADODB.Connection
+            cn_orcl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False; Data Source=" & New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"
+			cn_orcl.ConnectionTimeout = 120
+			cn_orcl.Open()
+		Catch ex as Exception
+			Throw ex
+		End Try
+    End Sub
+
+    Public Sub DisConnect()
+		Try
+			cn_orcl.Close
+		Catch ex as Exception
+			Throw ex
+		End Try
+	End Sub
+
+	#end region
+
+	''' <summary>
+	''' Returns Nothing when Execute fails, so callers must test for Nothing.
+	''' </summary>
+	Public Function Exec(ByVal InstruccionSQL As String) As ADODB.Recordset
+		Dim rsSelect as ADODB.Recordset = Nothing
+		Try									
+			rsSelect = cn_orcl.Execute(InstruccionSQL)
+		Catch ex as Exception
+		End Try
+		return rsSelect
+	End Function
+	
+End Class
+End Namespace

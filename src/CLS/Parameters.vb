@@ -1,0 +1,173 @@
+Namespace CLS
+Public Class Parameters
+
+#Region "Variables"
+    Dim Files_Renamed As Files
+
+    Public ImportTimes As Integer
+    Public ImportTimes_TMP As Integer
+
+    Public Language As String
+    Public Language_TMP As String
+    Public RemoteHostIP As String
+    Public RemoteHostIP_TMP As String
+    Public RemoteHostPass As String
+    Public RemoteHostPass_TMP As String
+    Public RemoteHostPath As String
+    Public RemoteHostPath_TMP As String
+    Public RemoteHostUser As String
+    Public RemoteHostUser_TMP As String
+    Private StatusParam As Boolean
+    Public TempFolder As String
+    Public TempFolder_TMP As String
+    Public VApplication As String
+    Public VApplication_TMP As String
+#End Region
+
+#Region "Functions"
+    Public Sub New()
+        Call Class_Initialize_Renamed()
+    End Sub
+
+    Private Sub Class_Initialize_Renamed()
+        Dim aoo As String
+        Dim i As Integer
+        Dim StatusFile As Boolean
+        Dim StatusFolder As Boolean
+        Files_Renamed = New Files
+        StatusFile = Files_Renamed.FileExist(My.Application.Info.DirectoryPath & "\Configuration.ini")
+        If Not StatusFile Then
+            MessageBox.Show(GlobalVar.GetGlobalVar.MainFormDisplay.RegionalSettings.StringOutput(2, 2, "", ""))
+            Application.Exit()
+        End If
+
+        FileOpen(1, My.Application.Info.DirectoryPath & "\Configuration.ini", OpenMode.Input)
+
+        Do While Not EOF(1)
+            aoo = LineInput(1)
+            If aoo.Trim.Length <= 0 Then Continue Do
+
+            Select Case aoo.Substring(0, InStr(1, aoo, "=") - 1)
+                Case "Language"
+                    Language = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    Language_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                Case "RemoteHostIP"
+                    RemoteHostIP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    RemoteHostIP_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                Case "RemoteHostPath"
+                    RemoteHostPath = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    RemoteHostPath_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                Case "RemoteHostUser"
+                    RemoteHostUser = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    RemoteHostUser_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                Case "RemoteHostPass"
+                    RemoteHostPass = DeEncrip(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
+                    RemoteHostPass_TMP = DeEncrip(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
+                Case "TempFolder"
+                    TempFolder = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    TempFolder_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                Case "Import"
+                    ImportTimes = Integer.Parse(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
+                    ImportTimes_TMP = Integer.Parse(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
+                Case "Version"
+                    VApplication = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    VApplication_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+            End Select
+        Loop
+        FileClose(1)
+        StatusFolder = Files_Renamed.FolderExist(TempFolder)
+
+        If TempFolder = "" OrElse Not StatusFolder Then
+            Files_Renamed.CreateFolder(My.Application.Info.DirectoryPath & "\Temporary")
+            TempFolder_TMP = My.Application.Info.DirectoryPath & "\Temporary"
+            Call SaveParameters()
+        End If
+        Files_Renamed = Nothing
+    End Sub
+
+    Public Sub SaveParameters()
+        Dim aoo As String
+        Dim bo As String
+        Dim FileTmp As String
+        Dim FileName As String
+        Files_Renamed = New Files
+        FileName = My.Application.Info.DirectoryPath & "\Configuration.ini"
+        FileTmp = My.Application.Info.DirectoryPath & "\Configuration.tmp"
+
+        FileOpen(1, FileName, OpenMode.Input)
+        FileOpen(2, FileTmp, OpenMode.Output)
+        Do While Not EOF(1)
+            aoo = LineInput(1)
+            If aoo.Trim.Length <= 0 Then Continue Do
+
+            Select Case aoo.Substring(0, InStr(1, aoo, "=") - 1)
+                Case "Language"
+                    bo = "Language=" & Language_TMP
+                Case "RemoteHostIP"
+                    bo = "RemoteHostIP=" & RemoteHostIP_TMP
+                Case "RemoteHostPath"
+                    bo = "RemoteHostPath=" & RemoteHostPath_TMP
+                Case "RemoteHostUser"
+                    bo = "RemoteHostUser=" & RemoteHostUser_TMP
+                Case "RemoteHostPass"
+                    bo = "RemoteHostPass=" & Encript(RemoteHostPass_TMP)
+                Case "TempFolder"
+                    bo = "TempFolder=" & TempFolder_TMP
+                Case "Import"
+                    bo = "Import=" & ImportTimes_TMP
+                Case "Version"
+                    bo = "Version=" & VApplication_TMP
+                Case Else
+                    bo = aoo
+            End Select
+            PrintLine(2, bo)
+        Loop
+        FileClose(1)
+        FileClose(2)
+        FileCopy(FileTmp, FileName)
+        Files_Renamed.FileDelete(FileTmp)
+        Files_Renamed = Nothing
+        Call Class_Initialize_Renamed()
+    End Sub
+
+    Private Function Encript(ByVal Sstring As String) As String
+        Dim HConfidential As String
+        Dim temp As String
+        Dim i As Integer
+        HConfidential = "&&&&&&&&&0123yzABCD789abcdeKLMNfghinoSTUVpqrds456uvwxEFGHIJjklmOPQRWXYZ"
+        temp = ""
+        For i = 1 To Sstring.Length
+            If InStr(1, HConfidential, Sstring.Substring(i - 1, 1)) > 0 Then
+                temp = temp & InStr(1, HConfidential, Sstring.Substring(i - 1, 1))
+            Else
+                temp = temp & Sstring.Substring(i - 1, 1) & "0"
+            End If
+        Next
+        Return temp
+
+    End Function
+
+    Private Function DeEncrip(ByVal Sstring As String) As String
+        Dim HConfidential As String
+        Dim temp As String
+        Dim i As Integer
+        Dim x As Integer
+        HConfidential = "&&&&&&&&&0123yzABCD789abcdeKLMNfghinoSTUVpqrds456uvwxEFGHIJjklmOPQRWXYZ"
+        temp = ""
+        i = 1
+        Do While i <= Sstring.Length
+            If (Not IsNumeric(Sstring.Substring(i - 1, 2))) OrElse Val(Sstring.Substring(i - 1, 2)) <= 0 Then
+                temp = temp & Sstring.Substring(i - 1, 1)
+            Else
+                x = CInt(Fix(Val(Sstring.Substring(i - 1, 2))))
+                temp = temp & HConfidential.Substring(x - 1, 1)
+            End If
+            i = i + 2
+        Loop
+        Return temp
+    End Function
+
+#End Region
+
+End Class
+End Namespace
