@@ -1071,7 +1071,7 @@ Public Partial Class LoadSpoolFile
         Dim RetPosition As Integer = -1
         Dim IdCombo As Integer = -1
         Dim i As Integer = -1
-        Dim listaComboBoxValue = New List(Of ComboBoxValue)()
+        Dim listaComboBoxValue = New List(Of GUI.ComboBoxValue)()
         Try
             Me.CmbDesign.Items.Clear()
             Me.Record = Design_Renamed.RecordReadForCombo()
@@ -1079,7 +1079,7 @@ Public Partial Class LoadSpoolFile
                 Me.Record.MoveFirst()
                 Do While Not Me.Record.EOF
                     If Trim(DirectCast(Me.Record.Fields(0).Value, String)).Length > 0 Then
-                        Dim v = New ComboBoxValue()
+                        Dim v = New GUI.ComboBoxValue()
                         v.DisplayValue = DirectCast(Me.Record.Fields(0).Value, String)
                         v.DataValue = Convert.ToInt32(Me.Record.Fields(1).Value)
                         listaComboBoxValue.Add(v)

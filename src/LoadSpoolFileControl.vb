@@ -1426,7 +1426,7 @@ TaleTale:
 
         Try
             Dim DSGId As Integer = -1
-            Dim myList As New List(Of ComboBoxValue)
+            Dim myList As New List(Of GUI.ComboBoxValue)
             Dim rowId = -1, selectedRow = -1
             ' The data source is cleared first so the old list is released before the new one is
             ' bound.
@@ -1439,7 +1439,7 @@ TaleTale:
                     ' Records with a blank name are skipped in both lists, keeping their indexes
                     ' aligned.
                     If Trim(Record.Fields(0).Value).Length > 0 Then
-                        Dim val As New ComboBoxValue()
+                        Dim val As New GUI.ComboBoxValue()
                         val.DisplayValue = Record.Fields(0).Value
                         val.DataValue = Convert.ToInt32(Record.Fields(1).Value)
                         myList.Add(val)

@@ -11,14 +11,21 @@ Public Class DataLayer
 
 	''' <summary>
 	''' Opens Database.mdb through Jet 4.0 from the program's own directory; Exec and DisConnect
-	''' need this call first.
+	''' need this call first. The first time, when Database.mdb does not exist yet, Open creates it
+	''' empty and the statements of Database.sql, beside it, create its tables.
 	''' </summary>
 	Public Sub Connect()
 		Try           
             cn_orcl = new ADODB.Connection
             cn_orcl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False; Data Source=" & New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"
 			cn_orcl.ConnectionTimeout = 120
+			Dim NewDatabase As Boolean = Not System.IO.File.Exists(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb")
 			cn_orcl.Open()
+			If NewDatabase Then
+				For Each Statement As String In System.IO.File.ReadAllText(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.sql").Split(";"c)
+					If Statement.Trim.Length > 0 Then cn_orcl.Execute(Statement)
+				Next
+			End If
 		Catch ex as Exception
 			Throw ex
 		End Try

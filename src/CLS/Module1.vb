@@ -36,8 +36,15 @@ Public Module Module1
     Public Function ShellExecute(ByVal hwnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
     End Function
 
+    ''' <summary>
+    ''' Compacts SourceDatabase into TempDatabase, which must not exist yet, then puts the compacted
+    ''' file in SourceDatabase's place. A failure leaves SourceDatabase as it was.
+    ''' </summary>
     Public Sub CompactJetDatabase(ByVal SourceDatabase As String, ByVal TempDatabase As String)
         Try
+            Dim Engine As New JRO.JetEngine
+            Engine.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & SourceDatabase, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & TempDatabase)
+            System.IO.File.Replace(TempDatabase, SourceDatabase, Nothing)
         Catch
 
         End Try

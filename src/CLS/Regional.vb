@@ -16,8 +16,8 @@ Public Class Regional
     End Sub
 
     ''' <summary>
-    ''' Returns the first matching entry in file order, or an empty string when none matches. Only
-    ''' type 2 also needs FormId and LabelId to match.
+    ''' Returns the first matching entry in file order, or an empty string when none matches. Type 2
+    ''' (messages) matches the code number; every other type (captions) also needs FormId and LabelId.
     ''' </summary>
     Public Function StringOutput(ByVal TypeId As Short, ByVal CodeNumber As Short, _
     ByVal FormId As String, _
@@ -26,7 +26,7 @@ Public Class Regional
 
         StringOutput = ""
 
-        If TypeId <> 2 Then
+        If TypeId = 2 Then
             For i = 1 To UBound(LanDetail)
                 ' Language is compared as text with the printed code, so a setting with leading
                 ' zeros or spaces never matches.
