@@ -744,7 +744,7 @@ Public Partial Class LoadSpoolFile
     Private Sub LoadSpoolFile_Renamed()
         Dim gCollectionOfRows As List(Of [MyClass]) = New List(Of [MyClass])()
         BO_SAVE.Enabled = False
-        Dim file As String = MainForm.Param.TempFolder & "\i4isop"
+        Dim file As String = MainForm.Param.TempFolder & "\I4ISOP"
         ' A missing spool file leaves both grids as they were.
         If Not Files_Renamed.FileExist(file) Then
             Files_Renamed = Nothing

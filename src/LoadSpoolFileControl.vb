@@ -1022,7 +1022,7 @@ Partial Public Class LoadSpoolFileControl
         Dim File As String
         Dim mdataGridViewColumn As DataGridViewColumn
 
-        Dim spoolFilePath As String = MainForm.Param.TempFolder & "\i4isop"
+        Dim spoolFilePath As String = MainForm.Param.TempFolder & "\I4ISOP"
         Dim response = Files_Renamed.FileExist(spoolFilePath)
         ' If the spool file is missing, the method returns and leaves the grids as they were.
         ' BO_SAVE has already been disabled above.

@@ -19,13 +19,12 @@ Public Class DataLayer
             cn_orcl = new ADODB.Connection
             cn_orcl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False; Data Source=" & New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"
 			cn_orcl.ConnectionTimeout = 120
-			Dim NewDatabase As Boolean = Not System.IO.File.Exists(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb")
+			' Read before Open creates the file, so a missing Database.sql leaves no table-less file.
+			Dim Tables As String = If(System.IO.File.Exists(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"), "", System.IO.File.ReadAllText(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.sql"))
 			cn_orcl.Open()
-			If NewDatabase Then
-				For Each Statement As String In System.IO.File.ReadAllText(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.sql").Split(";"c)
-					If Statement.Trim.Length > 0 Then cn_orcl.Execute(Statement)
-				Next
-			End If
+			For Each Statement As String In Tables.Split(";"c)
+				If Statement.Trim.Length > 0 Then cn_orcl.Execute(Statement)
+			Next
 		Catch ex as Exception
 			Throw ex
 		End Try

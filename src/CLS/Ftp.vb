@@ -87,9 +87,9 @@ Public Class Ftp
         Dim sFile As String
         Dim bRetCD As Boolean
         Dim dwError As UInteger
-        ' Names are joined directly, so LocalPath must end with a path separator. For example,
-        ' "C:\cfg\" and "i4iodp" give "C:\cfg\i4iodp".
-        sFile = LocalPath & FileRemote
+        ' Names are joined directly, so LocalPath must end with a path separator. The local copy
+        ' takes the upper-case name that the imports open: "C:\cfg\" and "i4iodp" give "C:\cfg\I4IODP".
+        sFile = LocalPath & FileRemote.ToUpper()
         ' False for fFailIfExists means an existing local copy is overwritten. &H80000000 is
         ' INTERNET_FLAG_RELOAD, which forces a fresh transfer instead of a cached one. It is added
         ' to the transfer type chosen in Connect.
@@ -106,7 +106,7 @@ Public Class Ftp
         ' Lets the status text repaint before the blocking FtpPutFile call.
         Application.DoEvents()
 
-        Dim strFullPath = LocalPath & FileRemote
+        Dim strFullPath = LocalPath & FileRemote.ToUpper()
         Dim bRetCD = Win32API.FtpPutFile(hConnection, strFullPath, (FileRemote), dwType + &H80000000L, 0)
         Return bRetCD
     End Function
@@ -127,29 +127,29 @@ Public Class Ftp
         rcd(FileRemote)
         UpdateProgressBar(progressBar, Convert.ToString(25))
         ' Files missing locally are skipped, so the remote copy of that file is left as it was.
-        If filesHelper.FileExist(FileLocal & "i4idsp") Then
+        If filesHelper.FileExist(FileLocal & "I4IDSP") Then
             bRet = Put1File("i4idsp", FileLocal)
         End If
         UpdateProgressBar(progressBar, Convert.ToString(30))
-        If filesHelper.FileExist(FileLocal & "i4iihp") Then
+        If filesHelper.FileExist(FileLocal & "I4IIHP") Then
             bRet = Put1File("i4iihp", FileLocal)
         End If
         UpdateProgressBar(progressBar, Convert.ToString(45))
-        If filesHelper.FileExist(FileLocal & "i4iidp") Then
+        If filesHelper.FileExist(FileLocal & "I4IIDP") Then
             bRet = Put1File("i4iidp", FileLocal)
         End If
         UpdateProgressBar(progressBar, Convert.ToString(50))
-        If filesHelper.FileExist(FileLocal & "i4ii2p") Then
+        If filesHelper.FileExist(FileLocal & "I4II2P") Then
             bRet = Put1File("i4ii2p", FileLocal)
         End If
-        If filesHelper.FileExist(FileLocal & "i4iifp") Then
+        If filesHelper.FileExist(FileLocal & "I4IIFP") Then
             bRet = Put1File("i4iifp", FileLocal)
         End If
         UpdateProgressBar(progressBar, Convert.ToString(65))
-        If filesHelper.FileExist(FileLocal & "i4idfp") Then
+        If filesHelper.FileExist(FileLocal & "I4IDFP") Then
             bRet = Put1File("i4idfp", FileLocal)
         End If
-        If filesHelper.FileExist(FileLocal & "i4iodp") Then
+        If filesHelper.FileExist(FileLocal & "I4IODP") Then
             bRet = Put1File("i4iodp", FileLocal)
         End If
         UpdateProgressBar(progressBar, Convert.ToString(75))

@@ -150,6 +150,27 @@ Public Module TestHost
             .First(Function(f) f.Length = 6 AndAlso f(0) = language AndAlso f(1) = "1" AndAlso f(3) = formId AndAlso f(4) = labelId)(5)
     End Function
 
+    Private importedDesign As Integer
+
+    ''' <summary>
+    ''' The design of tests/data/host, imported once per run the way Get Data From Host imports
+    ''' what it downloaded (FrmGetData.FileImport over the files in TempFolder). Returns its id.
+    ''' </summary>
+    Public Function ImportHostDesign() As Integer
+        If importedDesign > 0 Then Return importedDesign
+        Dim form = MainWindow()
+        For Each source In Directory.GetFiles(Path.Combine(RepoDir, "tests", "data", "host"))
+            File.Copy(source, Path.Combine(form.Param.TempFolder, Path.GetFileName(source).ToUpper()), True)
+        Next
+        OnUi(Sub()
+                 Using getData As New PC_Designer.GUI.FrmGetData
+                     CallPrivate(getData, "FileImport")
+                 End Using
+             End Sub)
+        importedDesign = PC_Designer.CLS.Module1.DSGValue
+        Return importedDesign
+    End Function
+
     ''' <summary>Calls a private method (an event handler) of target with the given arguments.</summary>
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Dim method = target.GetType().GetMethods(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance) _
