@@ -327,6 +327,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Private ReadOnly tabButtons As New Dictionary(Of RibbonTab, Button)
         Private ReadOnly tabPanels As New Dictionary(Of RibbonTab, FlowLayoutPanel)
         Private ReadOnly groupLabels As New Dictionary(Of RibbonGroup, Label)
+        Private ReadOnly groupTools As New Dictionary(Of RibbonGroup, FlowLayoutPanel)
         Private selectedTab As RibbonTab
 
         Public Property DesignerFlags As Integer
@@ -409,7 +410,7 @@ Namespace Infragistics.Win.UltraWinToolbars
             Next
             box.Controls.Add(toolsPanel)
             box.Controls.Add(caption)
-            box.Width = Math.Max(100, toolsPanel.Controls.Cast(Of Control).Sum(Function(c) c.Width + c.Margin.Horizontal) + 8)
+            groupTools(group) = toolsPanel
             Return box
         End Function
 
@@ -468,6 +469,11 @@ Namespace Infragistics.Win.UltraWinToolbars
                     list.Items.AddRange(texts)
                 End If
                 If list.SelectedIndex <> combo.SelectedIndex AndAlso combo.SelectedIndex < list.Items.Count Then list.SelectedIndex = combo.SelectedIndex
+            Next
+            For Each pair In groupTools
+                Dim widths = pair.Value.Controls.Cast(Of Control).Select(Function(c) c.Width + c.Margin.Horizontal)
+                Dim needed = If(pair.Value.FlowDirection = FlowDirection.TopDown, widths.DefaultIfEmpty().Max(), widths.Sum())
+                pair.Value.Parent.Width = Math.Max(100, needed + 8)
             Next
         End Sub
 

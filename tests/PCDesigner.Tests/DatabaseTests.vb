@@ -1,0 +1,77 @@
+Imports PC_Designer.CLS
+
+''' <summary>
+''' The database as the CLS classes use it: the Jet SQL the given statements rely on, a failing
+''' statement, and the compaction that the main window starts after ten imports.
+''' </summary>
+Public Class DatabaseTests
+    <Fact>
+    Public Sub RelationsAreReadInNumericPriorityOrder()
+        MainWindow()
+        Dim priorities = OnUi(Function()
+                                  Dim relations As New IdentifyParent
+                                  For Each priority In {20, 9, 100}
+                                      relations.RecordInsertOne(901, 1, 2, priority)
+                                  Next
+                                  relations.RecordRead(901, 2, 0)
+                                  Dim read As New List(Of Integer)
+                                  For index = 1 To relations.ParentCount
+                                      relations.ParentIndex = index
+                                      read.Add(relations.Priority)
+                                  Next
+                                  Return read
+                              End Function)
+
+        Assert.Equal({9, 20, 100}, priorities)
+    End Sub
+
+    <Fact>
+    Public Sub AreaUpdateWithQualifiedColumnRenumbersTheArea()
+        MainWindow()
+        Dim area = OnUi(Function()
+                            Dim areas As New AreaDef
+                            areas.AreaCount = 1
+                            areas.AreaIndex = 1
+                            areas.Id = 902 : areas.Number = 10 : areas.Name = "BEFORE" : areas.Parent = 0 : areas.Lines = 1
+                            areas.RecordInsert()
+                            areas.Name = "AFTER"
+                            areas.RecordUpdateOne(902, 10, 30)
+                            Dim check As New DataLayer
+                            check.Connect()
+                            Dim rows = check.Exec("select IHARNR, IHAREA from I4IIHP where IHDSGN = 902")
+                            Return rows.Fields(0).Value & " " & rows.Fields(1).Value
+                        End Function)
+
+        Assert.Equal("30 AFTER", area)
+    End Sub
+
+    <Fact>
+    Public Sub FailingStatementGivesNothing()
+        Dim data As New DataLayer
+        data.Connect()
+
+        Assert.Null(data.Exec("select NOSUCHCOLUMN from I4IDSP"))
+    End Sub
+
+    <Fact>
+    Public Sub TenthImportCompactsTheDatabaseKeepingItsRows()
+        Dim form = MainWindow()
+        Dim data As New DataLayer
+        data.Connect()
+        For relation = 1 To 500
+            data.Exec("INSERT INTO I4II2P (I2DSGN,I2ARPA,I2PRIO,I2ARCH) VALUES (903,1," & relation & ",2)")
+        Next
+        data.Exec("DELETE FROM I4II2P where I2DSGN = 903 and I2PRIO > 1")
+        Dim database = Path.Combine(AppDir, "Database.mdb")
+        Dim sizeBefore = New FileInfo(database).Length
+
+        OnUi(Sub()
+                 form.Param.ImportTimes = 10
+                 CallPrivate(form, "MainForm_Activated", Nothing, EventArgs.Empty)
+             End Sub)
+
+        Assert.True(New FileInfo(database).Length < sizeBefore)
+        Assert.Equal(1, CInt(data.Exec("select count(*) from I4II2P where I2DSGN = 903").Fields(0).Value))
+        Assert.Equal(0, form.Param.ImportTimes)
+    End Sub
+End Class
