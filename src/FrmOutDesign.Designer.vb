@@ -23,11 +23,10 @@ Partial Class FrmOutDesign
         Me.lblChild = New System.Windows.Forms.Label
         Me.cmbChild = New System.Windows.Forms.ComboBox
         Me.lblPriority = New System.Windows.Forms.Label
-        Me.txtPriority = New System.Windows.Forms.NumericUpDown
+        Me.txtPriority = New System.Windows.Forms.TextBox
         Me.BO_ADD = New System.Windows.Forms.Button
         Me.BO_DEL = New System.Windows.Forms.Button
         Me.BO_CLOSE = New System.Windows.Forms.Button
-        CType(Me.txtPriority, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'RelationGrid
@@ -102,11 +101,11 @@ Partial Class FrmOutDesign
         'txtPriority
         '
         Me.txtPriority.Location = New System.Drawing.Point(328, 240)
-        Me.txtPriority.Maximum = New Decimal(New Integer() {999999, 0, 0, 0})
+        Me.txtPriority.MaxLength = 6
         Me.txtPriority.Name = "txtPriority"
         Me.txtPriority.Size = New System.Drawing.Size(80, 20)
         Me.txtPriority.TabIndex = 6
-        Me.txtPriority.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.txtPriority.Text = "1"
         '
         'BO_ADD
         '
@@ -157,7 +156,6 @@ Partial Class FrmOutDesign
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "FrmOutDesign"
         AddHandler Load, AddressOf Me.FrmOutDesign_Load
-        CType(Me.txtPriority, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -171,7 +169,7 @@ Partial Class FrmOutDesign
     Private lblChild As System.Windows.Forms.Label
     Private cmbChild As System.Windows.Forms.ComboBox
     Private lblPriority As System.Windows.Forms.Label
-    Private txtPriority As System.Windows.Forms.NumericUpDown
+    Private txtPriority As System.Windows.Forms.TextBox
     Private BO_ADD As System.Windows.Forms.Button
     Private BO_DEL As System.Windows.Forms.Button
     Private BO_CLOSE As System.Windows.Forms.Button

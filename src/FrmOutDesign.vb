@@ -75,7 +75,7 @@ Public Class FrmOutDesign
         If cmbParent.SelectedItem Is Nothing OrElse cmbChild.SelectedItem Is Nothing Then Exit Sub
         ' RecordInsertOne skips a relation that is already there.
         IdentifyParent_Renamed.RecordInsertOne(DSGValue, CType(cmbParent.SelectedItem, GUI.ComboBoxValue).DataValue, _
-                                               CType(cmbChild.SelectedItem, GUI.ComboBoxValue).DataValue, CInt(txtPriority.Value))
+                                               CType(cmbChild.SelectedItem, GUI.ComboBoxValue).DataValue, CInt(Val(txtPriority.Text)))
         LoadGrid()
     End Sub
 

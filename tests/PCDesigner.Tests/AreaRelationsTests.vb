@@ -12,7 +12,7 @@ Public Class AreaRelationsTests
                      Dim add = Sub(parent As String, child As String, priority As Integer)
                                    Field(Of ComboBox)(form, "cmbParent").SelectedIndex = Field(Of ComboBox)(form, "cmbParent").FindStringExact(parent)
                                    Field(Of ComboBox)(form, "cmbChild").SelectedIndex = Field(Of ComboBox)(form, "cmbChild").FindStringExact(child)
-                                   Field(Of NumericUpDown)(form, "txtPriority").Value = priority
+                                   Field(Of TextBox)(form, "txtPriority").Text = priority.ToString
                                    CallPrivate(form, "BO_ADD_Click", form, EventArgs.Empty)
                                End Sub
                      Dim orderBy = Sub(column As Integer) CallPrivate(form, "RelationGrid_ColumnClick", grid, New ColumnClickEventArgs(column))
