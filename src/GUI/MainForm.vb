@@ -74,6 +74,7 @@ Public Class MainForm
         Param = New Parameters
         RegionalSettings = New Regional()
         Activate()
+        cmbDesign.SharedProps.Caption = RegionalSettings.StringOutput(1, 0, "LoadSpoolFile", "Label6")
         spoolFileControl.InitForm()
 
     End Sub
@@ -208,6 +209,8 @@ Public Class MainForm
                         _button.SharedProps.Caption = ITM0011.Text
                     Case "Settings"
                         _button.SharedProps.Caption = ITM0012.Text
+                    Case "About"
+                        _button.SharedProps.Caption = BoAbout.Text
 
                 End Select
             End If

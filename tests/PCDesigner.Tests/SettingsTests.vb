@@ -1,0 +1,76 @@
+Imports PC_Designer.GUI
+
+''' <summary>The ribbon's FTP Server and Language dialogs, saving into Configuration.ini.</summary>
+Public Class SettingsTests
+    Private Shared ReadOnly IniFile As String = Path.Combine(AppDir, "Configuration.ini")
+
+    ''' <summary>
+    ''' Puts the settings back in the file, then has the main window re-read them the way it does
+    ''' after its Language dialog (closed here unsaved).
+    ''' </summary>
+    Private Shared Sub Restore(ByVal form As MainForm, ByVal ini As Byte())
+        File.WriteAllBytes(IniFile, ini)
+        WhenShown(Of ConfigLanguage)(Sub(dialog) dialog.Close())
+        OnUi(Sub() CallPrivate(form, "button4_Click", Nothing, EventArgs.Empty))
+    End Sub
+
+    <Fact>
+    Public Sub FtpServerRefusesMismatchedConfirmationThenSaves()
+        Dim form = MainWindow()
+        Dim ini = File.ReadAllBytes(IniFile)
+        Try
+            Dim errorText As String = Nothing
+            Dim fileAfterMismatch As Byte() = Nothing
+            WhenShown(Of ConfigFTP)(Sub(dialog)
+                                        Try
+                                            Field(Of TextBox)(dialog, "RemoteHostUser").Text = "other"
+                                            Field(Of TextBox)(dialog, "RemoteHostPass").Text = "newpass"
+                                            Field(Of TextBox)(dialog, "RemoteHostPassConfirm").Text = "typo"
+                                            Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                            errorText = Field(Of Label)(dialog, "Error").Text
+                                            fileAfterMismatch = File.ReadAllBytes(IniFile)
+                                            Field(Of TextBox)(dialog, "RemoteHostPassConfirm").Text = "newpass"
+                                            Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                        Finally
+                                            dialog.Close()
+                                        End Try
+                                    End Sub)
+            OnUi(Sub() DirectCast(RibbonControl(form, "FTP Server"), Button).PerformClick())
+
+            Assert.Equal(Caption("ConfigFTP", "Label1"), errorText)
+            Assert.Equal(ini, fileAfterMismatch)
+            Dim lines = File.ReadAllLines(IniFile)
+            Assert.Contains("RemoteHostUser=other", lines)
+            Assert.DoesNotContain("RemoteHostPass=newpass", lines)
+            Dim reread = New PC_Designer.CLS.Parameters
+            Assert.Equal({"other", "newpass"}, {reread.RemoteHostUser, reread.RemoteHostPass})
+        Finally
+            Restore(form, ini)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LanguageSwitchChangesRibbonCaptions()
+        Dim form = MainWindow()
+        Dim ini = File.ReadAllBytes(IniFile)
+        Try
+            WhenShown(Of ConfigLanguage)(Sub(dialog)
+                                             Try
+                                                 Dim combo = Field(Of ComboBox)(dialog, "Combo1")
+                                                 combo.SelectedIndex = combo.Items.IndexOf("Deutsch")
+                                                 Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                             Finally
+                                                 dialog.Close()
+                                             End Try
+                                         End Sub)
+            OnUi(Sub() DirectCast(RibbonControl(form, "Language"), Button).PerformClick())
+
+            Assert.Contains("Language=20", File.ReadAllLines(IniFile))
+            Dim captions = OnUi(Function() {RibbonControl(form, "FTP Server").Text, RibbonControl(form, "About").Text,
+                                            RibbonControl(form, "Design Template").Parent.Controls(0).Text})
+            Assert.Equal({Caption("MainMenu", "ITM0012", "20"), Caption("About", "About", "20"), Caption("LoadSpoolFile", "Label6", "20")}, captions)
+        Finally
+            Restore(form, ini)
+        End Try
+    End Sub
+End Class
