@@ -45,8 +45,9 @@ Public Class Ftp
         End If
     End Sub
     ''' <summary>
-    ''' This returns True whenever the sign-on succeeds. The result of each single download is not
-    ''' checked. The bar moves from 10 to 90 across the fixed list of files.
+    ''' This returns True whenever the sign-on and the change to the remote folder succeed. The
+    ''' result of each single download is not checked. The bar moves from 10 to 90 across the fixed
+    ''' list of files.
     ''' </summary>
     Public Function GetFiles(ByVal ServerIP As String, ByVal ServerUser As String, ByVal ServerPassword As String, ByVal FileLocal As String, ByVal FileRemote As String, ByVal bar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar) As Boolean
 
@@ -54,7 +55,7 @@ Public Class Ftp
         Dim result = Connect(ServerIP, ServerUser, ServerPassword, True)
         If result Then
             ' Remote names are relative, so the folder must be changed before any file is fetched.
-            rcd(FileRemote)
+            If Not rcd(FileRemote) Then Return False
             Get1File("i4iodp", FileLocal)
             UpdateProgressBar(bar, Convert.ToString(20))
             Get1File("i4idfp", FileLocal)

@@ -43,8 +43,8 @@ Public Class FrmGetData
 
     ''' <summary>
     ''' Runs on a thread-pool thread. The outer Catch keeps any exception from leaving, so EndInvoke
-    ''' in finished returns and the running flag is cleared. FileImport runs whenever GetFiles did
-    ''' not throw, whatever value it returned.
+    ''' in finished returns and the running flag is cleared. FileImport runs only when GetFiles
+    ''' returned True.
     ''' </summary>
     Private Sub PutFiles()
 
@@ -62,7 +62,7 @@ Public Class FrmGetData
             'CHECK IF FILE WAS RECEIVE AND THEN IMPORT TO DATABASE
             Try
 
-                FileImport()
+                If GetFiles Then FileImport()
             Catch ex As Exception
                 MessageBox.Show("Error at FileImport!")
                 Throw (ex)
