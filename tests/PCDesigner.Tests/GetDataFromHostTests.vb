@@ -2,6 +2,13 @@ Imports PC_Designer.GUI
 
 ''' <summary>Get Data From Host: FrmGetData against the local FTP server.</summary>
 Public Class GetDataFromHostTests
+    Implements IDisposable
+
+    ''' <summary>Stops the FTP server the test started, so none outlives the test run.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopFtpServer()
+    End Sub
+
     ''' <summary>The host tables and the column holding the design id.</summary>
     Public Shared ReadOnly DesignColumn As New Dictionary(Of String, String) From {
         {"I4IDSP", "DSDSGN"}, {"I4IIHP", "IHDSGN"}, {"I4IIDP", "IDDSGN"}, {"I4II2P", "I2DSGN"}, {"I4IIFP", "IFDSGN"},
