@@ -63,6 +63,8 @@ Public Module TestHost
             If File.Exists(Path.Combine(AppDir, name)) Then File.Delete(Path.Combine(AppDir, name))
         Next
         If Directory.Exists(Path.Combine(AppDir, "Temporary")) Then Directory.Delete(Path.Combine(AppDir, "Temporary"), True)
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() StopFtpServer()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() StopFtpServer()
         uiThread = New Thread(AddressOf UiLoop) With {.IsBackground = True}
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.Start()
