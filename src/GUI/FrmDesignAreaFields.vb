@@ -129,7 +129,13 @@ Public Class FrmDesignAreaFields
 
     Private Sub LoadGrid()
         AreaFieldGrid.Items.Clear()
+        ' No row is selected after a reload, so the edit controls are emptied and disabled.
         panel2.Enabled = False
+        For Each control As Control In panel2.Controls
+            If TypeOf control Is TextBox Then control.Text = ""
+            If TypeOf control Is CheckBox Then DirectCast(control, CheckBox).Checked = False
+            If TypeOf control Is ComboBox Then DirectCast(control, ComboBox).SelectedIndex = -1
+        Next
 
         Dim item As ListViewItem
         DesignerAreasFileds_Renamed.RecordReadForDesign(DSGValue, DSGOutValue)
