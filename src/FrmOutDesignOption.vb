@@ -50,7 +50,7 @@ Public Class FrmOutDesignOption
         Do While OutputDesign.DesignCount >= OutputDesign.DesignIndex
             Me.cmbOutDesigns.Items.Add(OutputDesign)
             tmpXMLStructure = New GUI.XMLStructure
-            tmpXMLStructure.XSDESC = OutputDesign.Description
+            tmpXMLStructure.XSDESC = OutputDesign.ShortName
             tmpXMLStructure.XSID = OutputDesign.OutputDesign_Renamed
             temp.Add(tmpXMLStructure)
             OutputDesign.DesignIndex += 1

@@ -496,7 +496,7 @@ Partial Public Class NewXMLStructureDialog
 
         Dim command As String = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(structureName, "'", "''") & "','" & XSTYPE & "'," & XSDSGN & "," & _maxSID & "," & parentID & ");"
         dataLayer.Exec(command)
-
+        LoadGrid()
         Dim rowCollection As DataGridViewRowCollection = dataGridView1.Rows
         For Each row As DataGridViewRow In rowCollection
             Dim val As Object = row.Cells(1).Value
