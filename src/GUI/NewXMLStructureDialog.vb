@@ -551,7 +551,8 @@ Partial Public Class NewXMLStructureDialog
         command = command & "'" & Replace(selectedStruct.XSDESC, "'", "''") & "'"
         command &= " where XSID = " & selectedStruct.XSID & " ;"
         dataLayer.Exec(command)
-        LoadGrid()
+        ' Reloaded once the edit has ended: a new DataSource while the cell commits commits it again.
+        BeginInvoke(New MethodInvoker(AddressOf LoadGrid))
     End Sub
 
     Private Sub deleteButton_Click(ByVal sender As Object, ByVal e As EventArgs)

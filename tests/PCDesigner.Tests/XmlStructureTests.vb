@@ -103,6 +103,30 @@ Public Class XmlStructureTests
         Assert.Empty(Rows("SELECT XSID FROM I4IXSP WHERE XSDSGN = " & design & " AND XSDESC = '" & result.Item2 & "'"))
     End Sub
 
+    <Fact>
+    Public Sub RenamingInTheListKeepsTheProgramRunning()
+        Dim design = ImportHostDesign()
+        Dim listed = OnUi(Function()
+                              Using dialog As New NewXMLStructureDialog With {.XSDSGN = design}
+                                  dialog.Show()
+                                  Dim grid = Field(Of DataGridView)(dialog, "dataGridView1")
+                                  SelectRow(grid, "Invoice")
+                                  grid.CurrentCell = grid.SelectedRows(0).Cells(0)
+                                  grid.BeginEdit(True)
+                                  grid.EditingControl.Text = "Invoice renamed"
+                                  grid.EndEdit()
+                                  Application.DoEvents()
+                                  Dim names = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).Concat(StructureRows(design, 1).Take(1)).ToList()
+                                  grid.SelectedRows(0).Cells(0).Value = "Invoice"
+                                  Application.DoEvents()
+                                  Return names
+                              End Using
+                          End Function)
+
+        Assert.Contains("Invoice renamed", listed)
+        Assert.Contains("S Invoice renamed", listed)
+    End Sub
+
     Private Shared Sub NameAs(ByVal form As FrmStructureName, ByVal name As String)
         Field(Of TextBox)(form, "txtName").Text = name
         Field(Of Button)(form, "BO_OK").PerformClick()
