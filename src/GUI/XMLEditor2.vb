@@ -44,7 +44,6 @@ Partial Public Class XMLEditor2
             typeComboBox.Items.Add(m_MainForm.RegionalSettings.StringOutput(1, 0, "XMLEditor2", type))
         Next
         typeComboBox.SelectedIndex = 0
-        rootDeleted = False
         dataLayer = New DataLayer()
         dataLayer.Connect()
         LoadTree(Convert.ToInt32(XmlDesignID), Convert.ToInt32(XSDESIGN))
