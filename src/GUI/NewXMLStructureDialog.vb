@@ -496,7 +496,7 @@ Partial Public Class NewXMLStructureDialog
 
         Dim command As String = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(structureName, "'", "''") & "','" & XSTYPE & "'," & XSDSGN & "," & _maxSID & "," & parentID & ");"
         dataLayer.Exec(command)
-
+        LoadGrid()
         Dim rowCollection As DataGridViewRowCollection = dataGridView1.Rows
         For Each row As DataGridViewRow In rowCollection
             Dim val As Object = row.Cells(1).Value
@@ -551,7 +551,8 @@ Partial Public Class NewXMLStructureDialog
         command = command & "'" & Replace(selectedStruct.XSDESC, "'", "''") & "'"
         command &= " where XSID = " & selectedStruct.XSID & " ;"
         dataLayer.Exec(command)
-        LoadGrid()
+        ' Reloaded once the edit has ended: a new DataSource while the cell commits commits it again.
+        BeginInvoke(New MethodInvoker(AddressOf LoadGrid))
     End Sub
 
     Private Sub deleteButton_Click(ByVal sender As Object, ByVal e As EventArgs)
