@@ -45,8 +45,17 @@ Namespace ADODB
         ''' SELECT that finds nothing) gives an empty Recordset.
         ''' </summary>
         Public Function Execute(ByVal CommandText As String) As Recordset
-            Using File As SqliteConnection = OpenFile(), Command As New SqliteCommand(JetSql(CommandText), File), Reader As SqliteDataReader = Command.ExecuteReader()
-                Return New Recordset(Reader)
+            Return Execute(CommandText, New Object() {})
+        End Function
+
+        Friend Function Execute(ByVal CommandText As String, ByVal Values() As Object) As Recordset
+            Using File As SqliteConnection = OpenFile(), Command As New SqliteCommand(JetSql(CommandText), File)
+                For Each Value In Values
+                    Command.Parameters.Add(New SqliteParameter With {.Value = Value})
+                Next
+                Using Reader As SqliteDataReader = Command.ExecuteReader()
+                    Return New Recordset(Reader)
+                End Using
             End Using
         End Function
 
@@ -72,6 +81,19 @@ Namespace ADODB
             Dim Update As Match = Regex.Match(Sql, "^\s*update\s+(\w+)\s+set\s", RegexOptions.IgnoreCase)
             If Not Update.Success Then Return Sql
             Return Regex.Replace(Sql, "(?<=(\sset|,)\s*)" & Update.Groups(1).Value & "\.(?=\w+\s*=)", "", RegexOptions.IgnoreCase)
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' A statement of a connection; Execute binds the values given as Parameters to its ? marks in
+    ''' order.
+    ''' </summary>
+    Public Class Command
+        Public ActiveConnection As Connection
+        Public CommandText As String
+
+        Public Function Execute(ByRef RecordsAffected As Object, ByVal Parameters() As Object) As Recordset
+            Return ActiveConnection.Execute(CommandText, Parameters)
         End Function
     End Class
 

@@ -51,6 +51,21 @@ Public Class DataLayer
 		End Try
 		return rsSelect
 	End Function
+
+	''' <summary>
+	''' Runs a statement whose ? marks take Values in order; like Exec, Nothing when it fails.
+	''' </summary>
+	Public Function Exec(ByVal InstruccionSQL As String, ByVal ParamArray Values() As Object) As ADODB.Recordset
+		Dim rsSelect as ADODB.Recordset = Nothing
+		Try
+			Dim Command As New ADODB.Command
+			Command.ActiveConnection = cn_orcl
+			Command.CommandText = InstruccionSQL
+			rsSelect = Command.Execute(Nothing, Values)
+		Catch ex as Exception
+		End Try
+		return rsSelect
+	End Function
 	
 End Class
 End Namespace

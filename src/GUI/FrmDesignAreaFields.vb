@@ -85,21 +85,19 @@ Public Class FrmDesignAreaFields
     Private Sub LoadXmlPositionCombo()
         Dim layer As DataLayer = New DataLayer
         layer.Connect()
-        ' The element rows of every structure are read; those of this design's structure
-        ' XmlStructureId are kept. Their XSID is what DFXMPS stores.
-        Dim rs As ADODB.Recordset = layer.Exec("SELECT XSDESC, XSID, XSXMID, XSDSGN FROM I4IXSP WHERE XSTYPE = 'E' ORDER BY XSID")
+        ' The element rows of this design's structure XmlStructureId. Their XSID is what DFXMPS
+        ' stores.
+        Dim rs As ADODB.Recordset = layer.Exec("SELECT XSDESC, XSID FROM I4IXSP WHERE XSTYPE = 'E' AND XSXMID = ? AND XSDSGN = ? ORDER BY XSID", XmlStructureId, DSGValue)
 
         ' The blank first entry has the value 0, which RecordUpdateOne takes as "keep the stored
         ' position".
         Dim list As IList(Of XMLStructure) = New List(Of XMLStructure)()
         list.Add(New XMLStructure())
         Do Until rs.EOF
-            If Convert.ToInt32(rs.Fields(2).Value) = XmlStructureId AndAlso Convert.ToInt32(rs.Fields(3).Value) = DSGValue Then
-                Dim item As XMLStructure = New XMLStructure()
-                item.XSDESC = rs.Fields(0).Value.ToString()
-                item.XSID = Convert.ToInt32(rs.Fields(1).Value)
-                list.Add(item)
-            End If
+            Dim item As XMLStructure = New XMLStructure()
+            item.XSDESC = rs.Fields(0).Value.ToString()
+            item.XSID = Convert.ToInt32(rs.Fields(1).Value)
+            list.Add(item)
             rs.MoveNext()
         Loop
         layer.DisConnect()

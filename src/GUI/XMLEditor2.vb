@@ -55,7 +55,7 @@ Partial Public Class XMLEditor2
     ''' </summary>
     Private Sub LoadTree(ByVal xmid As Integer, ByVal design As Integer)
         treeView1.Nodes.Clear()
-        Dim rs As ADODB.Recordset = dataLayer.Exec("SELECT XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID FROM I4IXSP WHERE XSXMID = " & xmid & " AND XSDSGN = " & design & " ORDER BY XSID;")
+        Dim rs As ADODB.Recordset = dataLayer.Exec("SELECT XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID FROM I4IXSP WHERE XSXMID = ? AND XSDSGN = ? ORDER BY XSID;", xmid, design)
         Dim list As New List(Of StructRow)()
         Dim map As New Dictionary(Of Integer, StructRow)()
         Do While Not rs.EOF
@@ -127,9 +127,9 @@ Partial Public Class XMLEditor2
     ''' </summary>
     Private Sub InsertRow(ByVal name As String, ByVal type As String, ByVal parentRow As StructRow)
         Dim maxId As Integer = 1
-        Dim rs As ADODB.Recordset = dataLayer.Exec("SELECT MAX (XSID) FROM I4IXSP where XSDSGN =" & parentRow.XSDSGN & ";")
+        Dim rs As ADODB.Recordset = dataLayer.Exec("SELECT MAX (XSID) FROM I4IXSP where XSDSGN = ?;", parentRow.XSDSGN)
         If Not rs.EOF AndAlso Not IsDBNull(rs.Fields(0).Value) Then maxId = Convert.ToInt32(rs.Fields(0).Value) + 1
-        dataLayer.Exec(" INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(name, "'", "''") & "','" & type & "'," & parentRow.XSDSGN & "," & parentRow.XSXMID & "," & parentRow.XSID & ");")
+        dataLayer.Exec(" INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (?,?,?,?,?,?);", maxId, name, type, parentRow.XSDSGN, parentRow.XSXMID, parentRow.XSID)
     End Sub
 
     Private Sub renameButton_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -137,7 +137,7 @@ Partial Public Class XMLEditor2
         Dim row As StructRow = CType(treeView1.SelectedNode.Tag, StructRow)
         Dim name As String = AskName(row.XSDESC)
         If name Is Nothing Then Return
-        dataLayer.Exec(" UPDATE I4IXSP set XSDESC = '" & Replace(name, "'", "''") & "' where XSID = " & row.XSID & " AND XSDSGN = " & row.XSDSGN & ";")
+        dataLayer.Exec(" UPDATE I4IXSP set XSDESC = ? where XSID = ? AND XSDSGN = ?;", name, row.XSID, row.XSDSGN)
         LoadTree(row.XSXMID, row.XSDSGN)
     End Sub
 
@@ -150,7 +150,7 @@ Partial Public Class XMLEditor2
         If Not m_MainForm.Messages.Confirmation(Me, m_MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then Return
         Dim row As StructRow = CType(treeView1.SelectedNode.Tag, StructRow)
         If row.XSPRTID = 0 Then
-            dataLayer.Exec(" DELETE FROM I4IXSP where XSXMID = " & row.XSXMID & " AND XSDSGN=" & row.XSDSGN)
+            dataLayer.Exec(" DELETE FROM I4IXSP where XSXMID = ? AND XSDSGN = ?", row.XSXMID, row.XSDSGN)
             rootDeleted = True
             Me.Close()
             Return
@@ -163,7 +163,7 @@ Partial Public Class XMLEditor2
         For Each child As StructRow In row.AchildDataSource.Concat(row.EchildDataSource).Concat(row.NchildDataSource)
             DeleteRows(child)
         Next
-        dataLayer.Exec(" DELETE FROM I4IXSP where XSID = " & row.XSID & " AND XSDSGN=" & row.XSDSGN)
+        dataLayer.Exec(" DELETE FROM I4IXSP where XSID = ? AND XSDSGN = ?", row.XSID, row.XSDSGN)
     End Sub
 
 End Class

@@ -3,6 +3,7 @@ Public Class AreaRelationsTests
     <Fact>
     Public Sub AddsListsInThreeOrdersAndDeletesRelations()
         Dim design = ImportHostDesign()
+        TakeMessages()
         OnUi(Sub()
                  PC_Designer.CLS.Module1.DSGValue = design
                  Using form As New PC_Designer.FrmOutDesign
