@@ -446,7 +446,7 @@ Namespace Infragistics.Win.UltraWinToolbars
         Private Sub Sync()
             For Each pair In tabButtons
                 pair.Value.Text = pair.Key.Caption
-                pair.Value.BackColor = If(pair.Key Is selectedTab, SystemColors.Window, SystemColors.Control)
+                pair.Value.Font = New Font(pair.Value.Font, If(pair.Key Is selectedTab, FontStyle.Bold, FontStyle.Regular))
                 tabPanels(pair.Key).Visible = pair.Key Is selectedTab
             Next
             For Each pair In groupLabels
@@ -471,11 +471,24 @@ Namespace Infragistics.Win.UltraWinToolbars
                 If list.SelectedIndex <> combo.SelectedIndex AndAlso combo.SelectedIndex < list.Items.Count Then list.SelectedIndex = combo.SelectedIndex
             Next
             For Each pair In groupTools
-                Dim widths = pair.Value.Controls.Cast(Of Control).Select(Function(c) c.Width + c.Margin.Horizontal)
-                Dim needed = If(pair.Value.FlowDirection = FlowDirection.TopDown, widths.DefaultIfEmpty().Max(), widths.Sum())
-                pair.Value.Parent.Width = Math.Max(100, needed + 8)
+                pair.Value.Parent.Width = Math.Max(100, NeededWidth(pair.Value) + 8)
             Next
         End Sub
+
+        ''' <summary>The width a group's tools take, in columns where they flow top-down.</summary>
+        Private Shared Function NeededWidth(ByVal tools As FlowLayoutPanel) As Integer
+            Dim total = 0, columnWidth = 0, y = 0
+            For Each tool As Control In tools.Controls
+                If tools.FlowDirection <> FlowDirection.TopDown OrElse (y > 0 AndAlso y + tool.Height + tool.Margin.Vertical > tools.ClientSize.Height) Then
+                    total += columnWidth
+                    columnWidth = 0
+                    y = 0
+                End If
+                y += tool.Height + tool.Margin.Vertical
+                columnWidth = Math.Max(columnWidth, tool.Width + tool.Margin.Horizontal)
+            Next
+            Return total + columnWidth
+        End Function
 
         Private Sub TabButton_Click(ByVal sender As Object, ByVal e As EventArgs)
             Dim tab = DirectCast(DirectCast(sender, Button).Tag, RibbonTab)
