@@ -211,18 +211,15 @@ Namespace Infragistics.Win.UltraWinToolbars
 #End Region
 
 #Region "Ribbon"
-    Public Class RibbonGroup
+    ''' <summary>A tab or group of the ribbon: a key and a caption that shows as soon as it is set.</summary>
+    Public MustInherit Class CaptionedItem
         Inherits RibbonItem
 
         Private _caption As String
 
         Public Property Key As String
-        Public Property PreferredToolSize As RibbonToolSize
-        Public Property LayoutAlignment As RibbonGroupLayoutAlignment
-        Public Property LayoutDirection As RibbonGroupToolLayoutDirection
-        Public ReadOnly Property Tools As New ToolsCollection
 
-        Public Sub New(ByVal key As String, ByVal caption As String)
+        Protected Sub New(ByVal key As String, ByVal caption As String)
             Me.Key = key
             _caption = caption
         End Sub
@@ -238,28 +235,27 @@ Namespace Infragistics.Win.UltraWinToolbars
         End Property
     End Class
 
+    Public Class RibbonGroup
+        Inherits CaptionedItem
+
+        Public Property PreferredToolSize As RibbonToolSize
+        Public Property LayoutAlignment As RibbonGroupLayoutAlignment
+        Public Property LayoutDirection As RibbonGroupToolLayoutDirection
+        Public ReadOnly Property Tools As New ToolsCollection
+
+        Public Sub New(ByVal key As String, ByVal caption As String)
+            MyBase.New(key, caption)
+        End Sub
+    End Class
+
     Public Class RibbonTab
-        Inherits RibbonItem
+        Inherits CaptionedItem
 
-        Private _caption As String
-
-        Public Property Key As String
         Public ReadOnly Property Groups As New List(Of RibbonGroup)
 
         Public Sub New(ByVal key As String, ByVal caption As String)
-            Me.Key = key
-            _caption = caption
+            MyBase.New(key, caption)
         End Sub
-
-        Public Property Caption As String
-            Get
-                Return _caption
-            End Get
-            Set(ByVal value As String)
-                _caption = value
-                OnChanged()
-            End Set
-        End Property
     End Class
 
     Public Class TabItemToolbar
