@@ -18,15 +18,15 @@ Public Class FrmDesignOnly
     End Sub
 
     Private Sub BO_SAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_SAVE.Click
-        ' A non-empty DSGValue means editing an existing record, and an empty one means inserting
-        ' a new record.
-        If DSGValue.ToString.Trim.Length > 0 Then
+        ' A DSGValue above 0 means editing an existing record, and 0 (no design chosen) means
+        ' inserting a new record.
+        If DSGValue > 0 Then
             Design_Renamed.ShortName = ShortName.Text
             Design_Renamed.Description = Description.Text
             Design_Renamed.RecordUpdate(DSGValue)
             Me.Close()
         End If
-        If DSGValue.ToString.Trim.Length = 0 Then
+        If DSGValue <= 0 Then
             ' Integer.Parse throws if Id holds anything but a whole number.
             Design_Renamed.Id = Integer.Parse(Id.Text)
             Design_Renamed.ShortName = ShortName.Text
@@ -60,7 +60,7 @@ Public Class FrmDesignOnly
     ''' </summary>
     Private Sub CheckSeleccion()
         ' When editing, Save enables only when a field differs from the loaded record.
-        If DSGValue.ToString.Trim.Length > 0 AndAlso BO_SAVE.Enabled = False Then
+        If DSGValue > 0 AndAlso BO_SAVE.Enabled = False Then
             If ShortName.Text <> Design_Renamed.ShortName Then
                 BO_SAVE.Enabled = True
             Else
@@ -70,7 +70,7 @@ Public Class FrmDesignOnly
             End If
         End If
         ' When inserting, a short name is the only field required.
-        If DSGValue.ToString.Trim.Length = 0 AndAlso BO_SAVE.Enabled = False Then
+        If DSGValue <= 0 AndAlso BO_SAVE.Enabled = False Then
             If ShortName.Text.Length > 0 Then
                 BO_SAVE.Enabled = True
             Else
@@ -91,7 +91,7 @@ Public Class FrmDesignOnly
         ' This must exist before ProcessInsert or ProcessUpdate, which both use it.
         Design_Renamed = New Design
 
-        If DSGValue.ToString.Trim.Length = 0 Then
+        If DSGValue <= 0 Then
             ProcessInsert()
         Else
             ProcessUpdate()

@@ -117,9 +117,9 @@ Public Class FrmDesign
         IdentifyFields_Renamed = New CLS.IdentifyFields
         IdentifyParent_Renamed = New CLS.IdentifyParent
 
-        ' An empty DSGValue means a new design, which gets the next design id. Otherwise the
-        ' existing design is read.
-        If DSGValue.ToString.Trim.Length = 0 Then
+        ' A DSGValue of 0 (no design chosen) means a new design, which gets the next design id.
+        ' Otherwise the existing design is read.
+        If DSGValue <= 0 Then
             Call ProcessInsert()
         Else
             Call ProcessUpdate()
@@ -341,7 +341,7 @@ Public Class FrmDesign
         If StatusOPR = "Insert" Then
             ' A duplicate short name within the design stops the insert. The edit fields stay
             ' enabled so the user can correct it.
-            If (OutputDesign_Renamed.CheckShortName(CInt(Fix(Val(Id.Text))), ODescrSh.Text) = False) Then
+            If (OutputDesign_Renamed.CheckShortName(CInt(Fix(Val(Id.Text))), ODescrSh.Text) = True) Then
                 MainForm.Messages.Information_Renamed(Me.MainForm, Me.MainForm.RegionalSettings.StringOutput(2, 25, "", ""))
                 Exit Sub
             End If
