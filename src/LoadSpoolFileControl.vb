@@ -142,7 +142,7 @@ Partial Public Class LoadSpoolFileControl
         ControlVisible(False)
         Me.BO_LOAD.Enabled = False
         Me.BO_SAVE.Enabled = False
-        Me.BO_PROP.Enabled = False
+        ' Properties stays enabled: with no design chosen, FrmDesignOnly creates a new one.
         Me.BO_DESIGN.Enabled = False
 
         LoadComboDesign()
