@@ -182,7 +182,7 @@ Partial Class FrmStyles
         '
         'columnHeader5
         '
-        Me.columnHeader5.Width = 60
+        Me.columnHeader5.Width = 70
         '
         'Label5
         '
