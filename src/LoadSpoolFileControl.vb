@@ -825,7 +825,8 @@ Partial Public Class LoadSpoolFileControl
         If e.Column.Name = "Report" Then
             e.Column.MinimumWidth = 1700
         End If
-        e.Column.Width = 60
+        ' A width below the minimum is refused under Mono, so the minimum is kept instead.
+        e.Column.Width = Math.Max(60, e.Column.MinimumWidth)
         e.Column.Resizable = DataGridViewTriState.True
     End Sub
 

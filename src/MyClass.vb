@@ -1,17 +1,17 @@
 ''' <summary>
 ''' Every setter ignores "0", so assigning "0" keeps the previous value. That is "" if nothing else
-''' was set.
+''' was set. A grid bound to a list of them shows the properties as columns in declaration order,
+''' which LoadSpoolFileControl reads as 0 = page, 1 = spool line, 2 = area, 3 = area line, 4 = text.
 ''' </summary>
 Class [MyClass]
-    Private _area As String = ""
-    Public Property Area() As String
+    Private _page As String = ""
+    Public Property Page() As String
         Get
-            Return _area
+            Return _page
         End Get
         Set(ByVal value As String)
-            ' The comparison is on text, so " 0" or "00" are still stored.
             If value <> "0" Then
-                _area = value
+                _page = value
             End If
         End Set
     End Property
@@ -26,6 +26,18 @@ Class [MyClass]
             End If
         End Set
     End Property
+    Private _area As String = ""
+    Public Property Area() As String
+        Get
+            Return _area
+        End Get
+        Set(ByVal value As String)
+            ' The comparison is on text, so " 0" or "00" are still stored.
+            If value <> "0" Then
+                _area = value
+            End If
+        End Set
+    End Property
     Private _line2 As String = ""
     Public Property Line2() As String
         Get
@@ -34,17 +46,6 @@ Class [MyClass]
         Set(ByVal value As String)
             If value <> "0" Then
                 _line2 = value
-            End If
-        End Set
-    End Property
-    Private _page As String = ""
-    Public Property Page() As String
-        Get
-            Return _page
-        End Get
-        Set(ByVal value As String)
-            If value <> "0" Then
-                _page = value
             End If
         End Set
     End Property
