@@ -53,8 +53,6 @@ Partial Public Class LoadSpoolFileControl
     End Class 'SpoolType
 
     Private areaDefObj As AreaDef
-    Private CurrentLine As Integer
-    Private CurrentPage As Integer
     Private DataSpool() As SpoolType
     Private Design_Renamed As Design
     Private DesignerAreasFileds_Renamed As DesignerAreasFileds
@@ -248,8 +246,8 @@ Partial Public Class LoadSpoolFileControl
     Private Sub RefreshBottomGrid()
         Dim foundData As Boolean = False
         For Each row As DataGridViewRow In dataGridView1.SelectedRows
-            CurrentPage = ConvertToInt32(row.Cells(0).Value)
-            CurrentLine = ConvertToInt32(row.Cells(1).Value)
+            CurrPage = ConvertToInt32(row.Cells(0).Value)
+            CurrLine = ConvertToInt32(row.Cells(1).Value)
             ARValue = ConvertToInt32(row.Cells(2).Value)
             foundData = True
         Next
@@ -726,8 +724,8 @@ Partial Public Class LoadSpoolFileControl
         ' reads SelectedRows.
         dataGridView1.Rows(e.RowIndex).Selected = True
         Dim selRow As DataGridViewRow = dataGridView1.Rows(e.RowIndex)
-        CurrentPage = ConvertToInt32(selRow.Cells(0).Value)
-        CurrentLine = ConvertToInt32(selRow.Cells(1).Value)
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
+        CurrLine = ConvertToInt32(selRow.Cells(1).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
         Call SetContextMenu()
     End Sub
@@ -798,8 +796,8 @@ Partial Public Class LoadSpoolFileControl
         If e.RowIndex = -1 Then Exit Sub
         dataGridView1.Rows(e.RowIndex).Selected = True
         Dim selRow As DataGridViewRow = dataGridView1.Rows(e.RowIndex)
-        CurrentPage = ConvertToInt32(selRow.Cells(0).Value)
-        CurrentLine = ConvertToInt32(selRow.Cells(1).Value)
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
+        CurrLine = ConvertToInt32(selRow.Cells(1).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
     End Sub
 
@@ -1513,8 +1511,8 @@ TaleTale:
         End If
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         selRow = dataGridView1.SelectedRows(0)
-        CurrentPage = ConvertToInt32(selRow.Cells(0).Value)
-        CurrentLine = ConvertToInt32(selRow.Cells(1).Value)
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
+        CurrLine = ConvertToInt32(selRow.Cells(1).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
 
     End Sub

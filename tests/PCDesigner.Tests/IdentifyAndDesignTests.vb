@@ -42,4 +42,87 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("1|1|10|1|INVOICE NO. 000123           DATE 15.01.2024", rows(0))
         Assert.Equal("3|4|20|1|ITM-001   BOLTS M8                5        6.25", rows(16))
     End Sub
+
+    ''' <summary>A control of a designer file, declared WithEvents (field "_name") or not.</summary>
+    Private Shared Function Ctl(Of T)(ByVal owner As Object, ByVal name As String) As T
+        Dim events = owner.GetType().GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+        Return Field(Of T)(owner, If(events IsNot Nothing, "_" & name, name))
+    End Function
+
+    ''' <summary>The first row of a query on the program's database, its values joined by "|".</summary>
+    Private Shared Function Query(ByVal sql As String, ByVal columns As Integer) As String
+        Dim data As New DataLayer
+        data.Connect()
+        Dim record = data.Exec(sql)
+        Dim row = If(record.EOF, Nothing, String.Join("|", Enumerable.Range(0, columns).Select(Function(i) CStr(record.Fields(i).Value))))
+        data.DisConnect()
+        Return row
+    End Function
+
+    ''' <summary>Makes the grid row the current one, as a click on it does.</summary>
+    Private Shared Sub ClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
+        Grid(control).CurrentCell = Grid(control).Rows(index).Cells(4)
+    End Sub
+
+    ''' <summary>A right-click on the grid row: it becomes current and its row menu is set up.</summary>
+    Private Shared Sub RightClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
+        ClickRow(control, index)
+        CallPrivate(control, "dataGridView1_RowContextMenuStripNeeded", Grid(control), New DataGridViewRowContextMenuStripNeededEventArgs(index))
+    End Sub
+
+    <Fact>
+    Public Sub NewAreaWithScannedContentMarksItsRowsAndDeleteAreaRemovesIt()
+        Dim control = OpenDesign()
+        Dim number As String = Nothing
+        WhenShown(Of GUI.FrmArea)(Sub(area)
+                                      number = Ctl(Of TextBox)(area, "Id").Text
+                                      Ctl(Of TextBox)(area, "AName").Text = "COLUMNS"
+                                      WhenShown(Of FrmContent)(Sub(content)
+                                                                   Ctl(Of TextBox)(content, "txtContent").Select(0, 4)
+                                                                   Ctl(Of Button)(content, "BO_SAVE").PerformClick()
+                                                               End Sub)
+                                      ' Posted, so that the content dialog opens after this handler.
+                                      area.BeginInvoke(New Action(Sub()
+                                                                      Ctl(Of Button)(area, "BO_View").PerformClick()
+                                                                      Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                                                                  End Sub))
+                                  End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+        Dim marked = GridRows(control)(2)
+        Dim where = " where IHDSGN = 500 and IHARNR = " & number
+        Dim stored = Query("select IHAREA, IHFIXL, IDCRIX, IDPOSL, IDPAGF, IDLINE from I4IIHP join I4IIDP on IDDSGN = IHDSGN and IDARNR = IHARNR" & where, 6)
+
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCDELA").PerformClick()
+             End Sub)
+
+        Assert.Equal("1|3|" & number & "|1|ITEM      DESCRIPTION           QTY      AMOUNT", marked)
+        Assert.Equal("COLUMNS|1|ITEM|1|1|3", stored)
+        Assert.Equal("1|3| | |ITEM      DESCRIPTION           QTY      AMOUNT", GridRows(control)(2))
+        Assert.Equal("0", Query("select count(*) from I4IIHP" & where, 1))
+    End Sub
+
+    <Fact>
+    Public Sub RowMenuHandsItsPageAndLineToTheAreaDialog()
+        Dim control = OpenDesign()
+        Dim pageAndLine As String = Nothing
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of Button)(area, "BO_NEW").PerformClick()
+                                                                             pageAndLine = Ctl(Of TextBox)(area, "PageFrom").Text & "/" & Ctl(Of TextBox)(area, "LineFrom").Text
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 ClickRow(control, 0)
+                 ' The row menu opened on page 2, line 2, as a right-click on that row opens it.
+                 CallPrivate(control, "dataGridView1_RowContextMenuStripNeeded", Grid(control), New DataGridViewRowContextMenuStripNeededEventArgs(8))
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+        TakeMessages()
+
+        Assert.Equal("2/2", pageAndLine)
+    End Sub
 End Class
