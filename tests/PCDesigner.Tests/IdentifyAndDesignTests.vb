@@ -125,4 +125,25 @@ Public Class IdentifyAndDesignTests
 
         Assert.Equal("2/2", pageAndLine)
     End Sub
+    <Fact>
+    Public Sub InsertedAreaIsSavedToTheSpoolFileAndReloaded()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        WhenShown(Of FrmAreaGridLines)(Sub(pick)
+                                           Dim list = Ctl(Of ListView)(pick, "FieldGrid")
+                                           list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = "20")
+                                           CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
+                                       End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 6)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
+                 DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
+                 DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
+             End Sub)
+        Dim saved = File.ReadAllLines(Path.Combine(form.Param.TempFolder, "I4ISOP"))(6)
+
+        Assert.Equal("20", saved.Substring(25, 6).Trim())
+        Assert.Equal("1", saved.Substring(31, 3).Trim())
+        Assert.StartsWith("1|7|20|1|                              TOTAL       17.75", GridRows(control)(6))
+    End Sub
 End Class
