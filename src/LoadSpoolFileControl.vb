@@ -1205,6 +1205,8 @@ TaleTale:
         ' TabRuler gets MaxColValue + 1 slots, all Nothing, so field marks from a previous load
         ' are dropped.
         Array.Resize(TabRuler, MaxColValue + 1)
+        ' The ruler is built again for the new MaxColValue, which grows once a save pads the text.
+        Ruler.Columns.Clear()
     End Sub
 
 

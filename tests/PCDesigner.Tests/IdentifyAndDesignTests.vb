@@ -126,7 +126,7 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("2/2", pageAndLine)
     End Sub
     <Fact>
-    Public Sub InsertedAreaIsSavedToTheSpoolFileAndReloaded()
+    Public Sub InsertedAreaIsSavedToTheSpoolFileAndReloadedWithItsRuler()
         Dim control = OpenDesign()
         Dim form = MainWindow()
         WhenShown(Of FrmAreaGridLines)(Sub(pick)
@@ -135,15 +135,63 @@ Public Class IdentifyAndDesignTests
                                            CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
                                        End Sub)
         OnUi(Sub()
+                 Ctl(Of CheckBox)(control, "Check1").Checked = True
                  RightClickRow(control, 6)
                  Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
                  DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
                  DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
              End Sub)
         Dim saved = File.ReadAllLines(Path.Combine(form.Param.TempFolder, "I4ISOP"))(6)
+        ' The saved text is padded to 225 positions; the ruler of a reloaded line shows its fields.
+        Dim marks = OnUi(Function()
+                             RightClickRow(control, 0)
+                             Return RulerMarks(control)
+                         End Function)
 
         Assert.Equal("20", saved.Substring(25, 6).Trim())
         Assert.Equal("1", saved.Substring(31, 3).Trim())
         Assert.StartsWith("1|7|20|1|                              TOTAL       17.75", GridRows(control)(6))
+        Assert.Equal("............[#####" & New String("."c, 225 - 18), marks)
+    End Sub
+    ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
+    Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
+        Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+        Return String.Concat(Enumerable.Range(0, ruler.Columns.Count).Select(Function(i) If(ruler(i, 0).Style.BackColor = Drawing.Color.DarkBlue, "[", If(ruler(i, 0).Style.BackColor = Drawing.Color.Black, "#", "."))))
+    End Function
+
+    <Fact>
+    Public Sub NewFieldFromPickedSpanShowsOnTheRulerAndRulerMenuDeletesIt()
+        Dim control = OpenDesign()
+        WhenShown(Of FrmField)(Sub(fieldForm)
+                                   Ctl(Of TextBox)(fieldForm, "FName").Text = "InvoiceDate"
+                                   WhenShown(Of GUI.FrmContentField)(Sub(span)
+                                                                         Ctl(Of TextBox)(span, "txtContent").Select(34, 10)
+                                                                         Ctl(Of Button)(span, "BO_SAVE").PerformClick()
+                                                                     End Sub)
+                                   fieldForm.BeginInvoke(New Action(Sub()
+                                                                        Ctl(Of Button)(fieldForm, "BO_VIEW").PerformClick()
+                                                                        Ctl(Of Button)(fieldForm, "BO_SAVE").PerformClick()
+                                                                    End Sub))
+                               End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of CheckBox)(control, "Check1").Checked = True
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWF").PerformClick()
+             End Sub)
+        Dim where = " from I4IIFP where IFDSGN = 500 and IFARNR = 10 and IFNAME = 'InvoiceDate'"
+        Dim stored = Query("select IFLINE, IFPOSS, IFPOSE, IFLNTH, IFTYPE" & where, 5)
+        Dim marks = OnUi(Function() RulerMarks(control))
+
+        Answers.Enqueue(DialogResult.Yes)
+        OnUi(Sub()
+                 Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+                 ruler.CurrentCell = ruler(36, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCDELFR").PerformClick()
+             End Sub)
+        TakeMessages()
+
+        Assert.Equal("1|35|44|10|A", stored)
+        Assert.Equal("............[#####................[#########...", marks)
+        Assert.Equal("0", Query("select count(*)" & where, 1))
     End Sub
 End Class
