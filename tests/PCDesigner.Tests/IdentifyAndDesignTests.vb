@@ -194,4 +194,27 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("............[#####................[#########...", marks)
         Assert.Equal("0", Query("select count(*)" & where, 1))
     End Sub
+
+    <Fact>
+    Public Sub AreaFormatHelpListsTheInputFormatsOfTheLanguage()
+        Dim control = OpenDesign()
+        Dim formats As String = Nothing
+        Dim close As String = Nothing
+        WhenShown(Of GUI.FrmHelpFormat)(Sub(help)
+                                            formats = String.Join(",", Ctl(Of ListView)(help, "FormatList").Items.Cast(Of ListViewItem).Select(Function(item) item.Text & "=" & item.SubItems(1).Text).OrderBy(Function(text) text))
+                                            close = Ctl(Of Button)(help, "CmdClose").Text
+                                            Ctl(Of Button)(help, "CmdClose").PerformClick()
+                                        End Sub)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of Button)(area, "cmdHelp").PerformClick()
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+
+        Assert.Equal("DMY=Date dd.mm.yy,DMYY=Date dd.mm.yyyy,NCOM=Number 1.234,56,NDOT=Number 1,234.56,YMD=Date yyyymmdd", formats)
+        Assert.Equal(Caption("FrmHelpFormat", "CmdClose"), close)
+    End Sub
 End Class
