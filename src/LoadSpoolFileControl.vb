@@ -308,10 +308,10 @@ Partial Public Class LoadSpoolFileControl
             Exit Sub
         End If
 
-        ' Columns are added only when the ruler has none: one per report position from 1 to
-        ' MaxColValue, each 27 pixels wide.
-        If Ruler.Columns.Count = 0 Then
-            For i = 0 To MaxColValue - 1
+        ' Columns are added up to MaxColValue, one per report position, each 27 pixels wide; the
+        ' ruler grows when a reload brings longer text, as a save pads it to 225 positions.
+        If Ruler.Columns.Count < MaxColValue Then
+            For i = Ruler.Columns.Count To MaxColValue - 1
                 Ruler.Columns.Add("", (i + 1).ToString())
                 Ruler.Columns(i).Width = 27
             Next
@@ -776,7 +776,8 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Private Sub dataGridView1_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dataGridView1.CellMouseClick
-
+        ' Mono's grid raises no RowContextMenuStripNeeded; its right-click comes here before the menu opens.
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then dataGridView1_RowContextMenuStripNeeded(sender, New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex))
     End Sub
 
 
@@ -1205,8 +1206,6 @@ TaleTale:
         ' TabRuler gets MaxColValue + 1 slots, all Nothing, so field marks from a previous load
         ' are dropped.
         Array.Resize(TabRuler, MaxColValue + 1)
-        ' The ruler is built again for the new MaxColValue, which grows once a save pads the text.
-        Ruler.Columns.Clear()
     End Sub
 
 
