@@ -34,15 +34,6 @@ Public Class IdentifyAndDesignTests
                         .Select(Function(row) String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(cell) CStr(cell.Value)))).ToList())
     End Function
 
-    <Fact>
-    Public Sub LoadDesignShowsPageLineAreaAreaLineAndText()
-        Dim rows = GridRows(OpenDesign())
-
-        Assert.Equal(18, rows.Count)
-        Assert.Equal("1|1|10|1|INVOICE NO. 000123           DATE 15.01.2024", rows(0))
-        Assert.Equal("3|4|20|1|ITM-001   BOLTS M8                5        6.25", rows(16))
-    End Sub
-
     ''' <summary>A control of a designer file, declared WithEvents (field "_name") or not.</summary>
     Private Shared Function Ctl(Of T)(ByVal owner As Object, ByVal name As String) As T
         Dim events = owner.GetType().GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
@@ -68,6 +59,21 @@ Public Class IdentifyAndDesignTests
     Private Shared Sub RightClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
         ClickRow(control, index)
         CallPrivate(Grid(control), "OnCellMouseClick", New DataGridViewCellMouseEventArgs(4, index, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+    End Sub
+
+    ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
+    Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
+        Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+        Return String.Concat(Enumerable.Range(0, ruler.Columns.Count).Select(Function(i) If(ruler(i, 0).Style.BackColor = Drawing.Color.DarkBlue, "[", If(ruler(i, 0).Style.BackColor = Drawing.Color.Black, "#", "."))))
+    End Function
+
+    <Fact>
+    Public Sub LoadDesignShowsPageLineAreaAreaLineAndText()
+        Dim rows = GridRows(OpenDesign())
+
+        Assert.Equal(18, rows.Count)
+        Assert.Equal("1|1|10|1|INVOICE NO. 000123           DATE 15.01.2024", rows(0))
+        Assert.Equal("3|4|20|1|ITM-001   BOLTS M8                5        6.25", rows(16))
     End Sub
 
     <Fact>
@@ -125,6 +131,7 @@ Public Class IdentifyAndDesignTests
 
         Assert.Equal("2/2", pageAndLine)
     End Sub
+
     <Fact>
     Public Sub InsertedAreaIsSavedToTheSpoolFileAndReloadedWithItsRuler()
         Dim control = OpenDesign()
@@ -153,11 +160,6 @@ Public Class IdentifyAndDesignTests
         Assert.StartsWith("1|7|20|1|                              TOTAL       17.75", GridRows(control)(6))
         Assert.Equal("............[#####" & New String("."c, 225 - 18), marks)
     End Sub
-    ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
-    Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
-        Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
-        Return String.Concat(Enumerable.Range(0, ruler.Columns.Count).Select(Function(i) If(ruler(i, 0).Style.BackColor = Drawing.Color.DarkBlue, "[", If(ruler(i, 0).Style.BackColor = Drawing.Color.Black, "#", "."))))
-    End Function
 
     <Fact>
     Public Sub NewFieldFromPickedSpanShowsOnTheRulerAndRulerMenuDeletesIt()
