@@ -53,8 +53,6 @@ Partial Public Class LoadSpoolFileControl
     End Class 'SpoolType
 
     Private areaDefObj As AreaDef
-    Private CurrentLine As Integer
-    Private CurrentPage As Integer
     Private DataSpool() As SpoolType
     Private Design_Renamed As Design
     Private DesignerAreasFileds_Renamed As DesignerAreasFileds
@@ -248,8 +246,8 @@ Partial Public Class LoadSpoolFileControl
     Private Sub RefreshBottomGrid()
         Dim foundData As Boolean = False
         For Each row As DataGridViewRow In dataGridView1.SelectedRows
-            CurrentPage = ConvertToInt32(row.Cells(0).Value)
-            CurrentLine = ConvertToInt32(row.Cells(1).Value)
+            CurrPage = ConvertToInt32(row.Cells(0).Value)
+            CurrLine = ConvertToInt32(row.Cells(1).Value)
             ARValue = ConvertToInt32(row.Cells(2).Value)
             foundData = True
         Next
@@ -310,10 +308,10 @@ Partial Public Class LoadSpoolFileControl
             Exit Sub
         End If
 
-        ' Columns are added only when the ruler has none: one per report position from 1 to
-        ' MaxColValue, each 27 pixels wide.
-        If Ruler.Columns.Count = 0 Then
-            For i = 0 To MaxColValue - 1
+        ' Columns are added up to MaxColValue, one per report position, each 27 pixels wide; the
+        ' ruler grows when a reload brings longer text, as a save pads it to 225 positions.
+        If Ruler.Columns.Count < MaxColValue Then
+            For i = Ruler.Columns.Count To MaxColValue - 1
                 Ruler.Columns.Add("", (i + 1).ToString())
                 Ruler.Columns(i).Width = 27
             Next
@@ -726,8 +724,8 @@ Partial Public Class LoadSpoolFileControl
         ' reads SelectedRows.
         dataGridView1.Rows(e.RowIndex).Selected = True
         Dim selRow As DataGridViewRow = dataGridView1.Rows(e.RowIndex)
-        CurrentPage = ConvertToInt32(selRow.Cells(0).Value)
-        CurrentLine = ConvertToInt32(selRow.Cells(1).Value)
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
+        CurrLine = ConvertToInt32(selRow.Cells(1).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
         Call SetContextMenu()
     End Sub
@@ -778,7 +776,8 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Private Sub dataGridView1_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles dataGridView1.CellMouseClick
-
+        ' Mono's grid raises no RowContextMenuStripNeeded; its right-click comes here before the menu opens.
+        If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then dataGridView1_RowContextMenuStripNeeded(sender, New DataGridViewRowContextMenuStripNeededEventArgs(e.RowIndex))
     End Sub
 
 
@@ -798,8 +797,8 @@ Partial Public Class LoadSpoolFileControl
         If e.RowIndex = -1 Then Exit Sub
         dataGridView1.Rows(e.RowIndex).Selected = True
         Dim selRow As DataGridViewRow = dataGridView1.Rows(e.RowIndex)
-        CurrentPage = ConvertToInt32(selRow.Cells(0).Value)
-        CurrentLine = ConvertToInt32(selRow.Cells(1).Value)
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
+        CurrLine = ConvertToInt32(selRow.Cells(1).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
     End Sub
 
@@ -825,7 +824,8 @@ Partial Public Class LoadSpoolFileControl
         If e.Column.Name = "Report" Then
             e.Column.MinimumWidth = 1700
         End If
-        e.Column.Width = 60
+        ' A width below the minimum is refused under Mono, so the minimum is kept instead.
+        e.Column.Width = Math.Max(60, e.Column.MinimumWidth)
         e.Column.Resizable = DataGridViewTriState.True
     End Sub
 
@@ -1512,8 +1512,8 @@ TaleTale:
         End If
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         selRow = dataGridView1.SelectedRows(0)
-        CurrentPage = ConvertToInt32(selRow.Cells(0).Value)
-        CurrentLine = ConvertToInt32(selRow.Cells(1).Value)
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
+        CurrLine = ConvertToInt32(selRow.Cells(1).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
 
     End Sub

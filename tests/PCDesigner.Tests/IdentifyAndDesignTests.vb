@@ -1,0 +1,234 @@
+Imports Infragistics.Win.UltraWinToolbars
+Imports PC_Designer
+Imports PC_Designer.CLS
+
+''' <summary>The Identify and Design tab: LoadSpoolFileControl in the main window and its dialogs.</summary>
+Public Class IdentifyAndDesignTests
+    ''' <summary>
+    ''' The main window on the Identify and Design tab with the host design imported and its spool
+    ''' file freshly downloaded, the design chosen in the ribbon's combo and "Load Design" clicked.
+    ''' </summary>
+    Private Shared Function OpenDesign() As LoadSpoolFileControl
+        Dim form = MainWindow()
+        ImportHostDesign()
+        File.Copy(Path.Combine(RepoDir, "tests", "data", "host", "i4isop"), Path.Combine(form.Param.TempFolder, "I4ISOP"), True)
+        Return OnUi(Function()
+                        RibbonControls(form).OfType(Of Button).First(Function(b) TypeOf b.Tag Is RibbonTab AndAlso DirectCast(b.Tag, RibbonTab).Key = "Identify and Design").PerformClick()
+                        ' Get Data From Host refreshes the design lists after its import.
+                        form.spoolFileControl.LoadComboDesign()
+                        Dim list = DirectCast(RibbonControl(form, "Design Template"), ComboBox)
+                        list.SelectedIndex = list.Items.IndexOf("Invoice test design")
+                        CallPrivate(list, "OnSelectionChangeCommitted", EventArgs.Empty)
+                        DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
+                        Return form.spoolFileControl
+                    End Function)
+    End Function
+
+    Private Shared Function Grid(ByVal control As LoadSpoolFileControl) As DataGridView
+        Return Field(Of DataGridView)(control, "_dataGridView1")
+    End Function
+
+    ''' <summary>Each grid row as "page|line|area|area line|text".</summary>
+    Private Shared Function GridRows(ByVal control As LoadSpoolFileControl) As List(Of String)
+        Return OnUi(Function() Grid(control).Rows.Cast(Of DataGridViewRow) _
+                        .Select(Function(row) String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(cell) CStr(cell.Value)))).ToList())
+    End Function
+
+    ''' <summary>A control of a designer file, declared WithEvents (field "_name") or not.</summary>
+    Private Shared Function Ctl(Of T)(ByVal owner As Object, ByVal name As String) As T
+        Dim events = owner.GetType().GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+        Return Field(Of T)(owner, If(events IsNot Nothing, "_" & name, name))
+    End Function
+
+    ''' <summary>The first row of a query on the program's database, its values joined by "|".</summary>
+    Private Shared Function Query(ByVal sql As String, ByVal columns As Integer) As String
+        Dim data As New DataLayer
+        data.Connect()
+        Dim record = data.Exec(sql)
+        Dim row = If(record.EOF, Nothing, String.Join("|", Enumerable.Range(0, columns).Select(Function(i) CStr(record.Fields(i).Value))))
+        data.DisConnect()
+        Return row
+    End Function
+
+    ''' <summary>Makes the grid row the current one, as a click on it does.</summary>
+    Private Shared Sub ClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
+        Grid(control).CurrentCell = Grid(control).Rows(index).Cells(4)
+    End Sub
+
+    ''' <summary>A right-click on the grid row, as Mono's grid reports it: the row becomes current, then the click.</summary>
+    Private Shared Sub RightClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
+        ClickRow(control, index)
+        CallPrivate(Grid(control), "OnCellMouseClick", New DataGridViewCellMouseEventArgs(4, index, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
+    End Sub
+
+    ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
+    Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
+        Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+        Return String.Concat(Enumerable.Range(0, ruler.Columns.Count).Select(Function(i) If(ruler(i, 0).Style.BackColor = Drawing.Color.DarkBlue, "[", If(ruler(i, 0).Style.BackColor = Drawing.Color.Black, "#", "."))))
+    End Function
+
+    <Fact>
+    Public Sub LoadDesignShowsPageLineAreaAreaLineAndText()
+        Dim rows = GridRows(OpenDesign())
+
+        Assert.Equal(18, rows.Count)
+        Assert.Equal("1|1|10|1|INVOICE NO. 000123           DATE 15.01.2024", rows(0))
+        Assert.Equal("3|4|20|1|ITM-001   BOLTS M8                5        6.25", rows(16))
+    End Sub
+
+    <Fact>
+    Public Sub NewAreaWithScannedContentMarksItsRowsAndDeleteAreaRemovesIt()
+        Dim control = OpenDesign()
+        Dim number As String = Nothing
+        WhenShown(Of GUI.FrmArea)(Sub(area)
+                                      number = Ctl(Of TextBox)(area, "Id").Text
+                                      Ctl(Of TextBox)(area, "AName").Text = "COLUMNS"
+                                      WhenShown(Of FrmContent)(Sub(content)
+                                                                   Ctl(Of TextBox)(content, "txtContent").Select(0, 4)
+                                                                   Ctl(Of Button)(content, "BO_SAVE").PerformClick()
+                                                               End Sub)
+                                      ' Posted, so that the content dialog opens after this handler.
+                                      area.BeginInvoke(New Action(Sub()
+                                                                      Ctl(Of Button)(area, "BO_View").PerformClick()
+                                                                      Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                                                                  End Sub))
+                                  End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+        Dim marked = GridRows(control)(2)
+        Dim where = " where IHDSGN = 500 and IHARNR = " & number
+        Dim stored = Query("select IHAREA, IHFIXL, IDCRIX, IDPOSL, IDPAGF, IDLINE from I4IIHP join I4IIDP on IDDSGN = IHDSGN and IDARNR = IHARNR" & where, 6)
+
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCDELA").PerformClick()
+             End Sub)
+
+        Assert.Equal("1|3|" & number & "|1|ITEM      DESCRIPTION           QTY      AMOUNT", marked)
+        Assert.Equal("COLUMNS|1|ITEM|1|1|3", stored)
+        Assert.Equal("1|3| | |ITEM      DESCRIPTION           QTY      AMOUNT", GridRows(control)(2))
+        Assert.Equal("0", Query("select count(*) from I4IIHP" & where, 1))
+    End Sub
+
+    <Fact>
+    Public Sub RowMenuHandsItsPageAndLineToTheAreaDialog()
+        Dim control = OpenDesign()
+        Dim pageAndLine As String = Nothing
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of Button)(area, "BO_NEW").PerformClick()
+                                                                             pageAndLine = Ctl(Of TextBox)(area, "PageFrom").Text & "/" & Ctl(Of TextBox)(area, "LineFrom").Text
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 ClickRow(control, 0)
+                 ' The row menu opened on page 2, line 2, as a right-click on that row opens it.
+                 CallPrivate(control, "dataGridView1_RowContextMenuStripNeeded", Grid(control), New DataGridViewRowContextMenuStripNeededEventArgs(8))
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+        TakeMessages()
+
+        Assert.Equal("2/2", pageAndLine)
+    End Sub
+
+    <Fact>
+    Public Sub InsertedAreaIsSavedToTheSpoolFileAndReloadedWithItsRuler()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        WhenShown(Of FrmAreaGridLines)(Sub(pick)
+                                           Dim list = Ctl(Of ListView)(pick, "FieldGrid")
+                                           list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = "20")
+                                           CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
+                                       End Sub)
+        OnUi(Sub()
+                 Ctl(Of CheckBox)(control, "Check1").Checked = True
+                 RightClickRow(control, 6)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
+                 DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
+                 DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
+             End Sub)
+        Dim saved = File.ReadAllLines(Path.Combine(form.Param.TempFolder, "I4ISOP"))(6)
+        ' The saved text is padded to 225 positions; the ruler of a reloaded line shows its fields.
+        Dim marks = OnUi(Function()
+                             RightClickRow(control, 0)
+                             Return RulerMarks(control)
+                         End Function)
+
+        Assert.Equal("20", saved.Substring(25, 6).Trim())
+        Assert.Equal("1", saved.Substring(31, 3).Trim())
+        Assert.StartsWith("1|7|20|1|                              TOTAL       17.75", GridRows(control)(6))
+        Assert.Equal("............[#####" & New String("."c, 225 - 18), marks)
+    End Sub
+
+    <Fact>
+    Public Sub NewFieldFromPickedSpanShowsOnTheRulerAndRulerMenuDeletesIt()
+        Dim control = OpenDesign()
+        WhenShown(Of FrmField)(Sub(fieldForm)
+                                   Ctl(Of TextBox)(fieldForm, "FName").Text = "InvoiceDate"
+                                   WhenShown(Of GUI.FrmContentField)(Sub(span)
+                                                                         Ctl(Of TextBox)(span, "txtContent").Select(34, 10)
+                                                                         Ctl(Of Button)(span, "BO_SAVE").PerformClick()
+                                                                     End Sub)
+                                   fieldForm.BeginInvoke(New Action(Sub()
+                                                                        Ctl(Of Button)(fieldForm, "BO_VIEW").PerformClick()
+                                                                        Ctl(Of Button)(fieldForm, "BO_SAVE").PerformClick()
+                                                                    End Sub))
+                               End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of CheckBox)(control, "Check1").Checked = True
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWF").PerformClick()
+             End Sub)
+        Dim where = " from I4IIFP where IFDSGN = 500 and IFARNR = 10 and IFNAME = 'InvoiceDate'"
+        Dim stored = Query("select IFLINE, IFPOSS, IFPOSE, IFLNTH, IFTYPE" & where, 5)
+        Dim marks = OnUi(Function() RulerMarks(control))
+
+        Answers.Enqueue(DialogResult.Yes)
+        OnUi(Sub()
+                 Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+                 ruler.CurrentCell = ruler(36, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCDELFR").PerformClick()
+             End Sub)
+        TakeMessages()
+
+        Assert.Equal("1|35|44|10|A", stored)
+        Assert.StartsWith("............[#####................[#########...", marks)
+        Assert.Equal("0", Query("select count(*)" & where, 1))
+    End Sub
+
+    <Fact>
+    Public Sub AreaFormatHelpListsTheInputFormatsOfTheLanguage()
+        Dim control = OpenDesign()
+        Dim formats As String = Nothing
+        Dim close As String = Nothing
+        WhenShown(Of GUI.FrmHelpFormat)(Sub(help)
+                                            formats = String.Join(",", Ctl(Of ListView)(help, "FormatList").Items.Cast(Of ListViewItem).Select(Function(item) item.Text & "=" & item.SubItems(1).Text).OrderBy(Function(text) text))
+                                            close = Ctl(Of Button)(help, "CmdClose").Text
+                                            Ctl(Of Button)(help, "CmdClose").PerformClick()
+                                        End Sub)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of Button)(area, "cmdHelp").PerformClick()
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+
+        Assert.Equal("DMY=Date dd.mm.yy,DMYY=Date dd.mm.yyyy,NCOM=Number 1.234,56,NDOT=Number 1,234.56,YMD=Date yyyymmdd", formats)
+        Assert.Equal(Caption("FrmHelpFormat", "CmdClose"), close)
+    End Sub
+
+    <Fact>
+    Public Sub RightClickSetsUpTheRowMenuForThatRow()
+        Dim control = OpenDesign()
+        Dim offered = OnUi(Function()
+                               RightClickRow(control, 0)
+                               RightClickRow(control, 2)
+                               Return String.Join(",", {"OPCNEWA", "OPCINSA", "OPCEDITA", "OPCNEWF"}.Where(Function(item) Ctl(Of ToolStripMenuItem)(control, item).Enabled))
+                           End Function)
+
+        Assert.Equal("OPCNEWA,OPCINSA", offered)
+    End Sub
+End Class
