@@ -35,7 +35,7 @@ Public Class SettingsTests
                                             dialog.Close()
                                         End Try
                                     End Sub)
-            OnUi(Sub() DirectCast(RibbonControl(form, "FTP Server"), Button).PerformClick())
+            OnUi(Sub() ClickRibbon(form, "FTP Server"))
 
             Assert.Equal(Caption("ConfigFTP", "Label1"), errorText)
             Assert.Equal(ini, fileAfterMismatch)
@@ -63,7 +63,7 @@ Public Class SettingsTests
                                                  dialog.Close()
                                              End Try
                                          End Sub)
-            OnUi(Sub() DirectCast(RibbonControl(form, "Language"), Button).PerformClick())
+            OnUi(Sub() ClickRibbon(form, "Language"))
 
             Assert.Contains("Language=20", File.ReadAllLines(IniFile))
             Dim captions = OnUi(Function() {RibbonControl(form, "FTP Server").Text, RibbonControl(form, "About").Text,

@@ -146,6 +146,14 @@ Public Module TestHost
         Return RibbonControls(form).First(Function(c) c.Tag IsNot Nothing AndAlso Equals(c.Tag.GetType().GetProperty("Key")?.GetValue(c.Tag), key))
     End Function
 
+    ''' <summary>Clicks the ribbon's button tool with this key as a user would: on its tab.</summary>
+    Public Sub ClickRibbon(ByVal form As PC_Designer.GUI.MainForm, ByVal key As String)
+        Dim tab = Field(Of Infragistics.Win.UltraWinToolbars.UltraToolbarsManager)(form, "ultraToolbarsManager1").Ribbon.Tabs _
+            .FirstOrDefault(Function(t) t.Groups.Any(Function(g) g.Tools.Any(Function(tool) tool.Key = key)))
+        If tab IsNot Nothing Then DirectCast(RibbonControl(form, tab.Key), Button).PerformClick()
+        DirectCast(RibbonControl(form, key), Button).PerformClick()
+    End Sub
+
     ''' <summary>The text of LanDet.dat for this caption key in the given language.</summary>
     Public Function Caption(ByVal formId As String, ByVal labelId As String, Optional ByVal language As String = "10") As String
         Return File.ReadAllLines(Path.Combine(AppDir, "LanDet.dat")).Select(Function(line) line.Split(";"c)) _
