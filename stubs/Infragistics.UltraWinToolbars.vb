@@ -340,9 +340,6 @@ Namespace Infragistics.Win.UltraWinToolbars
         Public Event AfterApplicationMenuDropDown As EventHandler
         Public Event AfterApplicationMenuCloseUp As EventHandler
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal container As IContainer)
             container.Add(Me)
         End Sub
