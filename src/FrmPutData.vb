@@ -75,6 +75,11 @@ Public Class FrmPutData
     End Sub
 
     Private Sub BO_SEND_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' With no design chosen there is nothing to send.
+        If DSGValue <= 0 Then
+            MainForm.Messages.Error_Renamed(Me, MainForm.RegionalSettings.StringOutput(2, 15, "", ""))
+            Exit Sub
+        End If
         Cursor = Cursors.WaitCursor
         ' Set before the worker starts so the first tick cannot close the form early.
         isThreadRunning = True

@@ -1478,6 +1478,7 @@ TaleTale:
 
         Dim Y As New FrmDesignOnly
         Y.ShowDialog(Me)
+        LoadComboDesign()
 
     End Sub
 

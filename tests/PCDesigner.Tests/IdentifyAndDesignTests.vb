@@ -77,6 +77,34 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesRenameIsListedAtOnceAndKeepsTheDesignChosen()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        WhenShown(Of FrmDesignOnly)(Sub(properties)
+                                        Ctl(Of TextBox)(properties, "Description").Text = "Invoice renamed"
+                                        CallPrivate(properties, "Description_Leave", properties, EventArgs.Empty)
+                                        CallPrivate(properties, "BO_SAVE_Click", properties, EventArgs.Empty)
+                                    End Sub)
+        Try
+            Dim listed = OnUi(Function()
+                                  DirectCast(RibbonControl(form, "Properties"), Button).PerformClick()
+                                  Return DirectCast(RibbonControl(form, "Design Template"), ComboBox).Text & "|" & Ctl(Of ComboBox)(control, "CmbDesign").Text
+                              End Function)
+
+            Assert.Equal("Invoice renamed|Invoice renamed", listed)
+            Assert.Equal(500, New Design().RecordReadFromCombo(OnUi(Function() Ctl(Of ComboBox)(control, "CmbDesign").Text)))
+        Finally
+            OnUi(Sub()
+                     Dim design As New Design
+                     design.RecordRead(500)
+                     design.Description = "Invoice test design"
+                     design.RecordUpdate(500)
+                     control.LoadComboDesign()
+                 End Sub)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NewAreaWithScannedContentMarksItsRowsAndDeleteAreaRemovesIt()
         Dim control = OpenDesign()
         Dim number As String = Nothing

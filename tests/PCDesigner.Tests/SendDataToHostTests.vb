@@ -38,6 +38,30 @@ Public Class SendDataToHostTests
         Assert.Equal(sent, Rows(design))
     End Sub
 
+    <Fact>
+    Public Sub SendWithNoDesignChosenSendsNothing()
+        Dim form = MainWindow()
+        ImportHostDesign()
+        Dim served = Path.Combine(StartFtpServer(), "host")
+        Dim before = Directory.GetFiles(served).Select(Function(f) Path.GetFileName(f) & "|" & File.ReadAllText(f)).ToList()
+        Dim chosen = PC_Designer.CLS.Module1.DSGValue
+        PC_Designer.CLS.Module1.DSGValue = 0
+        TakeMessages()
+        Try
+            WhenShown(Of FrmPutData)(Sub(putData) putData.BeginInvoke(New Action(Sub()
+                                                                                    CallPrivate(putData, "BO_SEND_Click", putData, EventArgs.Empty)
+                                                                                    putData.Close()
+                                                                                End Sub)))
+            OnUi(Sub() CallPrivate(form, "button3_Click", form, EventArgs.Empty))
+        Finally
+            PC_Designer.CLS.Module1.DSGValue = chosen
+        End Try
+
+        Assert.Equal({form.RegionalSettings.StringOutput(2, 15, "", "")}, TakeMessages())
+        Assert.Equal(before, Directory.GetFiles(served).Select(Function(f) Path.GetFileName(f) & "|" & File.ReadAllText(f)).ToList())
+        Assert.Empty(Rows(0))
+    End Sub
+
     ''' <summary>Every row of the design in the host tables, as "table|column|column|...".</summary>
     Private Shared Function Rows(ByVal design As Integer) As List(Of String)
         Dim data As New PC_Designer.CLS.DataLayer
