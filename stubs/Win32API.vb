@@ -4,6 +4,8 @@
 
 Imports System.IO
 Imports System.Net
+Imports System.Reflection
+Imports System.Runtime.InteropServices
 Imports System.Text
 
 ''' <summary>
@@ -11,7 +13,8 @@ Imports System.Text
 ''' InternetOpen gives one with no server, InternetConnect one holding the server ("host" or
 ''' "host:port"), the user, the password and the current remote folder. Every FTP call is a
 ''' request of its own, signed on with that user and password. A failed call returns 0 or False,
-''' keeps its error code for GetLastError and the server's reply for InternetGetLastResponseInfo.
+''' sets its error code as the thread's last DLL error (Err.LastDllError) and keeps it for
+''' GetLastError, and the server's reply for InternetGetLastResponseInfo.
 ''' </summary>
 Public Module Win32API
 
@@ -41,6 +44,8 @@ Public Module Win32API
     Private LastHandle As Integer
     Private LastError As UInteger
     Private LastResponse As String = ""
+    ' Marshal's own setter of the last DLL error, which Mono does not make public.
+    Private ReadOnly SetLastWin32Error As MethodInfo = GetType(Marshal).GetMethod("SetLastWin32Error", BindingFlags.NonPublic Or BindingFlags.Static)
 
 #Region " WinINet "
 
@@ -192,6 +197,7 @@ Public Module Win32API
     Private Sub Fail(ByVal code As UInteger, ByVal response As String)
         LastError = code
         LastResponse = If(response, "")
+        SetLastWin32Error.Invoke(Nothing, New Object() {CInt(code)})
     End Sub
 
     ''' <summary>

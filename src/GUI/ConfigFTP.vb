@@ -34,6 +34,14 @@ Public Class ConfigFTP
                 [Error].Text = MainForm.RegionalSettings.StringOutput(1, 0, Me.Name, "Label1")
                 Exit Sub
             End If
+            ' The boxes reach Param only here, so what was not saved is never saved by another
+            ' dialog. An emptied box keeps the stored value.
+            With MainForm.Param
+                If RemoteHost.Text.Length > 0 Then .RemoteHostIP_TMP = RemoteHost.Text
+                If RemoteHostUser.Text.Length > 0 Then .RemoteHostUser_TMP = RemoteHostUser.Text
+                If RemoteHostPass.Text.Length > 0 Then .RemoteHostPass_TMP = RemoteHostPass.Text
+                If RemoteHostPath.Text.Length > 0 Then .RemoteHostPath_TMP = RemoteHostPath.Text
+            End With
             MainForm.Param.SaveParameters()
             Me.Close()
         Catch
@@ -45,8 +53,8 @@ Public Class ConfigFTP
     End Sub
 
     ''' <summary>
-    ''' Each non-empty field that differs from Param is copied into its _TMP property. An emptied
-    ''' field is not copied and does not enable Save.
+    ''' Save is enabled while a non-empty field differs from Param. An emptied field does not
+    ''' enable Save.
     ''' </summary>
     Private Sub CheckSeleccion()
         With MainForm.Param
@@ -55,23 +63,23 @@ Public Class ConfigFTP
 
             If RemoteHost.Text.Length > 0 Then
                 If RemoteHost.Text <> .RemoteHostIP Then
-                    .RemoteHostIP_TMP = RemoteHost.Text : BO_SAVE.Enabled = True
+                    BO_SAVE.Enabled = True
                 End If
             End If
             If RemoteHostUser.Text.Length > 0 Then
                 If RemoteHostUser.Text <> .RemoteHostUser Then
-                    .RemoteHostUser_TMP = RemoteHostUser.Text : BO_SAVE.Enabled = True
+                    BO_SAVE.Enabled = True
                 End If
             End If
             If RemoteHostPass.Text.Length > 0 Then
                 If RemoteHostPass.Text <> .RemoteHostPass Then
-                    .RemoteHostPass_TMP = RemoteHostPass.Text : BO_SAVE.Enabled = True
+                    BO_SAVE.Enabled = True
                 End If
             End If
 
             If RemoteHostPath.Text.Length > 0 Then
                 If RemoteHostPath.Text <> .RemoteHostPath Then
-                    .RemoteHostPath_TMP = RemoteHostPath.Text : BO_SAVE.Enabled = True
+                    BO_SAVE.Enabled = True
                 End If
             End If
             System.Windows.Forms.Application.DoEvents()

@@ -32,9 +32,9 @@ Public Class GetDataFromHostTests
     End Sub
 
     <Theory>
-    <InlineData("RemoteHostPass")>
-    <InlineData("RemoteHostPath")>
-    Public Sub WrongPasswordOrMissingFolderAddsNoDesign(ByVal setting As String)
+    <InlineData("RemoteHostPass", True)>
+    <InlineData("RemoteHostPath", False)>
+    Public Sub WrongPasswordOrMissingFolderAddsNoDesign(ByVal setting As String, ByVal signOnMessage As Boolean)
         Dim form = MainWindow()
         StartFtpServer()
         Dim designs = Count("I4IDSP")
@@ -49,7 +49,11 @@ Public Class GetDataFromHostTests
             value.SetValue(form.Param, kept)
         End Try
 
-        Assert.Equal({form.RegionalSettings.StringOutput(2, 22, "", "")}, TakeMessages())
+        Dim messages = TakeMessages()
+        Assert.Equal(form.RegionalSettings.StringOutput(2, 22, "", ""), messages.Last())
+        ' A refused password gets the sign-on message first.
+        Assert.Equal(If(signOnMessage, 2, 1), messages.Count)
+        If signOnMessage Then Assert.StartsWith("No Signon possible" & vbNewLine & "Please check User/Password", messages(0))
         Assert.Equal(designs, Count("I4IDSP"))
         Assert.Equal(importCount, ImportSetting())
     End Sub

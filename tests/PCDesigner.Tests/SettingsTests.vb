@@ -50,6 +50,63 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub FtpServerSavesWhatTheBoxesShowAndAnEmptiedBoxKeepsItsValue()
+        Dim form = MainWindow()
+        Dim ini = File.ReadAllBytes(IniFile)
+        Try
+            WhenShown(Of ConfigFTP)(Sub(dialog)
+                                        Try
+                                            ' Typed a key at a time: a letter taken back, the path erased.
+                                            For Each typed In {"pc", "pcd"}
+                                                Field(Of TextBox)(dialog, "RemoteHostUser").Text = typed
+                                            Next
+                                            For Each typed In {"hos", "ho", "h", ""}
+                                                Field(Of TextBox)(dialog, "RemoteHostPath").Text = typed
+                                            Next
+                                            Field(Of TextBox)(dialog, "RemoteHost").Text = "localhost:2121"
+                                            Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                        Finally
+                                            dialog.Close()
+                                        End Try
+                                    End Sub)
+            OnUi(Sub() ClickRibbon(form, "FTP Server"))
+
+            Dim lines = File.ReadAllLines(IniFile)
+            Assert.Contains("RemoteHostIP=localhost:2121", lines)
+            Assert.Contains("RemoteHostUser=pcd", lines)
+            Assert.Contains("RemoteHostPath=host", lines)
+        Finally
+            Restore(form, ini)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WhatTheFtpServerDialogDidNotSaveTheLanguageDialogDoesNotSave()
+        Dim form = MainWindow()
+        Dim ini = File.ReadAllBytes(IniFile)
+        Try
+            WhenShown(Of ConfigFTP)(Sub(dialog)
+                                        Field(Of TextBox)(dialog, "RemoteHost").Text = "unsaved.example:21"
+                                        dialog.Close()
+                                    End Sub)
+            OnUi(Sub() ClickRibbon(form, "FTP Server"))
+            WhenShown(Of ConfigLanguage)(Sub(dialog)
+                                             Try
+                                                 Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                             Finally
+                                                 dialog.Close()
+                                             End Try
+                                         End Sub)
+            OnUi(Sub() ClickRibbon(form, "Language"))
+
+            Assert.Equal(File.ReadAllLines(Path.Combine(RepoDir, "src", "Configuration.ini")).First(Function(l) l.StartsWith("RemoteHostIP=")),
+                         File.ReadAllLines(IniFile).First(Function(l) l.StartsWith("RemoteHostIP=")))
+        Finally
+            Restore(form, ini)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LanguageSwitchChangesRibbonCaptions()
         Dim form = MainWindow()
         Dim ini = File.ReadAllBytes(IniFile)
