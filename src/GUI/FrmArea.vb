@@ -96,7 +96,10 @@ Public Class FrmArea
         Content.Focus()
     End Sub
 
-    Private Sub SaveArea()
+    ''' <summary>
+    ''' Returns False when the area number is refused, having stored nothing.
+    ''' </summary>
+    Private Function SaveArea() As Boolean
         Dim RecordExist As Integer = 0
         'Insert or Update Area Information
         If CLS.Module1.ARValue = 0 Then
@@ -118,9 +121,7 @@ Public Class FrmArea
             Else
                 Windows.Forms.MessageBox.Show( _
                     MainForm.RegionalSettings.StringOutput(1, 0, "frmArea", "SameAreaNumberMessage"))
-                ' Exit Sub only leaves SaveArea and skips the ARLine update; SaveData still goes
-                ' on to store the criterion.
-                Exit Sub
+                Return False
             End If
         End If
 
@@ -146,12 +147,13 @@ Public Class FrmArea
                 Else
                     Windows.Forms.MessageBox.Show( _
                         MainForm.RegionalSettings.StringOutput(1, 0, "frmArea", "SameAreaNumberMessage"))
-                    Exit Sub
+                    Return False
                 End If
             End If
         End If
         CLS.Module1.ARLine = CInt(Fix(Val(Lines.Text)))
-    End Sub
+        Return True
+    End Function
 
     Private Sub BO_SAVECR_Click(sender As Object, e As EventArgs) Handles BO_SAVECR.Click
         SaveData()
@@ -163,8 +165,8 @@ Public Class FrmArea
         CLS.Module1.CancelForm = False
 
         ' The area is saved first, because it can set ARValue, which the criterion's Number is
-        ' taken from below.
-        SaveArea()
+        ' taken from below. A refused area number stops the save, leaving ARValue as it was.
+        If Not SaveArea() Then Exit Sub
         'Insert or update Criteria, Content, and Content Format information
         AreaDef.AreaIndex = 1
         Identify.IdentifyIndex = 1

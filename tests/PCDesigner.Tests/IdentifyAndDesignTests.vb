@@ -141,6 +141,39 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub RefusedAreaNumberLeavesThatAreaAndTheNextSaveMakesTheNewOne()
+        Dim control = OpenDesign()
+        Dim area20 = "select (select group_concat(IHAREA) from I4IIHP where IHDSGN = 500 and IHARNR = 20) || '|' ||" &
+                     " (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = 20) || '|' || (select count(*) from I4IIFP where IFDSGN = 500 and IFARNR = 20)"
+        Dim before = Query(area20, 1)
+        Dim number As String = Nothing
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             number = Ctl(Of TextBox)(area, "Id").Text
+                                                                             Ctl(Of TextBox)(area, "AName").Text = "REFUSED"
+                                                                             Ctl(Of TextBox)(area, "Id").Text = "20"
+                                                                             CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                                                             Ctl(Of TextBox)(area, "Id").Text = number
+                                                                             CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+        Dim messages = TakeMessages()
+        Dim stored = Query("select IHAREA, (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = " & number & ") from I4IIHP where IHDSGN = 500 and IHARNR = " & number, 2)
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCDELA").PerformClick()
+             End Sub)
+
+        Assert.Equal({Caption("frmArea", "SameAreaNumberMessage")}, messages)
+        Assert.Equal("DETAIL|1|3", before)
+        Assert.Equal(before, Query(area20, 1))
+        Assert.Equal("REFUSED|1", stored)
+    End Sub
+
+    <Fact>
     Public Sub RowMenuHandsItsPageAndLineToTheAreaDialog()
         Dim control = OpenDesign()
         Dim pageAndLine As String = Nothing
