@@ -332,9 +332,11 @@ Partial Public Class LoadSpoolFileControl
             Ruler(i, 0).Value = c
         Next
 
+        ' The column-to-field map is emptied with the colours, so only this line's fields are found.
         For i = 0 To MaxColValue - 1
             Ruler(i, 0).Style.BackColor = Color.White
             Ruler(i, 0).Style.ForeColor = Color.Black
+            TabRuler(i) = Nothing
         Next
 
         identifyFieldsObj.FieldIdIndex = 1
@@ -1534,7 +1536,11 @@ TaleTale:
         FIValue = n
         GloStatusField = "Edit"
         Dim fr As New FrmField
-        fr.ShowDialog(Me)
+        ' As after a new field, the ruler and the panel then show what was saved.
+        If fr.ShowDialog(Me) = DialogResult.OK Then
+            dataGridView1_CellClick(Nothing, Nothing)
+            PopulateFieldDescription()
+        End If
     End Sub
 
     Private Sub OPCDELFR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OPCDELFR.Click
@@ -1740,11 +1746,14 @@ TaleTale:
 
     Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         AutoSave()
-        ' Toggling Check1 redraws the ruler with the saved values.
+        ' Toggling Check1 redraws the ruler with the saved values. It reads the area's fields
+        ' again, so FieldIdIndex is put back on the field the panel shows, for the next Save.
+        Dim shownField As Integer = identifyFieldsObj.FieldIdIndex
         If (Check1.Checked) Then
             Check1.Checked = False
             Check1.Checked = True
         End If
+        identifyFieldsObj.FieldIdIndex = shownField
 
     End Sub
 
@@ -1760,6 +1769,7 @@ TaleTale:
         identifyFieldsObj.AreaNumber = ARValue
         identifyFieldsObj.NewFieldId = identifyFieldsObj.FieldId
         identifyFieldsObj.PosEnd = CInt(Fix(Val(PosEnd.Text)))
+        identifyFieldsObj.Length = identifyFieldsObj.PosEnd - identifyFieldsObj.PosStart + 1
         identifyFieldsObj.NumFraction = CInt(Fix(Val(NumFraction.Text)))
 
         ' Index order matches LoadCombo: 0 is Alpha "A", 1 Numeric "N", 2 Date "D". Anything else

@@ -61,6 +61,13 @@ Public Class IdentifyAndDesignTests
         CallPrivate(Grid(control), "OnCellMouseClick", New DataGridViewCellMouseEventArgs(4, index, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
     End Sub
 
+    ''' <summary>A click on the ruler's column, as Mono's grid reports it: the cell becomes current, then the click.</summary>
+    Private Shared Sub ClickRuler(ByVal control As LoadSpoolFileControl, ByVal column As Integer)
+        Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+        ruler.CurrentCell = ruler(column, 0)
+        CallPrivate(ruler, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(column, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+    End Sub
+
     ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
     Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
         Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
@@ -256,6 +263,45 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("1|35|44|10|A", stored)
         Assert.StartsWith("............[#####................[#########...", marks)
         Assert.Equal("0", Query("select count(*)" & where, 1))
+    End Sub
+
+    <Fact>
+    Public Sub FieldPanelSavesAgainAndAgainWithTheLengthOfFromTo()
+        Dim control = OpenDesign()
+        Dim where = " from I4IIFP where IFDSGN = 500 and IFARNR = 10 and IFNAME = 'InvoiceNo'"
+        Dim saved = OnUi(Function()
+                             Ctl(Of CheckBox)(control, "Check1").Checked = True
+                             RightClickRow(control, 0)
+                             ClickRuler(control, 12)
+                             Dim found As New List(Of String)
+                             ' The last Save puts the field back as it was.
+                             For Each toPosition In {"19", "20", "18"}
+                                 Ctl(Of TextBox)(control, "PosEnd").Text = toPosition
+                                 Ctl(Of Button)(control, "btnSave").PerformClick()
+                                 found.Add(Query("select IFPOSE, IFLNTH" & where, 2))
+                             Next
+                             Return found
+                         End Function)
+
+        Assert.Equal({"19|7", "20|8", "18|6"}, saved)
+    End Sub
+
+    <Fact>
+    Public Sub RulerFindsOnlyTheFieldsOfTheLineShown()
+        Dim control = OpenDesign()
+        Dim shown = OnUi(Function()
+                             Ctl(Of CheckBox)(control, "Check1").Checked = True
+                             Dim found As New List(Of String)
+                             ' Column 25 holds Customer on line 2 of HEADER and no field on line 1.
+                             For Each row In {1, 0}
+                                 RightClickRow(control, row)
+                                 ClickRuler(control, 24)
+                                 found.Add(Ctl(Of TextBox)(control, "txtField").Text & "|" & Ctl(Of Button)(control, "btnSave").Enabled)
+                             Next
+                             Return found
+                         End Function)
+
+        Assert.Equal({"20 - Customer|True", "|False"}, shown)
     End Sub
 
     <Fact>
