@@ -87,6 +87,8 @@ Public Module TestHost
     Private Sub AnswerDialogs(ByVal sender As Object, ByVal e As EventArgs)
         For Each form In Application.OpenForms.Cast(Of Form).ToList()
             If Not form.Modal OrElse Not form.Visible OrElse Equals(form.Tag, "answered") Then Continue For
+            ' A form whose Load handler pumps messages (Application.DoEvents) waits until it has loaded.
+            If Not CBool(GetType(Form).GetProperty("IsLoaded", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)) Then Continue For
             Dim textField = form.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             If textField IsNot Nothing Then
                 Messages.Add(CStr(textField.GetValue(form)))
