@@ -385,7 +385,8 @@ Partial Public Class LoadSpoolFileControl
         field.PosEnd = endPos
         field.Length = endPos - startpos + 1
         field.FieldName = "Pos" & startpos.ToString
-        field.Line = 1
+        ' The field belongs to the area line it was made from.
+        field.Line = LinValue
         If isNumber Then
             field.TypeField = "N"
         Else
@@ -452,6 +453,8 @@ Partial Public Class LoadSpoolFileControl
             ' with no gap becomes one field, from its first non-blank to its end.
             If (endPos = 0 OrElse endPos < startPos) AndAlso startPos > 0 Then
                 endPos = sContent.Length
+                Dim number As Double
+                isNumber = Double.TryParse(sContent.Substring(startPos - 1).Trim(), number)
                 CreateNewField(startPos, endPos, isNumber)
             End If
         End If
@@ -955,12 +958,13 @@ Partial Public Class LoadSpoolFileControl
             BO_SAVE.Enabled = True
         End If
 
-        ' These calls remove the area and its identify, area-field and field records for the
-        ' design from the database. The spool file changes only when BO_SAVE is used.
+        ' These calls remove the area and its identify, area-field, field and relation records for
+        ' the design from the database. The spool file changes only when BO_SAVE is used.
         areaDefObj.RecordDelete(DSGValue, ARValue)
         Identify_Renamed.RecordDeleteAll(DSGValue, ARValue)
         DesignerAreasFileds_Renamed.RecordDeleteFromArea(DSGValue, ARValue)
         identifyFieldsObj.RecordDeleteAllForArea(DSGValue, ARValue)
+        IdentifyParent_Renamed.RecordDeleteAllForArea(DSGValue, ARValue)
     End Sub
 
 

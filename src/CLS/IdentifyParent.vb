@@ -221,6 +221,13 @@ Public Class IdentifyParent
         DataParent = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Deletes the design's relations in which the area is parent or child.
+    ''' </summary>
+    Public Sub RecordDeleteAllForArea(ByVal DesignId As Integer, ByVal AreaNumber As Integer)
+        Record = Data.exec("DELETE FROM I4II2P where I2DSGN = ? AND (I2ARPA = ? OR I2ARCH = ?)", DesignId, AreaNumber, AreaNumber)
+    End Sub
+
     Public Sub RecordDeleteOne(ByVal DesignId As Integer, ByVal Areaparent As Integer, ByVal AreaChild As Integer, _
                              ByVal Priority As Integer)
         Dim Sql As String

@@ -68,6 +68,31 @@ Public Class IdentifyAndDesignTests
         CallPrivate(ruler, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(column, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
     End Sub
 
+    ''' <summary>Row menu "New Area" on the row; FrmArea saves an area of that name and lines. Returns its number.</summary>
+    Private Shared Function NewArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer, ByVal name As String, ByVal lines As Integer) As String
+        Dim number As String = Nothing
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             number = Ctl(Of TextBox)(area, "Id").Text
+                                                                             Ctl(Of TextBox)(area, "AName").Text = name
+                                                                             Ctl(Of TextBox)(area, "Lines").Text = lines.ToString()
+                                                                             CallPrivate(area, "btnSaveClose_Click", area, EventArgs.Empty)
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, row)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+        Return number
+    End Function
+
+    ''' <summary>Row menu "Delete Area" on the row.</summary>
+    Private Shared Sub DeleteArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer)
+        OnUi(Sub()
+                 RightClickRow(control, row)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCDELA").PerformClick()
+             End Sub)
+    End Sub
+
     ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
     Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
         Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
@@ -153,6 +178,7 @@ Public Class IdentifyAndDesignTests
         Dim area20 = "select (select group_concat(IHAREA) from I4IIHP where IHDSGN = 500 and IHARNR = 20) || '|' ||" &
                      " (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = 20) || '|' || (select count(*) from I4IIFP where IFDSGN = 500 and IFARNR = 20)"
         Dim before = Query(area20, 1)
+        TakeMessages()
         Dim number As String = Nothing
         WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
                                                                              number = Ctl(Of TextBox)(area, "Id").Text
@@ -178,6 +204,49 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("DETAIL|1|3", before)
         Assert.Equal(before, Query(area20, 1))
         Assert.Equal("REFUSED|1", stored)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteAreaRemovesItsRelationsSoTheRelationsDialogOrdersByEachColumn()
+        Dim control = OpenDesign()
+        Dim number = NewArea(control, 2, "PARENT", 1)
+        OnUi(Sub() Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3))
+        DeleteArea(control, 2)
+        Dim orders As New List(Of String)
+        WhenShown(Of FrmOutDesign)(Sub(relations) relations.BeginInvoke(New Action(Sub()
+                                                                                       Dim grid = Ctl(Of ListView)(relations, "RelationGrid")
+                                                                                       For column = 0 To 2
+                                                                                           CallPrivate(relations, "RelationGrid_ColumnClick", grid, New ColumnClickEventArgs(column))
+                                                                                           orders.Add(String.Join(" ", grid.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ">" & i.SubItems(1).Text)))
+                                                                                       Next
+                                                                                       relations.Close()
+                                                                                   End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCPARENT").PerformClick()
+             End Sub)
+
+        Assert.Equal("0", Query("select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = " & number & " or I2ARCH = " & number & ")", 1))
+        Assert.Equal({"HEADER>DETAIL", "HEADER>DETAIL", "HEADER>DETAIL"}, orders)
+    End Sub
+
+    <Fact>
+    Public Sub AutoGenerateMakesFieldsOfTheLineShownWithTheLastTestedForANumber()
+        Dim control = OpenDesign()
+        Dim number = NewArea(control, 2, "TWOLINES", 2)
+        Dim marks = OnUi(Function()
+                             ' Line 2 of the new area: "ITM-001   BOLTS M8               10       12.50".
+                             RightClickRow(control, 3)
+                             Ctl(Of CheckBox)(control, "Check1").Checked = True
+                             Ctl(Of ToolStripMenuItem)(control, "btnAutoGenerateFields").PerformClick()
+                             Return RulerMarks(control)
+                         End Function)
+        TakeMessages()
+        Dim fields = OutputDesignTests.DbRows("select IFLINE || '|' || IFPOSS || '|' || IFPOSE || '|' || IFTYPE from I4IIFP where IFDSGN = 500 and IFARNR = " & number & " order by IFPOSS")
+        DeleteArea(control, 2)
+
+        Assert.Equal({"2|1|10|A", "2|11|33|A", "2|34|42|N", "2|43|47|N"}, fields)
+        Assert.StartsWith("[#########[######################[########[###", marks)
     End Sub
 
     <Fact>
