@@ -127,6 +127,17 @@ Public Class FrmStyles
     End Sub
 
     Private Sub BO_SAVE1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' A style is keyed by its name, so a new one needs a name not yet listed.
+        If StatusOPR = "Insert" Then
+            If OStyleName.Text.Trim() = "" Then
+                MainForm.Messages.Information_Renamed(Me.MainForm, Me.MainForm.RegionalSettings.StringOutput(1, 0, Me.Name, "NameEmpty"))
+                Exit Sub
+            End If
+            If StyleGrid.Items.Cast(Of ListViewItem).Any(Function(item) String.Equals(item.Text.Trim(), OStyleName.Text.Trim(), StringComparison.OrdinalIgnoreCase)) Then
+                MainForm.Messages.Information_Renamed(Me.MainForm, Me.MainForm.RegionalSettings.StringOutput(1, 0, Me.Name, "NameExists"))
+                Exit Sub
+            End If
+        End If
         ' Count and index are set to 1 so the record calls act on this single entry.
         DesignIO_Renamed.DesignCount = 1
         DesignIO_Renamed.DesignIndex = 1

@@ -316,11 +316,8 @@ Partial Public Class NewXMLStructureDialog
         editor.XmlDesignID = XmlDesignID
         editor.XSDESIGN = XSDSGN.ToString()
         editor.ShowDialog(Me)
-        ' The list is reloaded only when the editor removed the root, because other edits do not
-        ' change the listed rows.
-        If editor.rootDeleted Then
-            LoadGrid()
-        End If
+        ' The list is reloaded, as the editor can rename or remove the root.
+        LoadGrid()
 
 
     End Sub

@@ -29,10 +29,6 @@ Partial Public Class XMLEditor2
     ''' The design (XSDSGN) the structure belongs to.
     ''' </summary>
     Public Property XSDESIGN As String
-    ''' <summary>
-    ''' True after Delete removed the root and with it the whole structure.
-    ''' </summary>
-    Public Property rootDeleted As Boolean
 
     Private Sub XMLEditor2_Load(ByVal sender As Object, ByVal e As EventArgs)
         Me.Text = m_MainForm.RegionalSettings.StringOutput(1, 0, "XMLEditor2", "Caption")
@@ -151,7 +147,6 @@ Partial Public Class XMLEditor2
         Dim row As StructRow = CType(treeView1.SelectedNode.Tag, StructRow)
         If row.XSPRTID = 0 Then
             dataLayer.Exec(" DELETE FROM I4IXSP where XSXMID = ? AND XSDSGN = ?", row.XSXMID, row.XSDSGN)
-            rootDeleted = True
             Me.Close()
             Return
         End If

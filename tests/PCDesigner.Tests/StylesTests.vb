@@ -3,6 +3,7 @@ Public Class StylesTests
     <Fact>
     Public Sub StyleIsAddedChangedAndDeleted()
         Dim design = ImportHostDesign()
+        Dim all = Function() OutputDesignTests.DbRows("select count(*) from I4IOFP")(0)
         Dim styles = Function() OutputDesignTests.DbRows("select OFNAME || '|' || OFDESC || '|' || OFFONT || '|' || OFSIZE || '|' || OFTYPE from I4IOFP where OFDSGN = " & design & " and OFTDSG = 1 and OFNAME = 'T10STYLE'")
         Dim listed = OnUi(Function()
                               Using form As New PC_Designer.GUI.FrmStyles With {.FrmDesignID = design.ToString(), .FrmDesignODesignId = "1"}
@@ -15,6 +16,17 @@ Public Class StylesTests
                                   type("OStyleName", "T10STYLE") : type("OStyleDesc", "Styles test") : type("OFontName", "Arial") : type("OFontSize", "12") : type("OFontType", "B")
                                   CallPrivate(form, "BO_SAVE1_Click", form, EventArgs.Empty)
                                   Assert.Equal({"T10STYLE|Styles test|Arial|12|B"}, styles())
+
+                                  ' The name keys the style: one already listed, in any case, or none is refused.
+                                  Dim count = all()
+                                  TakeMessages()
+                                  For Each name In {"t10style", " "}
+                                      CallPrivate(form, "BO_NEW_Click", form, EventArgs.Empty)
+                                      type("OStyleName", name) : type("OStyleDesc", "Refused")
+                                      CallPrivate(form, "BO_SAVE1_Click", form, EventArgs.Empty)
+                                  Next
+                                  Assert.Equal({Caption("FrmStyles", "NameExists"), Caption("FrmStyles", "NameEmpty")}, TakeMessages())
+                                  Assert.Equal(count, all())
 
                                   grid.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "T10STYLE").Selected = True
                                   type("OStyleDesc", "Styles changed") : type("OFontSize", "14")

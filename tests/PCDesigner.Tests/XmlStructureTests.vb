@@ -76,31 +76,44 @@ Public Class XmlStructureTests
     End Sub
 
     <Fact>
-    Public Sub DeletingTheRootInDetailsRemovesTheStructureFromTheList()
+    Public Sub RenamingOrDeletingTheRootInDetailsShowsInTheList()
         Dim design = ImportHostDesign()
         Dim result = OnUi(Function()
                               Using dialog As New NewXMLStructureDialog With {.XSDSGN = design}
                                   dialog.Show()
                                   Dim grid = Field(Of DataGridView)(dialog, "dataGridView1")
+                                  Dim names = Function() grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToList()
+                                  Dim inEditor = Sub(edit As Action(Of XMLEditor2))
+                                                     WhenShown(Of XMLEditor2)(Sub(editor) editor.BeginInvoke(Sub()
+                                                                                                                 Dim tree = Field(Of TreeView)(editor, "treeView1")
+                                                                                                                 tree.SelectedNode = tree.Nodes(0)
+                                                                                                                 edit(editor)
+                                                                                                             End Sub))
+                                                     CallPrivate(dialog, "detailsButton_Click", Nothing, EventArgs.Empty)
+                                                 End Sub
                                   SelectRow(grid, "Invoice")
                                   CallPrivate(dialog, "copyButton_Click", Nothing, EventArgs.Empty)
-                                  Dim copy = grid.Rows.Cast(Of DataGridViewRow)().Last(Function(r) CStr(r.Cells(0).Value).StartsWith("Invoice_"))
-                                  copy.Selected = True
-                                  WhenShown(Of XMLEditor2)(Sub(editor) editor.BeginInvoke(Sub()
-                                                                                              Dim tree = Field(Of TreeView)(editor, "treeView1")
-                                                                                              tree.SelectedNode = tree.Nodes(0)
-                                                                                              Answers.Enqueue(DialogResult.Yes)
-                                                                                              CallPrivate(editor, "deleteButton_Click", Nothing, EventArgs.Empty)
-                                                                                          End Sub))
-                                  CallPrivate(dialog, "detailsButton_Click", Nothing, EventArgs.Empty)
-                                  Return Tuple.Create(Field(Of XMLEditor2)(dialog, "editor").rootDeleted, CStr(copy.Cells(0).Value),
-                                                      grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToList())
+                                  Dim copy = names().Last(Function(n) n.StartsWith("Invoice_"))
+                                  SelectRow(grid, copy)
+                                  inEditor(Sub(editor)
+                                               WhenShown(Of FrmStructureName)(Sub(f) NameAs(f, "Root renamed"))
+                                               CallPrivate(editor, "renameButton_Click", Nothing, EventArgs.Empty)
+                                               editor.Close()
+                                           End Sub)
+                                  Dim renamed = names()
+                                  SelectRow(grid, "Root renamed")
+                                  inEditor(Sub(editor)
+                                               Answers.Enqueue(DialogResult.Yes)
+                                               CallPrivate(editor, "deleteButton_Click", Nothing, EventArgs.Empty)
+                                           End Sub)
+                                  Return Tuple.Create(copy, renamed, names())
                               End Using
                           End Function)
 
-        Assert.True(result.Item1)
-        Assert.DoesNotContain(result.Item2, result.Item3)
-        Assert.Empty(Rows("SELECT XSID FROM I4IXSP WHERE XSDSGN = " & design & " AND XSDESC = '" & result.Item2 & "'"))
+        Assert.Contains("Root renamed", result.Item2)
+        Assert.DoesNotContain(result.Item1, result.Item2)
+        Assert.DoesNotContain("Root renamed", result.Item3)
+        Assert.Empty(Rows("SELECT XSID FROM I4IXSP WHERE XSDSGN = " & design & " AND XSDESC IN ('" & result.Item1 & "', 'Root renamed')"))
     End Sub
 
     <Fact>
