@@ -15,29 +15,22 @@ Namespace Infragistics.Win.UltraWinToolbars
     End Enum
 
     Public Enum RibbonToolSize
-        [Default]
         Normal
         Large
     End Enum
 
     Public Enum RibbonGroupLayoutAlignment
-        [Default]
-        Near
         Center
-        Far
     End Enum
 
     Public Enum RibbonGroupToolLayoutDirection
-        [Default]
         Horizontal
         Vertical
     End Enum
 
     Public Enum ToolDisplayStyle
-        [Default]
         ImageAndText
         TextOnlyAlways
-        DefaultForToolType
     End Enum
 #End Region
 

@@ -7,9 +7,7 @@ Imports System.ComponentModel
 Namespace Infragistics.Win
 
     Public Enum UIElementBorderStyle
-        [Default]
         None
-        Solid
     End Enum
 
     ''' <summary>How a tool or control looks; only the image is shown.</summary>
@@ -144,14 +142,11 @@ End Namespace
 Namespace Infragistics.Win.UltraWinStatusBar
 
     Public Enum PanelSizingMode
-        [Default]
-        Fixed
         Automatic
         Spring
     End Enum
 
     Public Enum PanelStyle
-        Text
         [Date]
         Time
         KeyState

@@ -29,10 +29,6 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 End If
             End Set
         End Property
-
-        Public Overrides Function ToString() As String
-            Return _value
-        End Function
     End Class
 
     Public Module Support

@@ -169,15 +169,5 @@ Public Class FrmStyles
         LoadGrid()
     End Sub
 
-    Protected Overloads Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        Dim result As Boolean = MyBase.ProcessCmdKey(msg, keyData)
-        ' Escape closes the dialog, as it does FrmDesign.
-        If keyData = System.Windows.Forms.Keys.Escape Then
-            Me.Close()
-            result = True
-        End If
-        Return result
-    End Function
-
 End Class
 End Namespace
