@@ -405,6 +405,8 @@ Partial Public Class LoadSpoolFileControl
         Dim sContent As String = ""
         For Each row As DataGridViewRow In dataGridView1.SelectedRows
             sContent = row.Cells(4).Value
+            ' The area line the fields are made for, as SetFieldsDescription reads it.
+            LinValue = ConvertToInt32(row.Cells(3).Value)
         Next
         Dim blankCount As Integer = 0
         Dim startPos As Integer = 0

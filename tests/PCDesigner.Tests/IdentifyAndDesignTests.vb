@@ -235,10 +235,14 @@ Public Class IdentifyAndDesignTests
         Dim control = OpenDesign()
         Dim number = NewArea(control, 2, "TWOLINES", 2)
         Dim marks = OnUi(Function()
-                             ' Line 2 of the new area: "ITM-001   BOLTS M8               10       12.50".
-                             RightClickRow(control, 3)
+                             ' Field details shown for line 1, then hidden; Auto Generate on line 2 of the new area:
+                             ' "ITM-001   BOLTS M8               10       12.50".
                              Ctl(Of CheckBox)(control, "Check1").Checked = True
+                             RightClickRow(control, 2)
+                             Ctl(Of CheckBox)(control, "Check1").Checked = False
+                             RightClickRow(control, 3)
                              Ctl(Of ToolStripMenuItem)(control, "btnAutoGenerateFields").PerformClick()
+                             Ctl(Of CheckBox)(control, "Check1").Checked = True
                              Return RulerMarks(control)
                          End Function)
         TakeMessages()
