@@ -195,10 +195,7 @@ Public Class IdentifyAndDesignTests
              End Sub)
         Dim messages = TakeMessages()
         Dim stored = Query("select IHAREA, (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = " & number & ") from I4IIHP where IHDSGN = 500 and IHARNR = " & number, 2)
-        OnUi(Sub()
-                 RightClickRow(control, 2)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCDELA").PerformClick()
-             End Sub)
+        DeleteArea(control, 2)
 
         Assert.Equal({Caption("frmArea", "SameAreaNumberMessage")}, messages)
         Assert.Equal("DETAIL|1|3", before)
