@@ -161,10 +161,7 @@ Public Class IdentifyAndDesignTests
         Dim where = " where IHDSGN = 500 and IHARNR = " & number
         Dim stored = Query("select IHAREA, IHFIXL, IDCRIX, IDPOSL, IDPAGF, IDLINE from I4IIHP join I4IIDP on IDDSGN = IHDSGN and IDARNR = IHARNR" & where, 6)
 
-        OnUi(Sub()
-                 RightClickRow(control, 2)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCDELA").PerformClick()
-             End Sub)
+        DeleteArea(control, 2)
 
         Assert.Equal("1|3|" & number & "|1|ITEM      DESCRIPTION           QTY      AMOUNT", marked)
         Assert.Equal("COLUMNS|1|ITEM|1|1|3", stored)
