@@ -121,6 +121,8 @@ Public Class FrmFieldGridNoLine
             ' FieldId is read after each index change, so every insert takes the field at the
             ' current index. The FieldId set above is replaced on the first pass.
             DesignerAreasFileds.FieldId = Val(IdentifyFields.FieldId.ToString())
+            ' RecordInsert turns a zero sequence into the field id, so each field starts from zero.
+            DesignerAreasFileds.SequenceN = 0
             DesignerAreasFileds.RecordInsert()
             IdentifyFields.FieldIdIndex += 1
         End While

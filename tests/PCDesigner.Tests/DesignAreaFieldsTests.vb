@@ -60,6 +60,26 @@ Public Class DesignAreaFieldsTests
         Assert.Empty(Rows(design, 2))
     End Sub
 
+    <Fact>
+    Public Sub FieldPickerAddAllGivesEachFieldItsOwnSequence()
+        Dim design = ImportHostDesign()
+        Dim form = OpenAreaFields(design, 3)
+        WhenShown(Of FrmAreaGridSelection)(Sub(picker) Pick(picker, "FieldGrid", "20", "FieldGrid_DoubleClick"))
+        WhenShown(Of FrmFieldGridNoLine)(Sub(picker) Pick(picker, "_FieldGrid", "10", "BO_ADDALLFIELDS_Click"))
+        OnUi(Sub() CallPrivate(form, "BO_ADD_Click", form, EventArgs.Empty))
+        Assert.Equal({"10 10", "20 20", "30 30"}, Rows(design, 3).Select(Function(r) r(1) & " " & r(2)).OrderBy(Function(r) r))
+
+        OnUi(Sub()
+                 Dim grid = Field(Of ListView)(form, "AreaFieldGrid")
+                 Assert.Equal({"10", "20", "30"}, grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
+                 SelectRow(form, "20", "10")
+                 Answers.Enqueue(DialogResult.Yes)
+                 CallPrivate(form, "BO_DELAREA_Click", form, EventArgs.Empty)
+                 form.Close()
+             End Sub)
+        Assert.Empty(Rows(design, 3))
+    End Sub
+
     ''' <summary>The dialog as FrmDesign's area-fields button opens it for an output design.</summary>
     Private Function OpenAreaFields(ByVal design As Integer, ByVal output As Integer) As FrmDesignAreaFields
         Return OnUi(Function()
