@@ -1562,8 +1562,10 @@ TaleTale:
         If Not MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then Exit Sub
         identifyFieldsObj.RecordDeleteAllForField(DSGValue, ARValue, FIValue)
         identifyFieldsObj.RecordRead(DSGValue)
-        ' The ruler is redrawn from the database so the deleted field's colors disappear.
+        ' The ruler is redrawn from the database so the deleted field's colors disappear, and the
+        ' panel then shows what the ruler holds under the selection.
         SetFieldsDescription()
+        PopulateFieldDescription()
     End Sub
 
     ''' <summary>

@@ -297,7 +297,7 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
-    Public Sub NewFieldFromPickedSpanShowsOnTheRulerAndRulerMenuDeletesIt()
+    Public Sub NewFieldFromPickedSpanShowsOnTheRulerAndRulerMenuDeletesItFromRulerAndFieldPanel()
         Dim control = OpenDesign()
         WhenShown(Of FrmField)(Sub(fieldForm)
                                    Ctl(Of TextBox)(fieldForm, "FName").Text = "InvoiceDate"
@@ -320,16 +320,19 @@ Public Class IdentifyAndDesignTests
         Dim marks = OnUi(Function() RulerMarks(control))
 
         Answers.Enqueue(DialogResult.Yes)
-        OnUi(Sub()
-                 Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
-                 ruler.CurrentCell = ruler(36, 0)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCDELFR").PerformClick()
-             End Sub)
+        ' The field panel shows the field, then, after the delete, no field and no Save.
+        Dim panel = OnUi(Function()
+                             ClickRuler(control, 36)
+                             Dim shown = Ctl(Of TextBox)(control, "txtField").Text
+                             Ctl(Of ToolStripMenuItem)(control, "OPCDELFR").PerformClick()
+                             Return shown & "|" & Ctl(Of TextBox)(control, "txtField").Text & "|" & Ctl(Of Button)(control, "btnSave").Enabled
+                         End Function)
         TakeMessages()
 
         Assert.Equal("1|35|44|10|A", stored)
         Assert.StartsWith("............[#####................[#########...", marks)
         Assert.Equal("0", Query("select count(*)" & where, 1))
+        Assert.Matches("^\d+ - InvoiceDate\|\|False$", panel)
     End Sub
 
     <Fact>
