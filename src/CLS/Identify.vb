@@ -323,7 +323,8 @@ Public Class Identify
 
     ''' <summary>
     ''' Matches on the current Number and moves the row to newAreaNumber. Call this,
-    ''' UpdateDFPOneRecord and UpdateIFPOneRecord while Number still holds the old area.
+    ''' UpdateDFPOneRecord, UpdateIFPOneRecord and UpdateIDPAndII2PRecords while Number still holds
+    ''' the old area.
     ''' </summary>
     Public Sub RecordUpdateOneRecord(ByVal newAreaNumber As Integer)
         WInd = 1
@@ -340,6 +341,15 @@ Public Class Identify
     ''' </summary>
     Public Sub UpdateIFPOneRecord(ByVal newAreaNumber As Integer)
         Record = Data.Exec("UPDATE I4IIFP SET  IFARNR = " & newAreaNumber & " WHERE  IFDSGN = " & Id & " And IFARNR = " & Number & ";")
+    End Sub
+    ''' <summary>
+    ''' Carries the area renumbering into the area's other criteria in I4IIDP and into the
+    ''' design's relations in I4II2P, where the area is parent or child.
+    ''' </summary>
+    Public Sub UpdateIDPAndII2PRecords(ByVal newAreaNumber As Integer)
+        Record = Data.Exec("UPDATE I4IIDP SET IDARNR = ? WHERE IDDSGN = ? AND IDARNR = ?", newAreaNumber, Id, Number)
+        Record = Data.Exec("UPDATE I4II2P SET I2ARPA = ? WHERE I2DSGN = ? AND I2ARPA = ?", newAreaNumber, Id, Number)
+        Record = Data.Exec("UPDATE I4II2P SET I2ARCH = ? WHERE I2DSGN = ? AND I2ARCH = ?", newAreaNumber, Id, Number)
     End Sub
     Public Sub RecordDeleteOneRecord(ByVal DesignId As Integer, ByVal AreaNumber As Integer, ByVal Criteria As Integer)
         WInd = 1

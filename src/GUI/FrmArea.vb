@@ -210,6 +210,7 @@ Public Class FrmArea
                 Identify.RecordUpdateOneRecord(CInt(Fix(Val(Id.Text))))
                 Identify.UpdateDFPOneRecord(CInt(Fix(Val(Id.Text))))
                 Identify.UpdateIFPOneRecord(CInt(Fix(Val(Id.Text))))
+                Identify.UpdateIDPAndII2PRecords(CInt(Fix(Val(Id.Text))))
 
             End If
         End If

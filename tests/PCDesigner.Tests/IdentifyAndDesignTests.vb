@@ -201,6 +201,48 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub RenumberedAreaTakesItsRelationsAndOtherCriteriaAlong()
+        Dim control = OpenDesign()
+        Dim number = NewArea(control, 2, "RENUMBER", 1)
+        Dim renumbered = (CInt(number) + 5).ToString()
+        ' A second criterion, and relations with the area as parent and as child.
+        OnUi(Sub()
+                 Call New Identify With {.IdentifyCount = 1, .IdentifyIndex = 1, .Id = 500, .Number = CInt(number), .Criteria = 11, .Content = "ITEM"}.RecordInsert()
+                 Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3)
+                 Call New IdentifyParent().RecordInsertOne(500, 10, CInt(number), 4)
+             End Sub)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
+                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+        Dim orders As New List(Of String)
+        WhenShown(Of FrmOutDesign)(Sub(relations) relations.BeginInvoke(New Action(Sub()
+                                                                                       Dim grid = Ctl(Of ListView)(relations, "RelationGrid")
+                                                                                       For column = 0 To 2
+                                                                                           CallPrivate(relations, "RelationGrid_ColumnClick", grid, New ColumnClickEventArgs(column))
+                                                                                           orders.Add(String.Join(" ", grid.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ">" & i.SubItems(1).Text).OrderBy(Function(r) r)))
+                                                                                       Next
+                                                                                       relations.Close()
+                                                                                   End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCPARENT").PerformClick()
+             End Sub)
+        Dim counts = "select (select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = {0} or I2ARCH = {0})) || '|' || (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = {0})"
+        Dim underOld = Query(String.Format(counts, number), 1)
+        Dim underNew = Query(String.Format(counts, renumbered), 1)
+        DeleteArea(control, 2)
+
+        Assert.Equal("0|0", underOld)
+        Assert.Equal("2|2", underNew)
+        Assert.Equal(Enumerable.Repeat("HEADER>DETAIL HEADER>RENUMBER RENUMBER>DETAIL", 3), orders)
+    End Sub
+
+    <Fact>
     Public Sub DeleteAreaRemovesItsRelationsSoTheRelationsDialogOrdersByEachColumn()
         Dim control = OpenDesign()
         Dim number = NewArea(control, 2, "PARENT", 1)
