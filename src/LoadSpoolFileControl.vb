@@ -66,6 +66,8 @@ Partial Public Class LoadSpoolFileControl
     Private Record As ADODB.Recordset
     Private RulerTitle As String
     Private SinColSel As Boolean
+    ' True while LoadComboDesign refills the design list, which chooses no design by itself.
+    Private FillingDesigns As Boolean
     Private TabRuler() As Object
     Private ValidateString As StringManipulation
 
@@ -1310,6 +1312,7 @@ TaleTale:
     End Sub
 
     Private Sub CmbDesign_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If FillingDesigns Then Exit Sub
         If Me.CmbDesign.SelectedIndex <> -1 Then
             ' Mirrors the choice in the main form toolbar combo.
             MainForm.cmbDesign.SelectedIndex = CmbDesign.SelectedIndex
@@ -1436,6 +1439,7 @@ TaleTale:
             Dim DSGId As Integer = -1
             Dim myList As New List(Of GUI.ComboBoxValue)
             Dim rowId = -1, selectedRow = -1
+            FillingDesigns = True
             ' The data source is cleared first so the old list is released before the new one is
             ' bound.
             CmbDesign.DataSource = Nothing
@@ -1469,6 +1473,7 @@ TaleTale:
             CmbDesign.ValueMember = "DataValue"
             CmbDesign.DataSource = myList
             CmbDesign.SelectedIndex = selectedRow
+            MainForm.cmbDesign.SelectedIndex = selectedRow
             If CmbDesign.SelectedIndex > -1 Then
                 Me.BO_LOAD.Enabled = True
                 ' BO_SAVE stays disabled until an area change is made.
@@ -1479,6 +1484,7 @@ TaleTale:
 
         Catch
         End Try
+        FillingDesigns = False
 
     End Sub
 

@@ -137,6 +137,27 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesWithNoDesignChosenRefillsTheListAndChoosesNone()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        Dim chosen = Module1.DSGValue
+        Module1.DSGValue = 0
+        WhenShown(Of FrmDesignOnly)(Sub(properties) properties.BeginInvoke(New Action(AddressOf properties.Close)))
+        Try
+            Dim shown = OnUi(Function()
+                                 DirectCast(RibbonControl(form, "Properties"), Button).PerformClick()
+                                 Return Module1.DSGValue & "|" & RibbonControl(form, "Properties").Enabled & "|" &
+                                     DirectCast(RibbonControl(form, "Design Template"), ComboBox).SelectedIndex & "|" & Ctl(Of ComboBox)(control, "CmbDesign").SelectedIndex
+                             End Function)
+
+            Assert.Equal("0|True|-1|-1", shown)
+        Finally
+            Module1.DSGValue = chosen
+            OnUi(Sub() control.LoadComboDesign())
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NewAreaWithScannedContentMarksItsRowsAndDeleteAreaRemovesIt()
         Dim control = OpenDesign()
         Dim number As String = Nothing
