@@ -93,6 +93,24 @@ Public Class IdentifyAndDesignTests
              End Sub)
     End Sub
 
+    ''' <summary>Row menu "Define Area Relations": its rows as "parent>child", joined by " ", after a click on each column header.</summary>
+    Private Shared Function RelationOrders(ByVal control As LoadSpoolFileControl) As List(Of String)
+        Dim orders As New List(Of String)
+        WhenShown(Of FrmOutDesign)(Sub(relations) relations.BeginInvoke(New Action(Sub()
+                                                                                       Dim grid = Ctl(Of ListView)(relations, "RelationGrid")
+                                                                                       For column = 0 To 2
+                                                                                           CallPrivate(relations, "RelationGrid_ColumnClick", grid, New ColumnClickEventArgs(column))
+                                                                                           orders.Add(String.Join(" ", grid.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ">" & i.SubItems(1).Text)))
+                                                                                       Next
+                                                                                       relations.Close()
+                                                                                   End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCPARENT").PerformClick()
+             End Sub)
+        Return orders
+    End Function
+
     ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
     Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
         Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
@@ -240,19 +258,7 @@ Public Class IdentifyAndDesignTests
                  RightClickRow(control, 2)
                  Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
              End Sub)
-        Dim orders As New List(Of String)
-        WhenShown(Of FrmOutDesign)(Sub(relations) relations.BeginInvoke(New Action(Sub()
-                                                                                       Dim grid = Ctl(Of ListView)(relations, "RelationGrid")
-                                                                                       For column = 0 To 2
-                                                                                           CallPrivate(relations, "RelationGrid_ColumnClick", grid, New ColumnClickEventArgs(column))
-                                                                                           orders.Add(String.Join(" ", grid.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ">" & i.SubItems(1).Text).OrderBy(Function(r) r)))
-                                                                                       Next
-                                                                                       relations.Close()
-                                                                                   End Sub)))
-        OnUi(Sub()
-                 RightClickRow(control, 0)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCPARENT").PerformClick()
-             End Sub)
+        Dim orders = RelationOrders(control)
         Dim counts = "select (select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = {0} or I2ARCH = {0})) || '|' || (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = {0})"
         Dim underOld = Query(String.Format(counts, number), 1)
         Dim underNew = Query(String.Format(counts, renumbered), 1)
@@ -260,7 +266,7 @@ Public Class IdentifyAndDesignTests
 
         Assert.Equal("0|0", underOld)
         Assert.Equal("2|2", underNew)
-        Assert.Equal(Enumerable.Repeat("HEADER>DETAIL HEADER>RENUMBER RENUMBER>DETAIL", 3), orders)
+        Assert.Equal(Enumerable.Repeat("HEADER>DETAIL HEADER>RENUMBER RENUMBER>DETAIL", 3), orders.Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))))
     End Sub
 
     <Fact>
@@ -269,19 +275,7 @@ Public Class IdentifyAndDesignTests
         Dim number = NewArea(control, 2, "PARENT", 1)
         OnUi(Sub() Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3))
         DeleteArea(control, 2)
-        Dim orders As New List(Of String)
-        WhenShown(Of FrmOutDesign)(Sub(relations) relations.BeginInvoke(New Action(Sub()
-                                                                                       Dim grid = Ctl(Of ListView)(relations, "RelationGrid")
-                                                                                       For column = 0 To 2
-                                                                                           CallPrivate(relations, "RelationGrid_ColumnClick", grid, New ColumnClickEventArgs(column))
-                                                                                           orders.Add(String.Join(" ", grid.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ">" & i.SubItems(1).Text)))
-                                                                                       Next
-                                                                                       relations.Close()
-                                                                                   End Sub)))
-        OnUi(Sub()
-                 RightClickRow(control, 0)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCPARENT").PerformClick()
-             End Sub)
+        Dim orders = RelationOrders(control)
 
         Assert.Equal("0", Query("select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = " & number & " or I2ARCH = " & number & ")", 1))
         Assert.Equal({"HEADER>DETAIL", "HEADER>DETAIL", "HEADER>DETAIL"}, orders)
