@@ -251,8 +251,9 @@ Public Class Identify
         DataIdentify = Nothing
         Record = Data.Exec("select count(IDDSGN) From I4IIDP where IDDSGN = " & DesignId & " and IDARNR = " & AreaNumber)
         WTotalRows = CInt(Fix(Val(Record.Fields(0).Value)))
+        ' No rows leave no entries: the count is set whether or not it is zero.
+        IdentifyCount = CInt(Record.Fields(0).Value)
         If Not (CInt(Record.Fields(0).Value) = 0) Then
-            IdentifyCount = CInt(Record.Fields(0).Value)
             ' This query has no order by, so the slots follow whatever order the database returns.
             Record = Data.Exec("select IDDSGN,IDARNR,IDCRNR,IDCRIX,IDFFMT,IDPAGF,IDPAGT,IDLINE,IDLINT,IDPOSL,IDORTN From I4IIDP" & " where IDDSGN = " & DesignId & "  and IDARNR = " & AreaNumber)
             WInd = 1

@@ -5,8 +5,8 @@ Public Class FrmArea
     Private ReadOnly AreaDef As New CLS.AreaDef
     Private ReadOnly Identify As New CLS.Identify
     ''' <summary>
-    ''' Set by New and cleared by the next SaveData, which then reloads the criteria and shows the
-    ''' combo again.
+    ''' Set by New and for a new area, and cleared by the next SaveData, which then reloads the
+    ''' criteria and shows the combo again.
     ''' </summary>
     Private isNew As Boolean = False
     ''' <summary>
@@ -37,6 +37,7 @@ Public Class FrmArea
                 Identify.RecordDelete(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text))), Integer.Parse(CmbCriteria.SelectedValue.ToString))
 
                 'clear all fields on the form
+                CmbCriteria.Text = ""
                 Content.Text = ""
                 CrFormat.Text = ""
                 PageFrom.Text = ""
@@ -208,14 +209,18 @@ Public Class FrmArea
             Else
                 'Process Update
                 Identify.RecordUpdateOneRecord(CInt(Fix(Val(Id.Text))))
-                Identify.UpdateDFPOneRecord(CInt(Fix(Val(Id.Text))))
-                Identify.UpdateIFPOneRecord(CInt(Fix(Val(Id.Text))))
-                Identify.UpdateIDPAndII2PRecords(CInt(Fix(Val(Id.Text))))
-
             End If
         End If
+        ' A new number in Id carries the area's criteria, fields, output fields and relations
+        ' from Number, the number before this save, whichever branch stored the criterion.
+        Identify.UpdateDFPOneRecord(CInt(Fix(Val(Id.Text))))
+        Identify.UpdateIFPOneRecord(CInt(Fix(Val(Id.Text))))
+        Identify.UpdateIDPAndII2PRecords(CInt(Fix(Val(Id.Text))))
 
         BO_SAVECR.Enabled = False
+        ' ARValue follows Id, so later saves update the area under its current number, and the
+        ' criteria below are read under it.
+        CLS.Module1.ARValue = CInt(Fix(Val(Id.Text)))
 
         If isNew = True Then
             isNew = False
@@ -223,8 +228,6 @@ Public Class FrmArea
             Criteria.Visible = False
             CmbCriteria.Visible = True
         End If
-        ' ARValue follows Id, so later saves update the area under its current number.
-        CLS.Module1.ARValue = CInt(Fix(Val(Id.Text)))
     End Sub
 
     Private Sub BO_View_Click(sender As Object, e As EventArgs) Handles BO_View.Click
@@ -358,6 +361,7 @@ Public Class FrmArea
         Criteria.Visible = True
         Criteria.ReadOnly = True
         CmbCriteria.Visible = False
+        isNew = True
         Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text)))))
         Content.Text = ""
         CrFormat.Text = ""

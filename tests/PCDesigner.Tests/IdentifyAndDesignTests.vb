@@ -50,6 +50,14 @@ Public Class IdentifyAndDesignTests
         Return row
     End Function
 
+    ''' <summary>Runs a statement with ? marks and their values on the program's database.</summary>
+    Private Shared Sub Store(ByVal sql As String, ByVal ParamArray values() As Object)
+        Dim data As New DataLayer
+        data.Connect()
+        data.Exec(sql, values)
+        data.DisConnect()
+    End Sub
+
     ''' <summary>Makes the grid row the current one, as a click on it does.</summary>
     Private Shared Sub ClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
         Grid(control).CurrentCell = Grid(control).Rows(index).Cells(4)
@@ -267,6 +275,83 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("0|0", underOld)
         Assert.Equal("2|2", underNew)
         Assert.Equal(Enumerable.Repeat("HEADER>DETAIL HEADER>RENUMBER RENUMBER>DETAIL", 3), orders.Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))))
+    End Sub
+
+    <Fact>
+    Public Sub NewCriterionAndNewNumberInOneSaveTakeTheAreaRowsToTheNewNumber()
+        Dim control = OpenDesign()
+        Dim number = NewArea(control, 2, "CARRIED", 1)
+        Dim renumbered = (CInt(number) + 5).ToString()
+        Dim listed = 0
+        ' A field with its output-design row, and relations with the area as parent and as child.
+        OnUi(Sub()
+                 Store("insert into I4IIFP (IFDSGN, IFARNR, IFLINE, IFPOSS, IFPOSE, IFFLDI, IFLNTH, IFNAME) values (500, ?, 1, 1, 4, 10, 4, 'ITEM')", CInt(number))
+                 Store("insert into I4IDFP (DFDSGN, DFTDSG, DFARNR, DFFLDI, DFSEQU) values (500, 1, ?, 10, 10)", CInt(number))
+                 Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3)
+                 Call New IdentifyParent().RecordInsertOne(500, 10, CInt(number), 4)
+             End Sub)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of Button)(area, "BO_NEW").PerformClick()
+                                                                             Ctl(Of TextBox)(area, "Content").Text = "QTY"
+                                                                             Ctl(Of TextBox)(area, "PosInLine").Text = "33"
+                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
+                                                                             CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                                                             listed = Ctl(Of ComboBox)(area, "CmbCriteria").Items.Count
+                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+        TakeMessages()
+        Dim orders = RelationOrders(control)
+        Dim counts = "select (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = {0}) || '|' || (select count(*) from I4IIFP where IFDSGN = 500 and IFARNR = {0}) || '|' ||" &
+                     " (select count(*) from I4IDFP where DFDSGN = 500 and DFARNR = {0}) || '|' || (select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = {0} or I2ARCH = {0}))"
+        Dim underOld = Query(String.Format(counts, number), 1)
+        Dim underNew = Query(String.Format(counts, renumbered), 1)
+        DeleteArea(control, 2)
+
+        Assert.Equal("0|0|0|0", underOld)
+        Assert.Equal("2|1|1|2", underNew)
+        Assert.Equal(2, listed)
+        Assert.Equal(Enumerable.Repeat("CARRIED>DETAIL HEADER>CARRIED HEADER>DETAIL", 3), orders.Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))))
+    End Sub
+
+    <Fact>
+    Public Sub NewAreaSavedAgainAndRenumberedKeepsItsCriterionAndDeletingItEmptiesTheList()
+        Dim control = OpenDesign()
+        Dim number As String = Nothing
+        Dim renumbered As String = Nothing
+        Dim stored As String = Nothing
+        Dim listed As String = Nothing
+        Answers.Enqueue(DialogResult.Yes)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             number = Ctl(Of TextBox)(area, "Id").Text
+                                                                             renumbered = (CInt(number) + 5).ToString()
+                                                                             Ctl(Of TextBox)(area, "AName").Text = "SAVED"
+                                                                             Ctl(Of TextBox)(area, "Content").Text = "ITEM"
+                                                                             Ctl(Of TextBox)(area, "PosInLine").Text = "31"
+                                                                             CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                                                             ' Saved again, then renumbered, in the same dialog.
+                                                                             Ctl(Of TextBox)(area, "PosInLine").Text = "30"
+                                                                             CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
+                                                                             CallPrivate(area, "btnSaveClose_Click", area, EventArgs.Empty)
+                                                                             stored = Query("select group_concat(IDARNR || '/' || IDCRNR || '/' || IDPOSL) from I4IIDP where IDDSGN = 500 and IDARNR in (" & number & ", " & renumbered & ")", 1)
+                                                                             CallPrivate(area, "BO_DEL_Click", area, EventArgs.Empty)
+                                                                             Dim criteria = Ctl(Of ComboBox)(area, "CmbCriteria")
+                                                                             listed = criteria.Items.Count & "|" & criteria.Text
+                                                                             area.Close()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWA").PerformClick()
+             End Sub)
+        TakeMessages()
+        DeleteArea(control, 2)
+
+        Assert.Equal(renumbered & "/1/30", stored)
+        Assert.Equal("0|", listed)
     End Sub
 
     <Fact>
