@@ -909,15 +909,17 @@ Partial Public Class LoadSpoolFileControl
                 End While
             End If
             ' Clears every following row that carries this area number, then relabels from the
-            ' selected row with the new ARLine.
+            ' area's first row with the new ARLine. Both change the current page alone, as
+            ' UpdateTab marks only CurrPage.
+            Dim firstRow As Integer = startRow
             While startRow < dataGridView1.Rows.Count AndAlso newAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value)))
-                DeleteTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value))
+                UpdateTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), 0, 0)
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
                 dataGridView1.Rows(startRow).Cells(3).Value = " "
                 startRow += 1
             End While
 
-            startRow = selRow.Index
+            startRow = firstRow
             For z As Integer = 1 To ARLine
                 dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()

@@ -355,6 +355,24 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub EditAreaLeavesTheAreaOnItsLinesOfEveryPage()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        Dim marks = Function() GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
+        Dim loaded = marks()
+        ' Opened from HEADER's second line, saved unchanged; the spool file is then saved and reloaded.
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub() Ctl(Of Button)(area, "btnSaveClose").PerformClick())))
+        OnUi(Sub()
+                 RightClickRow(control, 1)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+                 DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
+                 DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
+             End Sub)
+
+        Assert.Equal(loaded, marks())
+    End Sub
+
+    <Fact>
     Public Sub DeleteAreaRemovesItsRelationsSoTheRelationsDialogOrdersByEachColumn()
         Dim control = OpenDesign()
         Dim number = NewArea(control, 2, "PARENT", 1)
