@@ -410,8 +410,9 @@ Public Class FrmField
 
     Private Sub BO_DEL_Click(ByVal sender As Object, ByVal e As EventArgs)
 
-        ' All records for the field id captured at load are removed.
+        ' All records for the field id captured at load are removed, with its output-design rows.
         identifyFields.RecordDeleteAllForField(Module1.DSGValue, Module1.ARValue, _fieldID)
+        _desAreaFields.RecordDeleteFromField(Module1.DSGValue, Module1.ARValue, _fieldID)
         Me.Close()
 
     End Sub

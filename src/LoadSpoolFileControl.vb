@@ -577,8 +577,10 @@ Partial Public Class LoadSpoolFileControl
             CurrLine = ConvertToInt32(row.Cells(1).Value)
             ARValue = ConvertToInt32(row.Cells(2).Value)
         Next
+        ' As after the ruler menu's Delete Field, the panel then shows what the ruler holds.
         If Check1.Checked Then
             Me.SetFieldsDescription()
+            PopulateFieldDescription()
         End If
         FIValue = 0
     End Sub
@@ -1569,6 +1571,7 @@ TaleTale:
 
         If Not MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then Exit Sub
         identifyFieldsObj.RecordDeleteAllForField(DSGValue, ARValue, FIValue)
+        DesignerAreasFileds_Renamed.RecordDeleteFromField(DSGValue, ARValue, FIValue)
         identifyFieldsObj.RecordRead(DSGValue)
         ' The ruler is redrawn from the database so the deleted field's colors disappear, and the
         ' panel then shows what the ruler holds under the selection.
@@ -1577,14 +1580,15 @@ TaleTale:
     End Sub
 
     ''' <summary>
-    ''' ColStart is the column index of the last entry in SelectedCells, and ColEnd is one more than
-    ''' that of the first. If SelectedCells lists column 7 first and column 4 last, ColStart is 4
-    ''' and ColEnd is 8. With no selection the globals keep their previous values.
+    ''' ColStart is the lowest selected column index, and ColEnd is one more than the highest,
+    ''' whatever order SelectedCells lists them in: columns 4 to 7 give ColStart 4 and ColEnd 8.
+    ''' With no selection the globals keep their previous values.
     ''' </summary>
     Private Sub SetGlobalsDueToRuler()
         If Ruler.SelectedCells.Count = 0 Then Exit Sub
-        Dim y As Integer = Ruler.SelectedCells(0).ColumnIndex + 1
-        Dim x As Integer = Ruler.SelectedCells(Ruler.SelectedCells.Count - 1).ColumnIndex
+        Dim columns = Ruler.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.ColumnIndex)
+        Dim y As Integer = columns.Max() + 1
+        Dim x As Integer = columns.Min()
         CurrCol = x
         ColStart = x
         ColEnd = y

@@ -478,6 +478,8 @@ Public Class IdentifyAndDesignTests
         Dim where = " from I4IIFP where IFDSGN = 500 and IFARNR = 10 and IFNAME = 'InvoiceDate'"
         Dim stored = Query("select IFLINE, IFPOSS, IFPOSE, IFLNTH, IFTYPE" & where, 5)
         Dim marks = OnUi(Function() RulerMarks(control))
+        ' The field in an output design, whose row goes with the field.
+        Store("insert into I4IDFP (DFDSGN, DFTDSG, DFARNR, DFFLDI, DFSEQU) select 500, 1, 10, IFFLDI, 90" & where)
 
         Answers.Enqueue(DialogResult.Yes)
         ' The field panel shows the field, then, after the delete, no field and no Save.
@@ -492,7 +494,54 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("1|35|44|10|A", stored)
         Assert.StartsWith("............[#####................[#########...", marks)
         Assert.Equal("0", Query("select count(*)" & where, 1))
+        Assert.Equal("0", Query("select count(*) from I4IDFP where DFDSGN = 500 and DFSEQU = 90", 1))
         Assert.Matches("^\d+ - InvoiceDate\|\|False$", panel)
+    End Sub
+
+    <Fact>
+    Public Sub RulerSpanPickedBackwardsMakesTheFieldAndFieldsListDeleteEmptiesThePanel()
+        Dim control = OpenDesign()
+        Dim where = " from I4IIFP where IFDSGN = 500 and IFARNR = 10 and IFNAME = 'Span'"
+        Dim offered As String = Nothing
+        WhenShown(Of FrmField)(Sub(fieldForm)
+                                   offered = Ctl(Of TextBox)(fieldForm, "PosStart").Text & "-" & Ctl(Of TextBox)(fieldForm, "PosEnd").Text
+                                   Ctl(Of TextBox)(fieldForm, "FName").Text = "Span"
+                                   Dim save = Ctl(Of Button)(fieldForm, "BO_SAVE")
+                                   If save.Enabled Then save.PerformClick() Else fieldForm.Close()
+                               End Sub)
+        OnUi(Sub()
+                 Ctl(Of CheckBox)(control, "Check1").Checked = True
+                 RightClickRow(control, 0)
+                 ' Columns 25 back to 20 of line 1 picked, then the ruler menu's New Field.
+                 Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
+                 ruler.CurrentCell = ruler(24, 0)
+                 For column = 23 To 19 Step -1
+                     ruler(column, 0).Selected = True
+                 Next
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWFR").PerformClick()
+             End Sub)
+        Assert.Equal("20-25", offered)
+        Assert.Equal("20|25|6", Query("select IFPOSS, IFPOSE, IFLNTH" & where, 3))
+        Dim fieldId = Query("select IFFLDI" & where, 1)
+        Store("insert into I4IDFP (DFDSGN, DFTDSG, DFARNR, DFFLDI, DFSEQU) values (500, 1, 10, ?, 90)", CInt(fieldId))
+
+        ' Row menu Delete Field: the Fields list, the field's dialog and its Delete, then the list closed.
+        WhenShown(Of FrmFieldGrid)(Sub(list) list.BeginInvoke(New Action(Sub()
+                                                                             WhenShown(Of FrmField)(Sub(fieldForm) fieldForm.BeginInvoke(New Action(Sub() Ctl(Of Button)(fieldForm, "BO_DEL").PerformClick())))
+                                                                             Dim fields = Ctl(Of ListView)(list, "FieldGrid")
+                                                                             fields.FocusedItem = fields.Items.Cast(Of ListViewItem).First(Function(item) item.Text = fieldId)
+                                                                             CallPrivate(list, "FieldGrid_DoubleClick", fields, EventArgs.Empty)
+                                                                             list.Close()
+                                                                         End Sub)))
+        Dim panel = OnUi(Function()
+                             ClickRuler(control, 21)
+                             Dim shown = Ctl(Of TextBox)(control, "txtField").Text
+                             Ctl(Of ToolStripMenuItem)(control, "OPCDELF").PerformClick()
+                             Return shown & "|" & Ctl(Of TextBox)(control, "txtField").Text & "|" & Ctl(Of Button)(control, "btnSave").Enabled
+                         End Function)
+
+        Assert.Equal(fieldId & " - Span||False", panel)
+        Assert.Equal("0|0", Query("select (select count(*)" & where & ") || '|' || (select count(*) from I4IDFP where DFDSGN = 500 and DFSEQU = 90)", 1))
     End Sub
 
     <Fact>
