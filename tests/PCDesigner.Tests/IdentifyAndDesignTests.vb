@@ -119,6 +119,28 @@ Public Class IdentifyAndDesignTests
         Return orders
     End Function
 
+    ''' <summary>
+    ''' Relations with the area as parent of DETAIL and as child of HEADER, then row menu "Edit Area"
+    ''' on row 2, where edit fills the dialog before its Save and Close. Returns RelationOrders after
+    ''' it, each order's rows sorted.
+    ''' </summary>
+    Private Shared Function EditAreaWithRelations(ByVal control As LoadSpoolFileControl, ByVal number As String, ByVal edit As Action(Of GUI.FrmArea)) As List(Of String)
+        OnUi(Sub()
+                 Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3)
+                 Call New IdentifyParent().RecordInsertOne(500, 10, CInt(number), 4)
+             End Sub)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             edit(area)
+                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+        TakeMessages()
+        Return RelationOrders(control).Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))).ToList()
+    End Function
+
     ''' <summary>The ruler's cells: "." plain, "[" first and "#" further positions of a field.</summary>
     Private Shared Function RulerMarks(ByVal control As LoadSpoolFileControl) As String
         Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
@@ -252,21 +274,9 @@ Public Class IdentifyAndDesignTests
         Dim control = OpenDesign()
         Dim number = NewArea(control, 2, "RENUMBER", 1)
         Dim renumbered = (CInt(number) + 5).ToString()
-        ' A second criterion, and relations with the area as parent and as child.
-        OnUi(Sub()
-                 Call New Identify With {.IdentifyCount = 1, .IdentifyIndex = 1, .Id = 500, .Number = CInt(number), .Criteria = 11, .Content = "ITEM"}.RecordInsert()
-                 Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3)
-                 Call New IdentifyParent().RecordInsertOne(500, 10, CInt(number), 4)
-             End Sub)
-        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
-                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
-                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                                                                         End Sub)))
-        OnUi(Sub()
-                 RightClickRow(control, 2)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
-             End Sub)
-        Dim orders = RelationOrders(control)
+        ' A second criterion; EditAreaWithRelations adds relations as parent and as child.
+        OnUi(Sub() Call New Identify With {.IdentifyCount = 1, .IdentifyIndex = 1, .Id = 500, .Number = CInt(number), .Criteria = 11, .Content = "ITEM"}.RecordInsert())
+        Dim orders = EditAreaWithRelations(control, number, Sub(area) Ctl(Of TextBox)(area, "Id").Text = renumbered)
         Dim counts = "select (select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = {0} or I2ARCH = {0})) || '|' || (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = {0})"
         Dim underOld = Query(String.Format(counts, number), 1)
         Dim underNew = Query(String.Format(counts, renumbered), 1)
@@ -274,7 +284,7 @@ Public Class IdentifyAndDesignTests
 
         Assert.Equal("0|0", underOld)
         Assert.Equal("2|2", underNew)
-        Assert.Equal(Enumerable.Repeat("HEADER>DETAIL HEADER>RENUMBER RENUMBER>DETAIL", 3), orders.Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))))
+        Assert.Equal(Enumerable.Repeat("HEADER>DETAIL HEADER>RENUMBER RENUMBER>DETAIL", 3), orders)
     End Sub
 
     <Fact>
@@ -283,28 +293,17 @@ Public Class IdentifyAndDesignTests
         Dim number = NewArea(control, 2, "CARRIED", 1)
         Dim renumbered = (CInt(number) + 5).ToString()
         Dim listed = 0
-        ' A field with its output-design row, and relations with the area as parent and as child.
-        OnUi(Sub()
-                 Store("insert into I4IIFP (IFDSGN, IFARNR, IFLINE, IFPOSS, IFPOSE, IFFLDI, IFLNTH, IFNAME) values (500, ?, 1, 1, 4, 10, 4, 'ITEM')", CInt(number))
-                 Store("insert into I4IDFP (DFDSGN, DFTDSG, DFARNR, DFFLDI, DFSEQU) values (500, 1, ?, 10, 10)", CInt(number))
-                 Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3)
-                 Call New IdentifyParent().RecordInsertOne(500, 10, CInt(number), 4)
-             End Sub)
-        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
-                                                                             Ctl(Of Button)(area, "BO_NEW").PerformClick()
-                                                                             Ctl(Of TextBox)(area, "Content").Text = "QTY"
-                                                                             Ctl(Of TextBox)(area, "PosInLine").Text = "33"
-                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
-                                                                             CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
-                                                                             listed = Ctl(Of ComboBox)(area, "CmbCriteria").Items.Count
-                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                                                                         End Sub)))
-        OnUi(Sub()
-                 RightClickRow(control, 2)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
-             End Sub)
-        TakeMessages()
-        Dim orders = RelationOrders(control)
+        ' A field with its output-design row; EditAreaWithRelations adds relations as parent and as child.
+        Store("insert into I4IIFP (IFDSGN, IFARNR, IFLINE, IFPOSS, IFPOSE, IFFLDI, IFLNTH, IFNAME) values (500, ?, 1, 1, 4, 10, 4, 'ITEM')", CInt(number))
+        Store("insert into I4IDFP (DFDSGN, DFTDSG, DFARNR, DFFLDI, DFSEQU) values (500, 1, ?, 10, 10)", CInt(number))
+        Dim orders = EditAreaWithRelations(control, number, Sub(area)
+                                                                Ctl(Of Button)(area, "BO_NEW").PerformClick()
+                                                                Ctl(Of TextBox)(area, "Content").Text = "QTY"
+                                                                Ctl(Of TextBox)(area, "PosInLine").Text = "33"
+                                                                Ctl(Of TextBox)(area, "Id").Text = renumbered
+                                                                CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                                                listed = Ctl(Of ComboBox)(area, "CmbCriteria").Items.Count
+                                                            End Sub)
         Dim counts = "select (select count(*) from I4IIDP where IDDSGN = 500 and IDARNR = {0}) || '|' || (select count(*) from I4IIFP where IFDSGN = 500 and IFARNR = {0}) || '|' ||" &
                      " (select count(*) from I4IDFP where DFDSGN = 500 and DFARNR = {0}) || '|' || (select count(*) from I4II2P where I2DSGN = 500 and (I2ARPA = {0} or I2ARCH = {0}))"
         Dim underOld = Query(String.Format(counts, number), 1)
@@ -314,7 +313,7 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("0|0|0|0", underOld)
         Assert.Equal("2|1|1|2", underNew)
         Assert.Equal(2, listed)
-        Assert.Equal(Enumerable.Repeat("CARRIED>DETAIL HEADER>CARRIED HEADER>DETAIL", 3), orders.Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))))
+        Assert.Equal(Enumerable.Repeat("CARRIED>DETAIL HEADER>CARRIED HEADER>DETAIL", 3), orders)
     End Sub
 
     <Fact>
