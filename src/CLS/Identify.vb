@@ -345,12 +345,14 @@ Public Class Identify
     End Sub
     ''' <summary>
     ''' Carries the area renumbering into the area's other criteria in I4IIDP and into the
-    ''' design's relations in I4II2P, where the area is parent or child.
+    ''' design's relations in I4II2P, where the area is parent or child, and into the parent number
+    ''' of the areas in I4IIHP whose parent it is.
     ''' </summary>
     Public Sub UpdateIDPAndII2PRecords(ByVal newAreaNumber As Integer)
         Record = Data.Exec("UPDATE I4IIDP SET IDARNR = ? WHERE IDDSGN = ? AND IDARNR = ?", newAreaNumber, Id, Number)
         Record = Data.Exec("UPDATE I4II2P SET I2ARPA = ? WHERE I2DSGN = ? AND I2ARPA = ?", newAreaNumber, Id, Number)
         Record = Data.Exec("UPDATE I4II2P SET I2ARCH = ? WHERE I2DSGN = ? AND I2ARCH = ?", newAreaNumber, Id, Number)
+        Record = Data.Exec("UPDATE I4IIHP SET IHPRNT = ? WHERE IHDSGN = ? AND IHPRNT = ?", newAreaNumber, Id, Number)
     End Sub
     Public Sub RecordDeleteOneRecord(ByVal DesignId As Integer, ByVal AreaNumber As Integer, ByVal Criteria As Integer)
         WInd = 1

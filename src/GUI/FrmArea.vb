@@ -84,8 +84,8 @@ Public Class FrmArea
 
         isNew = True
         ' The next criterion number for this area goes into the read-only text box in the combo's
-        ' place.
-        Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text)))))
+        ' place, read under ARValue, the number SaveData stores it under, or for a new area under Id.
+        Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Module1.DSGValue, If(CLS.Module1.ARValue > 0, CLS.Module1.ARValue, CInt(Fix(Val(Id.Text))))))
         Content.Text = ""
         CrFormat.Text = ""
         PageFrom.Text = CStr(CLS.Module1.CurrPage)

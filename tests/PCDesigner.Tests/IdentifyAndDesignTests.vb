@@ -372,6 +372,36 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub RenumberedParentTakesItsChildrenAlongAndANumberTypedBeforeNewKeepsTheNewCriterion()
+        Dim control = OpenDesign()
+        Dim parent = NewArea(control, 2, "PARENT", 1)
+        Dim child = NewArea(control, 6, "CHILD", 1)
+        Dim renumbered = (CInt(parent) + 5).ToString()
+        Store("update I4IIHP set IHPRNT = ? where IHDSGN = 500 and IHARNR = ?", CInt(parent), CInt(child))
+        ' The new number typed first, then New without saving it alone, and the new criterion saved.
+        Answers.Enqueue(DialogResult.No)
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
+                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
+                                                                             Ctl(Of Button)(area, "BO_NEW").PerformClick()
+                                                                             Ctl(Of TextBox)(area, "Content").Text = "QTY"
+                                                                             Ctl(Of TextBox)(area, "PosInLine").Text = "33"
+                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                                                                         End Sub)))
+        OnUi(Sub()
+                 RightClickRow(control, 2)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+        Dim asked = TakeMessages().Count
+        Dim stored = Query("select (select IHPRNT from I4IIHP where IHDSGN = 500 and IHARNR = " & child & ") || '|' ||" &
+                           " (select group_concat(IDCRNR) from I4IIDP where IDDSGN = 500 and IDARNR = " & renumbered & ")", 1)
+        DeleteArea(control, 6)
+        DeleteArea(control, 2)
+
+        Assert.Equal(1, asked)
+        Assert.Equal(renumbered & "|1,11", stored)
+    End Sub
+
+    <Fact>
     Public Sub DeleteAreaRemovesItsRelationsSoTheRelationsDialogOrdersByEachColumn()
         Dim control = OpenDesign()
         Dim number = NewArea(control, 2, "PARENT", 1)
