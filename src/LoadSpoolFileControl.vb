@@ -879,6 +879,23 @@ Partial Public Class LoadSpoolFileControl
         Loop
     End Sub
 
+    ''' <summary>
+    ''' Every DataSpool record and grid row of area oldArea, on every page, gets newArea; newArea 0
+    ''' clears the area and its area line.
+    ''' </summary>
+    Private Sub RenumberTab(ByVal oldArea As Integer, ByVal newArea As Integer)
+        For n As Integer = 0 To DataSpool.Length - 1
+            If Val(DataSpool(n).SORAREA) <> oldArea Then Continue For
+            DataSpool(n).SORAREA = newArea.ToString
+            If newArea = 0 Then DataSpool(n).SOALIN = (0).ToString
+        Next
+        For Each row As DataGridViewRow In dataGridView1.Rows
+            If ConvertToInt32(row.Cells(2).Value) <> oldArea Then Continue For
+            row.Cells(2).Value = If(newArea = 0, " ", newArea.ToString())
+            If newArea = 0 Then row.Cells(3).Value = " "
+        Next
+    End Sub
+
     Public Sub OPCPARENT_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCPARENT.Click
         Dim Y As New FrmOutDesign
         Y.ShowDialog()
@@ -898,8 +915,12 @@ Partial Public Class LoadSpoolFileControl
 
         FIValue = 0
         If Val(ARValue.ToString) > 0 Then
+            ' ARLine is zeroed before FrmArea opens; SaveArea sets it only when it stored the area,
+            ' however the dialog is closed.
+            ARLine = 0
             Dim Ex As New GUI.FrmArea
-            If Ex.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+            Ex.ShowDialog(Me)
+            If ARLine <= 0 Then Exit Sub
 
             Dim startRow As Integer = selRow.Index
             Dim LineCv As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
@@ -910,11 +931,11 @@ Partial Public Class LoadSpoolFileControl
                     LineCv = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(3).Value)))
                 End While
             End If
-            ' Clears every following row that carries this area number, then relabels from the
-            ' area's first row with the new ARLine. Both change the current page alone, as
-            ' UpdateTab marks only CurrPage.
+            ' Clears the following rows of this copy of the area, up to the next row whose area
+            ' line is 1, then relabels from the area's first row with the new ARLine, up to the
+            ' last grid row. Both change the current page alone, as UpdateTab marks only CurrPage.
             Dim firstRow As Integer = startRow
-            While startRow < dataGridView1.Rows.Count AndAlso newAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value)))
+            While startRow < dataGridView1.Rows.Count AndAlso newAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value))) AndAlso (startRow = firstRow OrElse Val(dataGridView1.Rows(startRow).Cells(3).Value) <> 1)
                 UpdateTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), 0, 0)
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
                 dataGridView1.Rows(startRow).Cells(3).Value = " "
@@ -923,6 +944,7 @@ Partial Public Class LoadSpoolFileControl
 
             startRow = firstRow
             For z As Integer = 1 To ARLine
+                If startRow >= dataGridView1.Rows.Count Then Exit For
                 dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
                 dataGridView1.Rows(startRow).Cells(2).Style.ForeColor = Color.Red
@@ -930,6 +952,8 @@ Partial Public Class LoadSpoolFileControl
                 UpdateTab(Convert.ToInt32(dataGridView1.Rows(startRow).Cells(1).Value), Convert.ToInt32(dataGridView1.Rows(startRow).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(startRow).Cells(3).Value))
                 startRow += 1
             Next
+            ' A new number goes to the area's rows on every page.
+            If ARValue <> newAreaNumber Then RenumberTab(newAreaNumber, ARValue)
             BO_SAVE.Enabled = True
         End If
     End Sub
@@ -951,18 +975,8 @@ Partial Public Class LoadSpoolFileControl
             Dim newLine As Integer = ConvertToInt32(selRow.Cells(2).Value)
             Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
             ARValue = newAreaNumber
-            Dim cvValueToBeDeleted As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
-            While startRow < dataGridView1.Rows.Count AndAlso newLine = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
-                If Not (newLine <> newAreaNumber OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
-                    cvValueToBeDeleted = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
-                    DeleteTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value))
-                    dataGridView1.Rows(startRow).Cells(2).Value = " "
-                    dataGridView1.Rows(startRow).Cells(3).Value = " "
-                Else
-                    Exit While
-                End If
-                startRow += 1
-            End While
+            ' Every copy of the area, on every page, loses its marks.
+            RenumberTab(newAreaNumber, 0)
             BO_SAVE.Enabled = True
         End If
 

@@ -354,21 +354,69 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
-    Public Sub EditAreaLeavesTheAreaOnItsLinesOfEveryPage()
+    Public Sub EditAndDeleteAreaChangeEveryCopyOfTheAreaOnEveryPageOnceTheDialogStoredIt()
         Dim control = OpenDesign()
         Dim form = MainWindow()
         Dim marks = Function() GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
         Dim loaded = marks()
-        ' Opened from HEADER's second line, saved unchanged; the spool file is then saved and reloaded.
-        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub() Ctl(Of Button)(area, "btnSaveClose").PerformClick())))
+        Dim editArea = Sub(row As Integer, edit As Action(Of GUI.FrmArea))
+                           WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub() edit(area))))
+                           OnUi(Sub()
+                                    RightClickRow(control, row)
+                                    Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+                                End Sub)
+                       End Sub
+        TakeMessages()
+        ' HEADER saved unchanged from its second line and DETAIL from its first copy on page 1;
+        ' HEADER given DETAIL's number, refused.
+        editArea(1, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
+        editArea(3, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
+        editArea(0, Sub(area)
+                        Ctl(Of TextBox)(area, "Id").Text = "20"
+                        Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                    End Sub)
+        Dim refused = TakeMessages()
+        Dim unchanged = marks()
+        ' DETAIL renumbered 25 and the dialog closed by its title bar; then its copy on the last line
+        ' of page 3 given 3 lines.
+        editArea(3, Sub(area)
+                        Ctl(Of TextBox)(area, "Id").Text = "25"
+                        CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                        area.Close()
+                    End Sub)
+        editArea(16, Sub(area)
+                         Ctl(Of TextBox)(area, "Lines").Text = "3"
+                         Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                     End Sub)
+        ' A new area on page 1 line 7, inserted again on page 2 line 6, then deleted on page 1.
+        Dim number = NewArea(control, 6, "ONCE", 1)
+        WhenShown(Of FrmAreaGridLines)(Sub(pick)
+                                           Dim list = Ctl(Of ListView)(pick, "FieldGrid")
+                                           list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = number)
+                                           CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
+                                       End Sub)
         OnUi(Sub()
-                 RightClickRow(control, 1)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+                 RightClickRow(control, 12)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
+             End Sub)
+        DeleteArea(control, 6)
+        OnUi(Sub()
                  DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
                  DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
              End Sub)
+        Dim reloaded = marks()
+        ' DETAIL back to 20 and 1 line for the other tests.
+        editArea(3, Sub(area)
+                        Ctl(Of TextBox)(area, "Id").Text = "20"
+                        Ctl(Of TextBox)(area, "Lines").Text = "1"
+                        Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                    End Sub)
+        Dim expected = loaded.Select(Function(row) row.Replace("|20|", "|25|")).ToList()
+        expected(17) = "3|5|25|2"
 
-        Assert.Equal(loaded, marks())
+        Assert.Equal({Caption("frmArea", "SameAreaNumberMessage")}, refused)
+        Assert.Equal(loaded, unchanged)
+        Assert.Equal(expected, reloaded)
     End Sub
 
     <Fact>
