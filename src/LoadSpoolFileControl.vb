@@ -972,7 +972,6 @@ Partial Public Class LoadSpoolFileControl
             Dim startRow As Integer = selRow.Index
             Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
-            Dim newLine As Integer = ConvertToInt32(selRow.Cells(2).Value)
             Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
             ARValue = newAreaNumber
             ' Every copy of the area, on every page, loses its marks.

@@ -119,6 +119,15 @@ Public Class IdentifyAndDesignTests
         Return orders
     End Function
 
+    ''' <summary>Row menu "Edit Area" on the row; edit runs on the dialog once it shows and closes it.</summary>
+    Private Shared Sub EditArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer, ByVal edit As Action(Of GUI.FrmArea))
+        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub() edit(area))))
+        OnUi(Sub()
+                 RightClickRow(control, row)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
+             End Sub)
+    End Sub
+
     ''' <summary>
     ''' Relations with the area as parent of DETAIL and as child of HEADER, then row menu "Edit Area"
     ''' on row 2, where edit fills the dialog before its Save and Close. Returns RelationOrders after
@@ -129,14 +138,10 @@ Public Class IdentifyAndDesignTests
                  Call New IdentifyParent().RecordInsertOne(500, CInt(number), 20, 3)
                  Call New IdentifyParent().RecordInsertOne(500, 10, CInt(number), 4)
              End Sub)
-        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
-                                                                             edit(area)
-                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                                                                         End Sub)))
-        OnUi(Sub()
-                 RightClickRow(control, 2)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
-             End Sub)
+        EditArea(control, 2, Sub(area)
+                                 edit(area)
+                                 Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                             End Sub)
         TakeMessages()
         Return RelationOrders(control).Select(Function(o) String.Join(" ", o.Split(" "c).OrderBy(Function(r) r))).ToList()
     End Function
@@ -359,35 +364,28 @@ Public Class IdentifyAndDesignTests
         Dim form = MainWindow()
         Dim marks = Function() GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
         Dim loaded = marks()
-        Dim editArea = Sub(row As Integer, edit As Action(Of GUI.FrmArea))
-                           WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub() edit(area))))
-                           OnUi(Sub()
-                                    RightClickRow(control, row)
-                                    Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
-                                End Sub)
-                       End Sub
         TakeMessages()
         ' HEADER saved unchanged from its second line and DETAIL from its first copy on page 1;
         ' HEADER given DETAIL's number, refused.
-        editArea(1, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
-        editArea(3, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
-        editArea(0, Sub(area)
-                        Ctl(Of TextBox)(area, "Id").Text = "20"
-                        Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                    End Sub)
+        EditArea(control, 1, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
+        EditArea(control, 3, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
+        EditArea(control, 0, Sub(area)
+                                 Ctl(Of TextBox)(area, "Id").Text = "20"
+                                 Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                             End Sub)
         Dim refused = TakeMessages()
         Dim unchanged = marks()
         ' DETAIL renumbered 25 and the dialog closed by its title bar; then its copy on the last line
         ' of page 3 given 3 lines.
-        editArea(3, Sub(area)
-                        Ctl(Of TextBox)(area, "Id").Text = "25"
-                        CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
-                        area.Close()
-                    End Sub)
-        editArea(16, Sub(area)
-                         Ctl(Of TextBox)(area, "Lines").Text = "3"
-                         Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                     End Sub)
+        EditArea(control, 3, Sub(area)
+                                 Ctl(Of TextBox)(area, "Id").Text = "25"
+                                 CallPrivate(area, "BO_SAVECR_Click", area, EventArgs.Empty)
+                                 area.Close()
+                             End Sub)
+        EditArea(control, 16, Sub(area)
+                                  Ctl(Of TextBox)(area, "Lines").Text = "3"
+                                  Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                              End Sub)
         ' A new area on page 1 line 7, inserted again on page 2 line 6, then deleted on page 1.
         Dim number = NewArea(control, 6, "ONCE", 1)
         WhenShown(Of FrmAreaGridLines)(Sub(pick)
@@ -406,11 +404,11 @@ Public Class IdentifyAndDesignTests
              End Sub)
         Dim reloaded = marks()
         ' DETAIL back to 20 and 1 line for the other tests.
-        editArea(3, Sub(area)
-                        Ctl(Of TextBox)(area, "Id").Text = "20"
-                        Ctl(Of TextBox)(area, "Lines").Text = "1"
-                        Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                    End Sub)
+        EditArea(control, 3, Sub(area)
+                                 Ctl(Of TextBox)(area, "Id").Text = "20"
+                                 Ctl(Of TextBox)(area, "Lines").Text = "1"
+                                 Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                             End Sub)
         Dim expected = loaded.Select(Function(row) row.Replace("|20|", "|25|")).ToList()
         expected(17) = "3|5|25|2"
 
@@ -428,17 +426,13 @@ Public Class IdentifyAndDesignTests
         Store("update I4IIHP set IHPRNT = ? where IHDSGN = 500 and IHARNR = ?", CInt(parent), CInt(child))
         ' The new number typed first, then New without saving it alone, and the new criterion saved.
         Answers.Enqueue(DialogResult.No)
-        WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
-                                                                             Ctl(Of TextBox)(area, "Id").Text = renumbered
-                                                                             Ctl(Of Button)(area, "BO_NEW").PerformClick()
-                                                                             Ctl(Of TextBox)(area, "Content").Text = "QTY"
-                                                                             Ctl(Of TextBox)(area, "PosInLine").Text = "33"
-                                                                             Ctl(Of Button)(area, "btnSaveClose").PerformClick()
-                                                                         End Sub)))
-        OnUi(Sub()
-                 RightClickRow(control, 2)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCEDITA").PerformClick()
-             End Sub)
+        EditArea(control, 2, Sub(area)
+                                 Ctl(Of TextBox)(area, "Id").Text = renumbered
+                                 Ctl(Of Button)(area, "BO_NEW").PerformClick()
+                                 Ctl(Of TextBox)(area, "Content").Text = "QTY"
+                                 Ctl(Of TextBox)(area, "PosInLine").Text = "33"
+                                 Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                             End Sub)
         Dim asked = TakeMessages().Count
         Dim stored = Query("select (select IHPRNT from I4IIHP where IHDSGN = 500 and IHARNR = " & child & ") || '|' ||" &
                            " (select group_concat(IDCRNR) from I4IIDP where IDDSGN = 500 and IDARNR = " & renumbered & ")", 1)
