@@ -639,6 +639,8 @@ Partial Public Class LoadSpoolFileControl
         Dim startRow As Integer = selRow.Index
 
         For z As Integer = 1 To ARLine
+            ' Stops at the last grid row or at the end of the page, as UpdateTab marks only CurrPage.
+            If startRow >= dataGridView1.Rows.Count OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(0).Value) <> CurrPage Then Exit For
 
             dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
             dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
@@ -674,8 +676,9 @@ Partial Public Class LoadSpoolFileControl
         Dim AreaValue As Integer = ARLine
 
         For z As Integer = 1 To AreaValue
-            ' Stops at the last grid row when the area has more lines than rows remain.
-            If startRow >= dataGridView1.Rows.Count Then Exit For
+            ' Stops at the last grid row or at the end of the page when the area has more lines than
+            ' rows remain there.
+            If startRow >= dataGridView1.Rows.Count OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(0).Value) <> CurrPage Then Exit For
 
             dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
             dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
@@ -908,6 +911,7 @@ Partial Public Class LoadSpoolFileControl
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
 
+        CurrPage = ConvertToInt32(selRow.Cells(0).Value)
         ARValue = ConvertToInt32(selRow.Cells(2).Value)
         DSGValue = Design_Renamed.RecordReadFromCombo(CmbDesign.Text)
         LineContent = selRow.Cells(4).Value.ToString()
@@ -933,7 +937,7 @@ Partial Public Class LoadSpoolFileControl
             End If
             ' Clears the following rows of this copy of the area, up to the next row whose area
             ' line is 1, then relabels from the area's first row with the new ARLine, up to the
-            ' last grid row. Both change the current page alone, as UpdateTab marks only CurrPage.
+            ' last row of the page. Both change the current page alone, as UpdateTab marks only CurrPage.
             Dim firstRow As Integer = startRow
             While startRow < dataGridView1.Rows.Count AndAlso newAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value))) AndAlso (startRow = firstRow OrElse Val(dataGridView1.Rows(startRow).Cells(3).Value) <> 1)
                 UpdateTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), 0, 0)
@@ -944,7 +948,7 @@ Partial Public Class LoadSpoolFileControl
 
             startRow = firstRow
             For z As Integer = 1 To ARLine
-                If startRow >= dataGridView1.Rows.Count Then Exit For
+                If startRow >= dataGridView1.Rows.Count OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(0).Value) <> CurrPage Then Exit For
                 dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
                 dataGridView1.Rows(startRow).Cells(2).Style.ForeColor = Color.Red

@@ -93,6 +93,27 @@ Public Class IdentifyAndDesignTests
         Return number
     End Function
 
+    ''' <summary>Row menu "Insert Existing Area" on the row, where the area of this number is picked from the list.</summary>
+    Private Shared Sub InsertArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer, ByVal number As String)
+        WhenShown(Of FrmAreaGridLines)(Sub(pick)
+                                           Dim list = Ctl(Of ListView)(pick, "FieldGrid")
+                                           list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = number)
+                                           CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
+                                       End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, row)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
+             End Sub)
+    End Sub
+
+    ''' <summary>The ribbon's Save, then its Load Design.</summary>
+    Private Shared Sub SaveAndLoadDesign(ByVal form As GUI.MainForm)
+        OnUi(Sub()
+                 DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
+                 DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
+             End Sub)
+    End Sub
+
     ''' <summary>Row menu "Delete Area" on the row.</summary>
     Private Shared Sub DeleteArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer)
         OnUi(Sub()
@@ -388,20 +409,9 @@ Public Class IdentifyAndDesignTests
                               End Sub)
         ' A new area on page 1 line 7, inserted again on page 2 line 6, then deleted on page 1.
         Dim number = NewArea(control, 6, "ONCE", 1)
-        WhenShown(Of FrmAreaGridLines)(Sub(pick)
-                                           Dim list = Ctl(Of ListView)(pick, "FieldGrid")
-                                           list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = number)
-                                           CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
-                                       End Sub)
-        OnUi(Sub()
-                 RightClickRow(control, 12)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
-             End Sub)
+        InsertArea(control, 12, number)
         DeleteArea(control, 6)
-        OnUi(Sub()
-                 DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
-                 DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
-             End Sub)
+        SaveAndLoadDesign(form)
         Dim reloaded = marks()
         ' DETAIL back to 20 and 1 line for the other tests.
         EditArea(control, 3, Sub(area)
@@ -414,6 +424,38 @@ Public Class IdentifyAndDesignTests
 
         Assert.Equal({Caption("frmArea", "SameAreaNumberMessage")}, refused)
         Assert.Equal(loaded, unchanged)
+        Assert.Equal(expected, reloaded)
+    End Sub
+
+    <Fact>
+    Public Sub NewInsertedAndEditedAreasStopAtTheEndOfTheirPage()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        Dim marks = Function() GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
+        Dim loaded = marks()
+        ' A three-line area on the last grid row (page 3 line 5), inserted again on the last line of
+        ' page 2; then DETAIL on page 2 line 5 given 3 lines.
+        Dim number = NewArea(control, 17, "LASTLINES", 3)
+        InsertArea(control, 12, number)
+        Dim inserted = marks()
+        EditArea(control, 11, Sub(area)
+                                  Ctl(Of TextBox)(area, "Lines").Text = "3"
+                                  Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                              End Sub)
+        SaveAndLoadDesign(form)
+        Dim reloaded = marks()
+        ' DETAIL back to 1 line for the other tests.
+        EditArea(control, 11, Sub(area)
+                                  Ctl(Of TextBox)(area, "Lines").Text = "1"
+                                  Ctl(Of Button)(area, "btnSaveClose").PerformClick()
+                              End Sub)
+        DeleteArea(control, 17)
+        Dim expected = loaded.ToList()
+        expected(12) = "2|6|" & number & "|1"
+        expected(17) = "3|5|" & number & "|1"
+
+        Assert.Equal(expected, inserted)
+        expected(12) = "2|6|20|2"
         Assert.Equal(expected, reloaded)
     End Sub
 
@@ -502,18 +544,9 @@ Public Class IdentifyAndDesignTests
     Public Sub InsertedAreaIsSavedToTheSpoolFileAndReloadedWithItsRuler()
         Dim control = OpenDesign()
         Dim form = MainWindow()
-        WhenShown(Of FrmAreaGridLines)(Sub(pick)
-                                           Dim list = Ctl(Of ListView)(pick, "FieldGrid")
-                                           list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = "20")
-                                           CallPrivate(pick, "FieldGrid_DoubleClick", list, EventArgs.Empty)
-                                       End Sub)
-        OnUi(Sub()
-                 Ctl(Of CheckBox)(control, "Check1").Checked = True
-                 RightClickRow(control, 6)
-                 Ctl(Of ToolStripMenuItem)(control, "OPCINSA").PerformClick()
-                 DirectCast(RibbonControl(form, "Save"), Button).PerformClick()
-                 DirectCast(RibbonControl(form, "Load Design"), Button).PerformClick()
-             End Sub)
+        OnUi(Sub() Ctl(Of CheckBox)(control, "Check1").Checked = True)
+        InsertArea(control, 6, "20")
+        SaveAndLoadDesign(form)
         Dim saved = File.ReadAllLines(Path.Combine(form.Param.TempFolder, "I4ISOP"))(6)
         ' The saved text is padded to 225 positions; the ruler of a reloaded line shows its fields.
         Dim marks = OnUi(Function()
