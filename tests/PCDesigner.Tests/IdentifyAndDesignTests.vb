@@ -34,6 +34,11 @@ Public Class IdentifyAndDesignTests
                         .Select(Function(row) String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(cell) CStr(cell.Value)))).ToList())
     End Function
 
+    ''' <summary>Each grid row as "page|line|area|area line".</summary>
+    Private Shared Function AreaMarks(ByVal control As LoadSpoolFileControl) As List(Of String)
+        Return GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
+    End Function
+
     ''' <summary>A control of a designer file, declared WithEvents (field "_name") or not.</summary>
     Private Shared Function Ctl(Of T)(ByVal owner As Object, ByVal name As String) As T
         Dim events = owner.GetType().GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
@@ -383,8 +388,7 @@ Public Class IdentifyAndDesignTests
     Public Sub EditAndDeleteAreaChangeEveryCopyOfTheAreaOnEveryPageOnceTheDialogStoredIt()
         Dim control = OpenDesign()
         Dim form = MainWindow()
-        Dim marks = Function() GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
-        Dim loaded = marks()
+        Dim loaded = AreaMarks(control)
         TakeMessages()
         ' HEADER saved unchanged from its second line and DETAIL from its first copy on page 1;
         ' HEADER given DETAIL's number, refused.
@@ -395,7 +399,7 @@ Public Class IdentifyAndDesignTests
                                  Ctl(Of Button)(area, "btnSaveClose").PerformClick()
                              End Sub)
         Dim refused = TakeMessages()
-        Dim unchanged = marks()
+        Dim unchanged = AreaMarks(control)
         ' DETAIL renumbered 25 and the dialog closed by its title bar; then its copy on the last line
         ' of page 3 given 3 lines.
         EditArea(control, 3, Sub(area)
@@ -412,7 +416,7 @@ Public Class IdentifyAndDesignTests
         InsertArea(control, 12, number)
         DeleteArea(control, 6)
         SaveAndLoadDesign(form)
-        Dim reloaded = marks()
+        Dim reloaded = AreaMarks(control)
         ' DETAIL back to 20 and 1 line for the other tests.
         EditArea(control, 3, Sub(area)
                                  Ctl(Of TextBox)(area, "Id").Text = "20"
@@ -431,19 +435,18 @@ Public Class IdentifyAndDesignTests
     Public Sub NewInsertedAndEditedAreasStopAtTheEndOfTheirPage()
         Dim control = OpenDesign()
         Dim form = MainWindow()
-        Dim marks = Function() GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
-        Dim loaded = marks()
+        Dim loaded = AreaMarks(control)
         ' A three-line area on the last grid row (page 3 line 5), inserted again on the last line of
         ' page 2; then DETAIL on page 2 line 5 given 3 lines.
         Dim number = NewArea(control, 17, "LASTLINES", 3)
         InsertArea(control, 12, number)
-        Dim inserted = marks()
+        Dim inserted = AreaMarks(control)
         EditArea(control, 11, Sub(area)
                                   Ctl(Of TextBox)(area, "Lines").Text = "3"
                                   Ctl(Of Button)(area, "btnSaveClose").PerformClick()
                               End Sub)
         SaveAndLoadDesign(form)
-        Dim reloaded = marks()
+        Dim reloaded = AreaMarks(control)
         ' DETAIL back to 1 line for the other tests.
         EditArea(control, 11, Sub(area)
                                   Ctl(Of TextBox)(area, "Lines").Text = "1"
