@@ -640,7 +640,7 @@ Partial Public Class LoadSpoolFileControl
 
         For z As Integer = 1 To ARLine
             ' Stops at the last grid row or at the end of the page, as UpdateTab marks only CurrPage.
-            If startRow >= dataGridView1.Rows.Count OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(0).Value) <> CurrPage Then Exit For
+            If Not RowOnCurrPage(startRow) Then Exit For
 
             dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
             dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
@@ -678,7 +678,7 @@ Partial Public Class LoadSpoolFileControl
         For z As Integer = 1 To AreaValue
             ' Stops at the last grid row or at the end of the page when the area has more lines than
             ' rows remain there.
-            If startRow >= dataGridView1.Rows.Count OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(0).Value) <> CurrPage Then Exit For
+            If Not RowOnCurrPage(startRow) Then Exit For
 
             dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
             dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
@@ -864,6 +864,14 @@ Partial Public Class LoadSpoolFileControl
         Loop
     End Sub
 
+    ''' <summary>
+    ''' True when the grid has this row and it lies on CurrPage, the page UpdateTab marks. An area's
+    ''' relabel loops stop at the first row for which it is False.
+    ''' </summary>
+    Private Function RowOnCurrPage(ByVal rowIndex As Integer) As Boolean
+        Return rowIndex < dataGridView1.Rows.Count AndAlso ConvertToInt32(dataGridView1.Rows(rowIndex).Cells(0).Value) = CurrPage
+    End Function
+
     Private Sub UpdateTab(ByVal LineNumber As Integer, ByVal Area As Integer, ByVal Line As Integer)
         i = 0
         Do While i <= DataSpool.Length - 1
@@ -948,7 +956,7 @@ Partial Public Class LoadSpoolFileControl
 
             startRow = firstRow
             For z As Integer = 1 To ARLine
-                If startRow >= dataGridView1.Rows.Count OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(0).Value) <> CurrPage Then Exit For
+                If Not RowOnCurrPage(startRow) Then Exit For
                 dataGridView1.Rows(startRow).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(startRow).Cells(3).Value = z.ToString()
                 dataGridView1.Rows(startRow).Cells(2).Style.ForeColor = Color.Red
