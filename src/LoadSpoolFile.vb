@@ -252,6 +252,8 @@ Public Partial Class LoadSpoolFile
         For m = 0 To MaxColValue - 1
             Me.Ruler.Columns.Add("", (m + 1).ToString())
             Me.Ruler.Columns(m).Width = 25
+            ' Ids of the line shown before are dropped, so only this line's fields are found.
+            Me.TabRuler(m) = Nothing
         Next
 
         Me.Ruler.Rows.Add()
@@ -459,12 +461,14 @@ Public Partial Class LoadSpoolFile
             Dim start As Integer = currrow.Index
 
             For i As Integer = 1 To ARLine
+                ' Stops at the last grid row or at the end of the page, as UpdateTab marks only CurrPage.
+                If start >= dataGridView1.Rows.Count OrElse ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(0).Value, String)) <> CurrPage Then Exit For
                 dataGridView1.Rows(start).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(start).Cells(3).Value = i.ToString()
 
                 dataGridView1.Rows(start).Cells(2).Style.ForeColor = Color.Red
                 dataGridView1.Rows(start).Cells(3).Style.ForeColor = Color.Red
-                UpdateTab(Convert.ToInt32(dataGridView1.Rows(start).Cells(0).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(3).Value))
+                UpdateTab(Convert.ToInt32(dataGridView1.Rows(start).Cells(1).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(3).Value))
                 start += 1
             Next
             BO_SAVE.Enabled = True
@@ -488,15 +492,15 @@ Public Partial Class LoadSpoolFile
         Dim start As Integer = currrow.Index
         Dim max As Integer = ARLine
         For i As Integer = 1 To max
-            ' Rows past the end of the grid are skipped, so an area longer than the remaining rows
-            ' is cut short.
-            If start < dataGridView1.Rows.Count Then
+            ' Rows past the end of the grid or of the page are skipped, so an area longer than the
+            ' remaining rows is cut short.
+            If start < dataGridView1.Rows.Count AndAlso ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(0).Value, String)) = CurrPage Then
                 dataGridView1.Rows(start).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(start).Cells(3).Value = i.ToString()
 
                 dataGridView1.Rows(start).Cells(2).Style.ForeColor = Color.Red
                 dataGridView1.Rows(start).Cells(3).Style.ForeColor = Color.Red
-                UpdateTab(Convert.ToInt32(dataGridView1.Rows(start).Cells(0).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(3).Value))
+                UpdateTab(Convert.ToInt32(dataGridView1.Rows(start).Cells(1).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(3).Value))
             End If
             start += 1
         Next
@@ -554,8 +558,8 @@ Public Partial Class LoadSpoolFile
         ' row.
         dataGridView1.Rows(e.RowIndex).Selected = True
         Dim row As DataGridViewRow = dataGridView1.Rows(e.RowIndex)
-        CurrentPage = ConvertToInt32(DirectCast(row.Cells(0).Value, String))
-        CurrentLine = ConvertToInt32(DirectCast(row.Cells(1).Value, String))
+        CurrPage = ConvertToInt32(DirectCast(row.Cells(0).Value, String))
+        CurrLine = ConvertToInt32(DirectCast(row.Cells(1).Value, String))
         ARValue = ConvertToInt32(DirectCast(row.Cells(2).Value, String))
         SetContextMenu()
     End Sub
@@ -585,7 +589,7 @@ Public Partial Class LoadSpoolFile
             OPCEDITF.Enabled = False
             OPCDELF.Enabled = False
             OPCCLEA.Enabled = False
-            OPCCLEA.Enabled = False
+            OPCINSA.Enabled = True
             OPCNEWA.Enabled = True
             OPCEDITA.Enabled = False
             OPCDELA.Enabled = False
@@ -609,10 +613,11 @@ Public Partial Class LoadSpoolFile
     End Sub
 
     Private Sub dataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+        If e.RowIndex = -1 Then Exit Sub
         dataGridView1.Rows(e.RowIndex).Selected = True
         Dim row As DataGridViewRow = dataGridView1.Rows(e.RowIndex)
-        CurrentPage = ConvertToInt32(DirectCast(row.Cells(0).Value, String))
-        CurrentLine = ConvertToInt32(DirectCast(row.Cells(1).Value, String))
+        CurrPage = ConvertToInt32(DirectCast(row.Cells(0).Value, String))
+        CurrLine = ConvertToInt32(DirectCast(row.Cells(1).Value, String))
         ARValue = ConvertToInt32(DirectCast(row.Cells(2).Value, String))
     End Sub
 
@@ -635,8 +640,8 @@ Public Partial Class LoadSpoolFile
     End Sub
 
     ''' <summary>
-    ''' Resets area and area line to 0 on records matching spool line, area and area line. The page
-    ''' is not compared, so matching records on any page are cleared.
+    ''' Resets area and area line to 0 on records of page CurrPage matching spool line, area and
+    ''' area line.
     ''' </summary>
     Private Sub DeleteTab(ByVal LineNumber As Integer, ByVal Area As Integer, ByVal Line As Integer)
         i = 0
@@ -644,7 +649,7 @@ Public Partial Class LoadSpoolFile
         ' are Nothing, and Double.Parse would throw on them.
         While i <= DataSpool.Length - 1 - 1
             If Val(DataSpool(i).SOPLNN) = Val(LineNumber.ToString()) AndAlso Double.Parse(DataSpool(i).SORAREA) = Val(Area.ToString()) _
-            AndAlso Double.Parse(DataSpool(i).SOALIN) = Val(Line.ToString()) Then
+            AndAlso Double.Parse(DataSpool(i).SOALIN) = Val(Line.ToString()) AndAlso CurrPage = Val(DataSpool(i).SOPAGN) Then
                 DataSpool(i).SORAREA = 0.ToString()
                 DataSpool(i).SOALIN = 0.ToString()
             End If
@@ -709,22 +714,23 @@ Public Partial Class LoadSpoolFile
             End While
         End If
 
-        While start < dataGridView1.Rows.Count AndAlso KeepArea = CInt(Fix(Val(dataGridView1.Rows(start).Cells(2).Value)))
+        ' Clears this copy of the area from its first row, up to the next row whose area line is 1,
+        ' then writes the edited area again from that first row, up to the last row of the page.
+        Dim firstRow As Integer = start
+        While start < dataGridView1.Rows.Count AndAlso KeepArea = CInt(Fix(Val(dataGridView1.Rows(start).Cells(2).Value))) AndAlso (start = firstRow OrElse Val(dataGridView1.Rows(start).Cells(3).Value) <> 1)
             DeleteTab(ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(1).Value, String)), ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(2).Value, String)), ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(3).Value, String)))
             dataGridView1.Rows(start).Cells(2).Value = " "
             dataGridView1.Rows(start).Cells(3).Value = " "
             start += 1
         End While
-        ' The old block was cleared from its first row, but the edited area is written again from
-        ' the selected row. When the selected row was not the first, the lines above it lose the
-        ' area.
-        start = currrow.Index
+        start = firstRow
         For i = 1 To ARLine
+            If start >= dataGridView1.Rows.Count OrElse ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(0).Value, String)) <> CurrPage Then Exit For
             dataGridView1.Rows(start).Cells(2).Value = ARValue.ToString()
             dataGridView1.Rows(start).Cells(3).Value = i.ToString()
             dataGridView1.Rows(start).Cells(2).Style.ForeColor = Color.Red
             dataGridView1.Rows(start).Cells(3).Style.ForeColor = Color.Red
-            UpdateTab(Convert.ToInt32(dataGridView1.Rows(start).Cells(0).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(3).Value))
+            UpdateTab(Convert.ToInt32(dataGridView1.Rows(start).Cells(1).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(2).Value), Convert.ToInt32(dataGridView1.Rows(start).Cells(3).Value))
             start += 1
         Next
         BO_SAVE.Enabled = True
@@ -747,7 +753,6 @@ Public Partial Class LoadSpoolFile
         Dim file As String = MainForm.Param.TempFolder & "\I4ISOP"
         ' A missing spool file leaves both grids as they were.
         If Not Files_Renamed.FileExist(file) Then
-            Files_Renamed = Nothing
             Exit Sub
         End If
 
@@ -914,7 +919,8 @@ Public Partial Class LoadSpoolFile
         Me.dataGridView1.DataSource = gCollectionOfRows
         For Each column As DataGridViewColumn In Me.dataGridView1.Columns
             column.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
-            column.Width = 70
+            ' Not below the MinimumWidth that ColumnAdded sets, which Mono's grid refuses.
+            column.Width = Math.Max(70, column.MinimumWidth)
 
             If column.HeaderText = "Line1" Then
                 column.HeaderText = "Line"
@@ -953,8 +959,8 @@ Public Partial Class LoadSpoolFile
         FileClose(1)
 
         ' This is an estimate: file size divided by the longest of the first 51 lines. For
-        ' example, 100000 bytes with a longest line of 250 gives 400. An empty file leaves maxlen
-        ' at 0, and the integer division throws.
+        ' example, 100000 bytes with a longest line of 250 gives 400. An empty file gives 0.
+        If maxlen = 0 Then Return 0
         Return CInt(filesize \ maxlen)
     End Function
 

@@ -849,10 +849,10 @@ Partial Public Class LoadSpoolFileControl
     Private Sub DeleteTab(ByVal LineNumber As Integer, ByVal Area As Integer, ByVal Line As Integer)
         i = 0
         ' The bound stops one short of the last element, the empty SpoolType left by the load,
-        ' whose Nothing fields would make Double.Parse throw. Matching ignores the page, so the
-        ' given area line is cleared on every page where that line number carries it.
+        ' whose Nothing fields would make Double.Parse throw. Only records of page CurrPage are
+        ' cleared, as UpdateTab marks only CurrPage.
         Do While i <= DataSpool.Length - 1 - 1
-            If Val(DataSpool(i).SOPLNN) <> Val(LineNumber.ToString) OrElse Double.Parse(DataSpool(i).SORAREA) <> Val(Area.ToString) OrElse Double.Parse(DataSpool(i).SOALIN) <> Val(Line.ToString) Then
+            If Val(DataSpool(i).SOPLNN) <> Val(LineNumber.ToString) OrElse Double.Parse(DataSpool(i).SORAREA) <> Val(Area.ToString) OrElse Double.Parse(DataSpool(i).SOALIN) <> Val(Line.ToString) OrElse CurrPage <> Val(DataSpool(i).SOPAGN) Then
                 i += 1
                 Continue Do
             End If
@@ -1280,8 +1280,8 @@ TaleTale:
         FileClose(1)
 
         ' The result is file length over the longest line, ignoring line breaks. For example,
-        ' 10,000 bytes with a 250-character line gives 40. An empty file leaves LineLenName at 0,
-        ' and this division throws DivideByZeroException.
+        ' 10,000 bytes with a 250-character line gives 40. An empty file gives 0.
+        If LineLenName = 0 Then Return 0
         Return NumLen \ LineLenName
     End Function
 
@@ -1674,7 +1674,7 @@ TaleTale:
         Else
             Dim puntoTx As System.Drawing.Point
             puntoTx = Ruler.PointToScreen(e.Location)
-            RulerMenuStrip.Show(pnt)
+            RulerMenuStrip.Show(puntoTx)
         End If
     End Sub
 

@@ -24,18 +24,31 @@ Public Class IdentifyAndDesignTests
                     End Function)
     End Function
 
-    Private Shared Function Grid(ByVal control As LoadSpoolFileControl) As DataGridView
-        Return Field(Of DataGridView)(control, "_dataGridView1")
+    ''' <summary>
+    ''' The Identify and Design form (LoadSpoolFile), created as the ribbon's "Identify and Design
+    ''' Form" creates it, once OpenDesign has chosen the host design; its Load loads the spool file.
+    ''' </summary>
+    Private Shared Function OpenDesignForm() As LoadSpoolFile
+        OpenDesign()
+        Return OnUi(Function()
+                        Dim designForm As New LoadSpoolFile
+                        designForm.Show()
+                        Return designForm
+                    End Function)
+    End Function
+
+    Private Shared Function Grid(ByVal control As Control) As DataGridView
+        Return Ctl(Of DataGridView)(control, "dataGridView1")
     End Function
 
     ''' <summary>Each grid row as "page|line|area|area line|text".</summary>
-    Private Shared Function GridRows(ByVal control As LoadSpoolFileControl) As List(Of String)
+    Private Shared Function GridRows(ByVal control As Control) As List(Of String)
         Return OnUi(Function() Grid(control).Rows.Cast(Of DataGridViewRow) _
                         .Select(Function(row) String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(cell) CStr(cell.Value)))).ToList())
     End Function
 
     ''' <summary>Each grid row as "page|line|area|area line".</summary>
-    Private Shared Function AreaMarks(ByVal control As LoadSpoolFileControl) As List(Of String)
+    Private Shared Function AreaMarks(ByVal control As Control) As List(Of String)
         Return GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
     End Function
 
@@ -64,25 +77,25 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     ''' <summary>Makes the grid row the current one, as a click on it does.</summary>
-    Private Shared Sub ClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
+    Private Shared Sub ClickRow(ByVal control As Control, ByVal index As Integer)
         Grid(control).CurrentCell = Grid(control).Rows(index).Cells(4)
     End Sub
 
     ''' <summary>A right-click on the grid row, as Mono's grid reports it: the row becomes current, then the click.</summary>
-    Private Shared Sub RightClickRow(ByVal control As LoadSpoolFileControl, ByVal index As Integer)
+    Private Shared Sub RightClickRow(ByVal control As Control, ByVal index As Integer)
         ClickRow(control, index)
         CallPrivate(Grid(control), "OnCellMouseClick", New DataGridViewCellMouseEventArgs(4, index, 0, 0, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0)))
     End Sub
 
     ''' <summary>A click on the ruler's column, as Mono's grid reports it: the cell becomes current, then the click.</summary>
-    Private Shared Sub ClickRuler(ByVal control As LoadSpoolFileControl, ByVal column As Integer)
+    Private Shared Sub ClickRuler(ByVal control As Control, ByVal column As Integer)
         Dim ruler = Ctl(Of DataGridView)(control, "Ruler")
         ruler.CurrentCell = ruler(column, 0)
         CallPrivate(ruler, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(column, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
     End Sub
 
     ''' <summary>Row menu "New Area" on the row; FrmArea saves an area of that name and lines. Returns its number.</summary>
-    Private Shared Function NewArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer, ByVal name As String, ByVal lines As Integer) As String
+    Private Shared Function NewArea(ByVal control As Control, ByVal row As Integer, ByVal name As String, ByVal lines As Integer) As String
         Dim number As String = Nothing
         WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub()
                                                                              number = Ctl(Of TextBox)(area, "Id").Text
@@ -99,7 +112,7 @@ Public Class IdentifyAndDesignTests
     End Function
 
     ''' <summary>Row menu "Insert Existing Area" on the row, where the area of this number is picked from the list.</summary>
-    Private Shared Sub InsertArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer, ByVal number As String)
+    Private Shared Sub InsertArea(ByVal control As Control, ByVal row As Integer, ByVal number As String)
         WhenShown(Of FrmAreaGridLines)(Sub(pick)
                                            Dim list = Ctl(Of ListView)(pick, "FieldGrid")
                                            list.FocusedItem = list.Items.Cast(Of ListViewItem).First(Function(item) item.Text = number)
@@ -146,7 +159,7 @@ Public Class IdentifyAndDesignTests
     End Function
 
     ''' <summary>Row menu "Edit Area" on the row; edit runs on the dialog once it shows and closes it.</summary>
-    Private Shared Sub EditArea(ByVal control As LoadSpoolFileControl, ByVal row As Integer, ByVal edit As Action(Of GUI.FrmArea))
+    Private Shared Sub EditArea(ByVal control As Control, ByVal row As Integer, ByVal edit As Action(Of GUI.FrmArea))
         WhenShown(Of GUI.FrmArea)(Sub(area) area.BeginInvoke(New Action(Sub() edit(area))))
         OnUi(Sub()
                  RightClickRow(control, row)
@@ -463,6 +476,92 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub DesignFormMarksEditedNewAndInsertedAreasOnTheirOwnPageAndLines()
+        Dim form = OpenDesignForm()
+        Dim loaded = AreaMarks(form)
+        ' Edit Area, saved with the lines it has, on HEADER's second line (page 1 line 2) and on the
+        ' first of three one-line DETAIL rows (page 1 line 4); then a three-line area on the last
+        ' grid row (page 3 line 5), inserted again on the last line of page 2.
+        EditArea(form, 1, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
+        EditArea(form, 3, Sub(area) Ctl(Of Button)(area, "btnSaveClose").PerformClick())
+        Dim number = NewArea(form, 17, "FORMLINES", 3)
+        InsertArea(form, 12, number)
+        OnUi(Sub() Ctl(Of Button)(form, "BO_SAVE").PerformClick())
+        Dim reloaded = AreaMarks(form)
+        OnUi(Sub() form.Close())
+        Dim control = OpenDesign()
+        InsertArea(control, 17, number)
+        DeleteArea(control, 17)
+        Dim expected = loaded.ToList()
+        expected(12) = "2|6|" & number & "|1"
+        expected(17) = "3|5|" & number & "|1"
+
+        Assert.Equal(expected, reloaded)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptySpoolFileLoadsAsNoRowsAndTheDesignFormLoadsAgainAfterAMissingOne()
+        Dim form = OpenDesignForm()
+        Dim main = MainWindow()
+        Dim spool = Path.Combine(main.Param.TempFolder, "I4ISOP")
+        ' The form loads the spool file when its design is picked in its list.
+        Dim pickDesign = Sub() CallPrivate(form, "CmbDesign_SelectedIndexChanged", Ctl(Of ComboBox)(form, "CmbDesign"), EventArgs.Empty)
+        Dim counts = OnUi(Function()
+                              File.WriteAllText(spool, "")
+                              DirectCast(RibbonControl(main, "Load Design"), Button).PerformClick()
+                              Dim tabRows = Grid(main.spoolFileControl).Rows.Count
+                              File.Delete(spool)
+                              pickDesign()
+                              File.WriteAllText(spool, "")
+                              pickDesign()
+                              File.Copy(Path.Combine(RepoDir, "tests", "data", "host", "i4isop"), spool, True)
+                              pickDesign()
+                              Dim reloaded = Grid(form).Rows.Count
+                              form.Close()
+                              Return {tabRows, reloaded}
+                          End Function)
+
+        Assert.Equal({0, 18}, counts)
+    End Sub
+
+    <Fact>
+    Public Sub DesignFormRowMenuOffersInsertOnARowWithoutAreaAfterARowWithOne()
+        Dim form = OpenDesignForm()
+        Dim offered = OnUi(Function()
+                               Dim menu = Ctl(Of ContextMenuStrip)(form, "contextMenuStrip1")
+                               ' A double-click on a row opens the row menu at the pointer.
+                               Dim doubleClick = Sub(row As Integer)
+                                                     CallPrivate(Grid(form), "OnCellDoubleClick", New DataGridViewCellEventArgs(4, row))
+                                                     CallPrivate(Grid(form), "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+                                                     menu.Close()
+                                                 End Sub
+                               doubleClick(0)
+                               doubleClick(2)
+                               Dim items = String.Join(",", {"OPCNEWA", "OPCINSA", "OPCEDITA", "OPCNEWF"}.Where(Function(item) Ctl(Of ToolStripMenuItem)(form, item).Enabled))
+                               form.Close()
+                               Return items
+                           End Function)
+
+        Assert.Equal("OPCNEWA,OPCINSA", offered)
+    End Sub
+
+    <Fact>
+    Public Sub ClearExistingAreaClearsItOnlyOnThePageOfTheRow()
+        Dim control = OpenDesign()
+        Dim loaded = AreaMarks(control)
+        ' DETAIL on page 2 line 5; page 1 line 5 holds DETAIL too.
+        OnUi(Sub()
+                 RightClickRow(control, 11)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCCLEA").PerformClick()
+             End Sub)
+        SaveAndLoadDesign(MainWindow())
+        Dim expected = loaded.ToList()
+        expected(11) = "2|5||"
+
+        Assert.Equal(expected, AreaMarks(control))
+    End Sub
+
+    <Fact>
     Public Sub RenumberedParentTakesItsChildrenAlongAndANumberTypedBeforeNewKeepsTheNewCriterion()
         Dim control = OpenDesign()
         Dim parent = NewArea(control, 2, "PARENT", 1)
@@ -688,6 +787,26 @@ Public Class IdentifyAndDesignTests
                          End Function)
 
         Assert.Equal({"20 - Customer|True", "|False"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub DesignFormRulerFindsOnlyTheFieldsOfTheLineShown()
+        Dim form = OpenDesignForm()
+        Dim shown = OnUi(Function()
+                             Ctl(Of CheckBox)(form, "Check1").Checked = True
+                             Dim found As New List(Of String)
+                             ' Column 25 holds Customer on line 2 of HEADER and no field on line 1, where
+                             ' column 15 holds InvoiceNo. A column with no field keeps the field shown.
+                             For Each click In {(1, 24), (0, 14), (0, 24)}
+                                 RightClickRow(form, click.Item1)
+                                 ClickRuler(form, click.Item2)
+                                 found.Add(Ctl(Of TextBox)(form, "txtField").Text)
+                             Next
+                             form.Close()
+                             Return found
+                         End Function)
+
+        Assert.Equal({"20 - Customer", "10 - InvoiceNo", "10 - InvoiceNo"}, shown)
     End Sub
 
     <Fact>
