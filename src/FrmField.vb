@@ -288,6 +288,7 @@ Public Class FrmField
                 CmbType.SelectedIndex = -1
             End If
         End If
+        MyFrm.Dispose()
 
         CheckSeleccion()
     End Sub

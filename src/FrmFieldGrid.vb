@@ -21,6 +21,7 @@ Public Class FrmFieldGrid
             GloStatusField = "Edit"
             Dim FF As New FrmField()
             FF.ShowDialog(Me)
+            FF.Dispose()
             Windows.Forms.Application.DoEvents()
             ' The grid is reloaded after the modal dialog closes so edits appear in the list.
             System.Threading.Thread.Sleep(300)
