@@ -75,7 +75,7 @@ Public Class Parameters
             End Select
         Loop
         FileClose(1)
-        StatusFolder = Files_Renamed.FolderExist(TempFolder)
+        StatusFolder = TempFolder <> "" AndAlso Files_Renamed.FolderExist(TempFolder)
 
         If TempFolder = "" OrElse Not StatusFolder Then
             Files_Renamed.CreateFolder(My.Application.Info.DirectoryPath & "\Temporary")
@@ -90,6 +90,7 @@ Public Class Parameters
         Dim bo As String
         Dim FileTmp As String
         Dim FileName As String
+        Dim TempFolderSaved As Boolean
         Files_Renamed = New Files
         FileName = My.Application.Info.DirectoryPath & "\Configuration.ini"
         FileTmp = My.Application.Info.DirectoryPath & "\Configuration.tmp"
@@ -113,6 +114,7 @@ Public Class Parameters
                     bo = "RemoteHostPass=" & Encript(RemoteHostPass_TMP)
                 Case "TempFolder"
                     bo = "TempFolder=" & TempFolder_TMP
+                    TempFolderSaved = True
                 Case "Import"
                     bo = "Import=" & ImportTimes_TMP
                 Case "Version"
@@ -122,6 +124,7 @@ Public Class Parameters
             End Select
             PrintLine(2, bo)
         Loop
+        If Not TempFolderSaved Then PrintLine(2, "TempFolder=" & TempFolder_TMP)
         FileClose(1)
         FileClose(2)
         FileCopy(FileTmp, FileName)

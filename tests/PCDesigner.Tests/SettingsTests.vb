@@ -107,6 +107,23 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub SettingsWithoutATempFolderLineGetTheTemporaryFolder()
+        Dim form = MainWindow()
+        Dim ini = File.ReadAllBytes(IniFile)
+        Try
+            File.WriteAllLines(IniFile, File.ReadAllLines(IniFile).Where(Function(l) Not l.StartsWith("TempFolder=")))
+            WhenShown(Of ConfigLanguage)(Sub(dialog) dialog.Close())
+            OnUi(Sub() CallPrivate(form, "button4_Click", Nothing, EventArgs.Empty))
+
+            Dim temporary = AppDir.TrimEnd("/"c) & "\Temporary"
+            Assert.Equal(temporary, form.Param.TempFolder)
+            Assert.Contains("TempFolder=" & temporary, File.ReadAllLines(IniFile))
+        Finally
+            Restore(form, ini)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LanguageSwitchChangesRibbonCaptions()
         Dim form = MainWindow()
         Dim ini = File.ReadAllBytes(IniFile)
