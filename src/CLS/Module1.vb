@@ -29,7 +29,7 @@ Public Module Module1
 
     <DllImport("kernel32", EntryPoint:="GetTempPathA", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
     Public Function GetTempPath(ByVal nBufferLength As Integer, _
-    ByVal lpBuffer As String) As Integer
+    ByVal lpBuffer As System.Text.StringBuilder) As Integer
     End Function
 
     <DllImport("shell32.dll", EntryPoint:="ShellExecuteA", ExactSpelling:=True, CharSet:=CharSet.Ansi, SetLastError:=True)> _
