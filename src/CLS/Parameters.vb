@@ -47,7 +47,7 @@ Public Class Parameters
             aoo = LineInput(1)
             If aoo.Trim.Length <= 0 Then Continue Do
 
-            Select Case aoo.Substring(0, InStr(1, aoo, "=") - 1)
+            Select Case Split(aoo, "=")(0)
                 Case "Language"
                     Language = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
                     Language_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
@@ -101,7 +101,7 @@ Public Class Parameters
             aoo = LineInput(1)
             If aoo.Trim.Length <= 0 Then Continue Do
 
-            Select Case aoo.Substring(0, InStr(1, aoo, "=") - 1)
+            Select Case Split(aoo, "=")(0)
                 Case "Language"
                     bo = "Language=" & Language_TMP
                 Case "RemoteHostIP"

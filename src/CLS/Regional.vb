@@ -64,7 +64,7 @@ Public Class Regional
         LanguageID = 0
         LanguageDesc = ""
 
-        LoadLangDesc(CInt(Parameters.Language))
+        LoadLangDesc(CInt(Fix(Val(Parameters.Language))))
 
         For i = 1 To UBound(LanSelection)
             If LanSelection(i).LangId = Val(Parameters.Language) Then

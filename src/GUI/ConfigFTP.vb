@@ -44,8 +44,8 @@ Public Class ConfigFTP
             End With
             MainForm.Param.SaveParameters()
             Me.Close()
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
