@@ -95,8 +95,8 @@ Public Class Parameters
         FileName = My.Application.Info.DirectoryPath & "\Configuration.ini"
         FileTmp = My.Application.Info.DirectoryPath & "\Configuration.tmp"
 
-        FileOpen(1, FileName, OpenMode.Input)
         FileOpen(2, FileTmp, OpenMode.Output)
+        FileOpen(1, FileName, OpenMode.Input)
         Do While Not EOF(1)
             aoo = LineInput(1)
             If aoo.Trim.Length <= 0 Then Continue Do

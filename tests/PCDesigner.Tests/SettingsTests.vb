@@ -81,6 +81,33 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub FtpServerSavesAgainAfterASaveThatFailed()
+        Dim form = MainWindow()
+        Dim ini = File.ReadAllBytes(IniFile)
+        ' A folder in the place of the file that saving writes first makes the save fail.
+        Dim blocker = Path.Combine(AppDir, "Configuration.tmp")
+        Try
+            Directory.CreateDirectory(blocker)
+            WhenShown(Of ConfigFTP)(Sub(dialog) dialog.BeginInvoke(New Action(Sub()
+                                                                                  Try
+                                                                                      Field(Of TextBox)(dialog, "RemoteHostUser").Text = "other"
+                                                                                      Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                                                                      Directory.Delete(blocker)
+                                                                                      Field(Of Button)(dialog, "BO_SAVE").PerformClick()
+                                                                                  Finally
+                                                                                      dialog.Close()
+                                                                                  End Try
+                                                                              End Sub)))
+            OnUi(Sub() ClickRibbon(form, "FTP Server"))
+
+            Assert.Contains("RemoteHostUser=other", File.ReadAllLines(IniFile))
+        Finally
+            If Directory.Exists(blocker) Then Directory.Delete(blocker)
+            Restore(form, ini)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WhatTheFtpServerDialogDidNotSaveTheLanguageDialogDoesNotSave()
         Dim form = MainWindow()
         Dim ini = File.ReadAllBytes(IniFile)
