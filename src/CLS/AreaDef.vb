@@ -514,12 +514,12 @@ Public Class AreaDef
     End Function
 
     ''' <summary>
-    ''' Writes slots 1 to AreaCount - 1, inserting each missing area and updating the rest. Slots
+    ''' Writes slots 1 to AreaCount, inserting each missing area and updating the rest. Slots
     ''' whose Id or Number is not above 0 are skipped, so area 0 is never written here.
     ''' </summary>
     Public Sub RecordUpdate()
         AreaIndex = 1
-        While AreaCount > AreaIndex
+        While AreaCount >= AreaIndex
 
             If (Id <= 0) OrElse (Not (Number > 0)) Then
                 AreaIndex += 1

@@ -233,9 +233,8 @@ Namespace CLS
          Record = Data.Exec("Update I4IOFP set " & " OFDESC= '" & SqlText(StyleDesc) & "'" & ", OFFONT= '" & SqlText(FontName) & "'" & ", OFSIZE= " & CStr(FontSize) & ", OFTYPE= '" & SqlText(FontType) & "' where OFDSGN = " & IDNumber & " and OFTDSG = " & OutputDesign & " and OFNAME ='" & SqlText(StyleName) & "'")
       End Sub
       Public Sub RecordUpdate(ByVal IDNumber As Integer, ByVal OutputDesign As Integer, ByVal StyleName As String)
-         ' The count covers the design and output only, so the update branch is taken whenever
-         ' that pair has any row.
-         Record = Data.Exec("select COUNT(OFDSGN) From I4IOFP where OFDSGN = " & IDNumber & " and OFTDSG = " & OutputDesign)
+         ' The count covers the design, output and name, so a new name is inserted.
+         Record = Data.Exec("select COUNT(OFDSGN) From I4IOFP where OFDSGN = ? and OFTDSG = ? and OFNAME = ?", IDNumber, OutputDesign, StyleName)
          If Record.BOF = False AndAlso Record.EOF = False AndAlso CInt(Record.Fields(0).Value) > 0 Then
             ' StyleName and OutputDesign here are the parameters, which hide the properties. The
             ' other values come from the slot at DesignIndex.

@@ -305,7 +305,7 @@ Public Class Identify
     ''' </summary>
     Public Sub RecordUpdate()
         WInd = 1
-        Do While IdentifyCount > WInd
+        Do While IdentifyCount >= WInd
             If Id > 0 Then
                 If Number > 0 Then
                     Record = Data.Exec("select COUNT(IDDSGN) From I4IIDP where IDDSGN = " & Id & " and IDARNR = " & Number & " and IDCRNR = " & Criteria)

@@ -46,6 +46,34 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub UpdatesWriteTheLastReadRowAndANewStyleName()
+        MainWindow()
+        Dim rows = OnUi(Function()
+                            Dim data As New DataLayer
+                            data.Connect()
+                            For Each criterion In {1, 2}
+                                data.Exec("INSERT INTO I4IIDP (IDDSGN,IDARNR,IDCRNR,IDCRIX) VALUES (904," & criterion * 10 & "," & criterion & ",'OLD')")
+                            Next
+                            Dim criteria As New Identify
+                            criteria.RecordRead(904)
+                            criteria.IdentifyIndex = 2
+                            criteria.Content = "NEW"
+                            criteria.RecordUpdate()
+
+                            data.Exec("INSERT INTO I4IOFP (OFDSGN,OFTDSG,OFNAME) VALUES (904,1,'FIRST')")
+                            Dim styles As New DesignIO
+                            styles.DesignCount = 1
+                            styles.DesignIndex = 1
+                            styles.InputDesign = 904 : styles.OutputDesign = 1 : styles.StyleDesc = "Second" : styles.FontName = "Arial" : styles.FontType = "B"
+                            styles.RecordUpdate(904, 1, "SECOND")
+                            Return OutputDesignTests.DbRows("select IDCRIX from I4IIDP where IDDSGN = 904 order by IDARNR") _
+                                .Concat(OutputDesignTests.DbRows("select OFNAME from I4IOFP where OFDSGN = 904 order by OFNAME")).ToList()
+                        End Function)
+
+        Assert.Equal({"OLD", "NEW", "FIRST", "SECOND"}, rows)
+    End Sub
+
+    <Fact>
     Public Sub FailingStatementGivesNothing()
         Dim data As New DataLayer
         data.Connect()
