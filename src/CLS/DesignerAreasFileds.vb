@@ -317,8 +317,8 @@ Public Class DesignerAreasFileds
                 AreasFieldIndex = AreasFieldIndex + 1
             Loop
         Else
-            ' With no rows the buffer stays Nothing, so the properties cannot be used until
-            ' AreasFieldCount is set again.
+            ' With no rows the count is 0, so ExportText writes no line.
+            AreasFieldCount = 0
             WTotalRows = 0
         End If
     End Sub
@@ -356,7 +356,8 @@ Public Class DesignerAreasFileds
         AreasFieldIndex = 0
         DataAreasField = Nothing
         ' This count reads I4IDFP alone, while the rows below are joined to I4IIFP, so the two can
-        ' differ. The EOF test in the loop stops it when the rows run out first.
+        ' differ. The EOF test in the loop stops it when the rows run out first, and the count then
+        ' shrinks to the rows read.
         Record = Data.Exec("select count(DFDSGN) From I4IDFP " & "where DFDSGN = " & DesignId & " and DFTDSG = " & DesignOut)
         If Record.Fields(0).Value <> 0 Then
             AreasFieldCount = CInt(Record.Fields(0).Value)
@@ -393,6 +394,7 @@ Public Class DesignerAreasFileds
                     If Not Record.EOF() Then Record.MoveNext()
                     AreasFieldIndex = AreasFieldIndex + 1
                 Loop
+                AreasFieldCount = AreasFieldIndex - 1
             Else
                 ' The count was above zero but the join returned nothing, so the buffer is shrunk
                 ' to no rows.

@@ -218,6 +218,8 @@ Public Class Identify
                 Record.MoveNext()
                 WInd = WInd + 1
             Loop
+        Else
+            IdentifyCount = 0
         End If
     End Sub
     Public Sub RecordReadOneRecord(ByVal DesignId As Integer, ByVal AreaNumber As Integer, ByVal Criteria As Integer)

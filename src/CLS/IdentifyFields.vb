@@ -261,6 +261,7 @@ Public Class IdentifyFields
         Record = Data.Exec("select count(I4IIFP.IFDSGN) From I4IIFP where I4IIFP.IFDSGN = " & DesignIDNumber)
         WTotalRows = Val(Record.Fields(0).Value)
         If Convert.ToInt32(Record.Fields(0).Value) = 0 Then
+            FieldIdCount = 0
             Exit Sub
         End If
         'set working area

@@ -138,8 +138,7 @@ Public Class FrmDesignAreaFields
         Dim item As ListViewItem
         DesignerAreasFileds_Renamed.RecordReadForDesign(DSGValue, DSGOutValue)
         DesignerAreasFileds_Renamed.AreasFieldIndex = 1
-        ' A slot the read left empty (no rows, or fewer joined rows than counted) has no source
-        ' design and ends the list.
+        ' A slot the read left empty (no rows) has no source design and ends the list.
         Do While DesignerAreasFileds_Renamed.AreasFieldCount >= DesignerAreasFileds_Renamed.AreasFieldIndex AndAlso DesignerAreasFileds_Renamed.SourceDesignID > 0
             ' The field names come from the area's identify fields.
             IdentifyFields_Renamed.RecordReadOneRecord(DSGValue, DesignerAreasFileds_Renamed.AreaNumber, DesignerAreasFileds_Renamed.FieldId)

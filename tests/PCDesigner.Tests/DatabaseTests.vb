@@ -73,6 +73,35 @@ Public Class DatabaseTests
         Assert.Equal({"OLD", "NEW", "FIRST", "SECOND"}, rows)
     End Sub
 
+    ''' <summary>A read that finds fewer rows than the one before it, then the export of what it read.</summary>
+    <Fact>
+    Public Sub ExportAfterAShorterReadWritesOnlyTheRowsRead()
+        Dim form = MainWindow()
+        Dim lines = OnUi(Function()
+                             Dim data As New DataLayer
+                             data.Connect()
+                             data.Exec("INSERT INTO I4IIFP (IFDSGN,IFARNR,IFLINE,IFFLDI,IFNAME) VALUES (905,10,1,10,'KEPT')")
+                             For Each fieldId In {10, 20}
+                                 data.Exec("INSERT INTO I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFRPPR,DFSTYL,DFOUTF) VALUES (905,1,10," & fieldId & ",'','','','','')")
+                             Next
+                             Dim fields As New IdentifyFields
+                             fields.RecordRead(905)
+                             fields.RecordRead(906)
+                             fields.ExportText()
+                             Dim outputFields As New DesignerAreasFileds
+                             outputFields.RecordReadForDesign(905, 1)
+                             outputFields.ExportText()
+                             Return {"I4IIFP", "I4IDFP"}.Select(Function(name)
+                                                                     Dim file = Path.Combine(form.Param.TempFolder, name)
+                                                                     Dim count = IO.File.ReadAllLines(file).Length
+                                                                     IO.File.Delete(file)
+                                                                     Return count
+                                                                 End Function).ToList()
+                         End Function)
+
+        Assert.Equal({0, 1}, lines)
+    End Sub
+
     <Fact>
     Public Sub FailingStatementGivesNothing()
         Dim data As New DataLayer
