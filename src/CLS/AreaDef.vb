@@ -676,10 +676,10 @@ Public Class AreaDef
             Return
         End If
 
-        ' Rows of design Module1.DSGValue are deleted before any line is read. Each imported row
+        ' Rows of design DsgId are deleted before any line is read. Each imported row
         ' takes its design id from the first column of the file. If a line fails, the deleted rows
         ' stay gone and the lines already inserted stay in place.
-        RecordDeleteAll(Module1.DSGValue)
+        RecordDeleteAll(DsgId)
 
         ' DataArea is cleared so that the AreaCount assignment below sizes a fresh array.
         DataArea = Nothing

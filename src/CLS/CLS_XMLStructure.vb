@@ -65,9 +65,10 @@ Public Class CLS_XMLStructure
             rec = item.XSDSGN.ToString.PadLeft(6, "0"c)
             xmid = item.XSXMID.ToString.PadLeft(3, "0"c)
             prtid = item.XSPRTID.ToString.PadLeft(6, "0"c)
-            typ = item.XSTYPE.ToString
+            typ = item.XSTYPE.ToString.PadRight(1)
             desc = item.XSDESC.ToString
-            ' Import reads XSTYPE as one character at offset 21, so a longer type shifts XSDESC.
+            ' Import reads XSTYPE as one character at offset 21, so an empty type is written as a
+            ' blank and a longer type shifts XSDESC.
             auxLine = id + rec + xmid + prtid + typ + desc
             PrintLine(1, auxLine)
         Next
@@ -76,9 +77,9 @@ Public Class CLS_XMLStructure
     '
     Public Sub ImportText(ByVal DsgnID As Integer)
         Dim StrTMP As String = ""
-        ' Rows for DSGValue are removed before the file is checked, so they stay deleted even when
+        ' Rows for DsgnID are removed before the file is checked, so they stay deleted even when
         ' no file exists.
-        RecordDelete(DSGValue) 'Borro el DSGN que voy a Cargar
+        RecordDelete(DsgnID) 'Borro el DSGN que voy a Cargar
 
         Dim strTMP2 As String
         Files_Renamed = New Files()

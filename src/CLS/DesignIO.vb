@@ -307,7 +307,7 @@ Namespace CLS
                 Files_Renamed = Nothing
                 Exit Sub
             End If
-            RecordDelete(DSGValue)
+            RecordDelete(DsgnID)
             DesignIndex = 1
             ' Each line reuses slot 1 and is written by RecordInsert before the next line is read,
             ' so two slots are enough for any number of lines.

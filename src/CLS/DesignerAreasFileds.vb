@@ -667,7 +667,7 @@ Public Class DesignerAreasFileds
 
             ' Every stored row of the design is deleted before the file is read. If a line fails
             ' partway, the design keeps only the lines inserted so far.
-            RecordDeleteAll(DSGValue)
+            RecordDeleteAll(DsgId)
             DataAreasField = Nothing
 
             ' Each line is inserted at once, so only slot 1 is used. A count of 2 just makes sure

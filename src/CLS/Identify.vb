@@ -464,8 +464,8 @@ Public Class Identify
             Exit Sub
         End If
         ' The design's existing rows are removed before the file's rows are inserted, so the
-        ' import replaces them rather than merging. The design taken here is DSGValue.
-        RecordDeleteAllDesign(CInt(Fix(Val(DSGValue.ToString))))
+        ' import replaces them rather than merging. The design taken here is DsgId.
+        RecordDeleteAllDesign(CInt(Fix(Val(DsgId.ToString))))
         DataIdentify = Nothing
         ' Only slot 1 is used. Each line is loaded into it and inserted at once, so the buffer
         ' holds only the last line afterwards.

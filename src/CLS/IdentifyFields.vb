@@ -479,7 +479,7 @@ Public Class IdentifyFields
             Exit Sub
         End If
 
-        RecordDeleteAll(Val(DSGValue.ToString))
+        RecordDeleteAll(Val(DsgId.ToString))
 
         Erase DataFieldId
         FieldIdCount = 2

@@ -317,7 +317,7 @@ Public Class IdentifyParent
 
 
         'delete Design before insert
-        RecordDeleteAllImport(Convert.ToInt32(DSGValue.ToString))
+        RecordDeleteAllImport(Convert.ToInt32(DsgId.ToString))
 
         DataParent = Nothing
 

@@ -433,7 +433,7 @@ Public Class OutputDesign
             Exit Sub
         End If
 
-        RecordDelete(DSGValue)
+        RecordDelete(DsgnID)
         DesignIndex = 1
         ' Every line is loaded into slot 1 and inserted at once, so the array only needs room for
         ' index 1.

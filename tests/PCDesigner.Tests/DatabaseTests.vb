@@ -102,6 +102,38 @@ Public Class DatabaseTests
         Assert.Equal({0, 1}, lines)
     End Sub
 
+    ''' <summary>Export, then import into the design the import is given, as Get Data From Host does.</summary>
+    <Fact>
+    Public Sub ImportReplacesTheGivenDesignWithTheExportedRows()
+        MainWindow()
+        Dim chosen = Module1.DSGValue
+        Try
+            Dim rows = OnUi(Function()
+                                Dim data As New DataLayer
+                                data.Connect()
+                                data.Exec("INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) VALUES (1,'','',907,1,0)")
+                                Dim structures As New CLS_XMLStructure
+                                structures.Export(907)
+                                structures.ImportText(907)
+
+                                data.Exec("INSERT INTO I4IIHP (IHDSGN,IHARNR,IHAREA,IHPRNT,IHFIXL) VALUES (907,10,'EXPORTED',0,0)")
+                                data.Exec("INSERT INTO I4IIHP (IHDSGN,IHARNR,IHAREA,IHPRNT,IHFIXL) VALUES (908,10,'OTHER',0,0)")
+                                Dim areas As New AreaDef
+                                areas.RecordRead(907)
+                                areas.ExportText()
+                                data.Exec("UPDATE I4IIHP SET IHAREA = 'CHANGED' WHERE IHDSGN = 907 AND IHARNR = 10")
+                                Module1.DSGValue = 908
+                                areas.ImportText(907)
+                                Return OutputDesignTests.DbRows("select XSDSGN || XSTYPE || XSDESC from I4IXSP where XSDSGN = 907") _
+                                    .Concat(OutputDesignTests.DbRows("select IHAREA from I4IIHP where IHDSGN in (907, 908) and IHARNR = 10 order by IHDSGN")).ToList()
+                            End Function)
+
+            Assert.Equal({"907 ", "EXPORTED", "OTHER"}, rows)
+        Finally
+            Module1.DSGValue = chosen
+        End Try
+    End Sub
+
     <Fact>
     Public Sub FailingStatementGivesNothing()
         Dim data As New DataLayer
