@@ -215,7 +215,7 @@ Public Class AreaDef
                 ReDim DataArea(WCountArea)
             Else
                 ReDim Preserve DataArea(WCountArea)
-                DataArea(WCountArea + 1) = New AreaType
+                If DataArea(WCountArea) Is Nothing Then DataArea(WCountArea) = New AreaType
             End If
         End Set
     End Property

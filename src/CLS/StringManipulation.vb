@@ -74,7 +74,7 @@ Public Class StringManipulation
     End Function
 
     Public Function AnyString(ByVal field As ADODB.Field) As String
-        Return AnyString(CType(field, ADODB.Field).ToString)
+        Return AnyString(CType(field, ADODB.Field).Value.ToString)
     End Function
 End Class
 End Namespace
