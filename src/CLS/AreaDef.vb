@@ -215,7 +215,7 @@ Public Class AreaDef
                 ReDim DataArea(WCountArea)
             Else
                 ReDim Preserve DataArea(WCountArea)
-                DataArea(WCountArea + 1) = New AreaType
+                If DataArea(WCountArea) Is Nothing Then DataArea(WCountArea) = New AreaType
             End If
         End Set
     End Property
@@ -514,12 +514,12 @@ Public Class AreaDef
     End Function
 
     ''' <summary>
-    ''' Writes slots 1 to AreaCount - 1, inserting each missing area and updating the rest. Slots
+    ''' Writes slots 1 to AreaCount, inserting each missing area and updating the rest. Slots
     ''' whose Id or Number is not above 0 are skipped, so area 0 is never written here.
     ''' </summary>
     Public Sub RecordUpdate()
         AreaIndex = 1
-        While AreaCount > AreaIndex
+        While AreaCount >= AreaIndex
 
             If (Id <= 0) OrElse (Not (Number > 0)) Then
                 AreaIndex += 1
@@ -676,10 +676,10 @@ Public Class AreaDef
             Return
         End If
 
-        ' Rows of design Module1.DSGValue are deleted before any line is read. Each imported row
+        ' Rows of design DsgId are deleted before any line is read. Each imported row
         ' takes its design id from the first column of the file. If a line fails, the deleted rows
         ' stay gone and the lines already inserted stay in place.
-        RecordDeleteAll(Module1.DSGValue)
+        RecordDeleteAll(DsgId)
 
         ' DataArea is cleared so that the AreaCount assignment below sizes a fresh array.
         DataArea = Nothing

@@ -218,6 +218,8 @@ Public Class Identify
                 Record.MoveNext()
                 WInd = WInd + 1
             Loop
+        Else
+            IdentifyCount = 0
         End If
     End Sub
     Public Sub RecordReadOneRecord(ByVal DesignId As Integer, ByVal AreaNumber As Integer, ByVal Criteria As Integer)
@@ -305,7 +307,7 @@ Public Class Identify
     ''' </summary>
     Public Sub RecordUpdate()
         WInd = 1
-        Do While IdentifyCount > WInd
+        Do While IdentifyCount >= WInd
             If Id > 0 Then
                 If Number > 0 Then
                     Record = Data.Exec("select COUNT(IDDSGN) From I4IIDP where IDDSGN = " & Id & " and IDARNR = " & Number & " and IDCRNR = " & Criteria)
@@ -462,8 +464,8 @@ Public Class Identify
             Exit Sub
         End If
         ' The design's existing rows are removed before the file's rows are inserted, so the
-        ' import replaces them rather than merging. The design taken here is DSGValue.
-        RecordDeleteAllDesign(CInt(Fix(Val(DSGValue.ToString))))
+        ' import replaces them rather than merging. The design taken here is DsgId.
+        RecordDeleteAllDesign(CInt(Fix(Val(DsgId.ToString))))
         DataIdentify = Nothing
         ' Only slot 1 is used. Each line is loaded into it and inserted at once, so the buffer
         ' holds only the last line afterwards.

@@ -261,6 +261,7 @@ Public Class IdentifyFields
         Record = Data.Exec("select count(I4IIFP.IFDSGN) From I4IIFP where I4IIFP.IFDSGN = " & DesignIDNumber)
         WTotalRows = Val(Record.Fields(0).Value)
         If Convert.ToInt32(Record.Fields(0).Value) = 0 Then
+            FieldIdCount = 0
             Exit Sub
         End If
         'set working area
@@ -478,7 +479,7 @@ Public Class IdentifyFields
             Exit Sub
         End If
 
-        RecordDeleteAll(Val(DSGValue.ToString))
+        RecordDeleteAll(Val(DsgId.ToString))
 
         Erase DataFieldId
         FieldIdCount = 2
