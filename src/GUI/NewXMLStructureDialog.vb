@@ -546,7 +546,7 @@ Partial Public Class NewXMLStructureDialog
         selectedStruct.XSID = Convert.ToInt32(row.Cells(2).Value.ToString())
         Dim command As [String] = " UPDATE I4IXSP set XSDESC = "
         command = command & "'" & Replace(selectedStruct.XSDESC, "'", "''") & "'"
-        command &= " where XSID = " & selectedStruct.XSID & " ;"
+        command &= " where XSID = " & selectedStruct.XSID & " AND XSDSGN=" & XSDSGN & " ;"
         dataLayer.Exec(command)
         ' Reloaded once the edit has ended: a new DataSource while the cell commits commits it again.
         BeginInvoke(New MethodInvoker(AddressOf LoadGrid))

@@ -117,8 +117,10 @@ Public Class XmlStructureTests
     End Sub
 
     <Fact>
-    Public Sub RenamingInTheListKeepsTheProgramRunning()
+    Public Sub RenamingInTheListKeepsTheProgramRunningAndOtherDesignsRows()
         Dim design = ImportHostDesign()
+        ' Another design's root with the same per-design XSID as "Invoice".
+        Rows("INSERT INTO I4IXSP (XSID, XSDESC, XSTYPE, XSDSGN, XSXMID, XSPRTID) SELECT XSID, 'Other', 'S', 777, 1, 0 FROM I4IXSP WHERE XSDSGN = " & design & " AND XSDESC = 'Invoice' AND XSTYPE = 'S'")
         Dim listed = OnUi(Function()
                               Using dialog As New NewXMLStructureDialog With {.XSDSGN = design}
                                   dialog.Show()
@@ -136,8 +138,12 @@ Public Class XmlStructureTests
                               End Using
                           End Function)
 
+        Dim other = Rows("SELECT XSDESC FROM I4IXSP WHERE XSDSGN = 777")
+        Rows("DELETE FROM I4IXSP WHERE XSDSGN = 777")
+
         Assert.Contains("Invoice renamed", listed)
         Assert.Contains("S Invoice renamed", listed)
+        Assert.Equal({"Other"}, other)
     End Sub
 
     Private Shared Sub NameAs(ByVal form As FrmStructureName, ByVal name As String)
