@@ -61,7 +61,7 @@ Public Class FrmContentField
     End Sub
 
     Private Sub BO_SAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        My.Computer.Clipboard.SetText(txtContent.SelectedText)
+        If txtContent.SelectionLength > 0 Then My.Computer.Clipboard.SetText(txtContent.SelectedText)
         PosStart = Convert.ToString(txtContent.SelectionStart + 1)
         PosEnd = Convert.ToString(txtContent.SelectionLength + txtContent.SelectionStart)
         Length = txtContent.SelectionLength.ToString

@@ -606,6 +606,35 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub ContentViewSavedWithNoTextPickedGivesTheCaretPosition()
+        Dim control = OpenDesign()
+        Dim failure As Exception = Nothing
+        Dim offered As String = Nothing
+        WhenShown(Of FrmField)(Sub(fieldForm)
+                                   WhenShown(Of GUI.FrmContentField)(Sub(span)
+                                                                         Ctl(Of TextBox)(span, "txtContent").Select(34, 0)
+                                                                         Try
+                                                                             Ctl(Of Button)(span, "BO_SAVE").PerformClick()
+                                                                         Catch ex As Exception
+                                                                             failure = ex
+                                                                         End Try
+                                                                     End Sub)
+                                   fieldForm.BeginInvoke(New Action(Sub()
+                                                                        Ctl(Of Button)(fieldForm, "BO_VIEW").PerformClick()
+                                                                        offered = Ctl(Of TextBox)(fieldForm, "PosStart").Text & "|" & Ctl(Of TextBox)(fieldForm, "Lenght").Text
+                                                                        fieldForm.Close()
+                                                                    End Sub))
+                               End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWF").PerformClick()
+             End Sub)
+
+        Assert.Null(failure)
+        Assert.Equal("35|0", offered)
+    End Sub
+
+    <Fact>
     Public Sub RulerSpanPickedBackwardsMakesTheFieldAndFieldsListDeleteEmptiesThePanel()
         Dim control = OpenDesign()
         Dim where = " from I4IIFP where IFDSGN = 500 and IFARNR = 10 and IFNAME = 'Span'"
