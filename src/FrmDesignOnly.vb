@@ -27,8 +27,11 @@ Public Class FrmDesignOnly
             Me.Close()
         End If
         If DSGValue <= 0 Then
-            ' Integer.Parse throws if Id holds anything but a whole number.
-            Design_Renamed.Id = Integer.Parse(Id.Text)
+            ' An Id that is not a whole number is refused, and the dialog stays open.
+            If Not Integer.TryParse(Id.Text, Design_Renamed.Id) Then
+                MainForm.Messages.Error_Renamed(Me, MainForm.RegionalSettings.StringOutput(2, 22, "", ""))
+                Exit Sub
+            End If
             Design_Renamed.ShortName = ShortName.Text
             Design_Renamed.Description = Description.Text
             Design_Renamed.RecordInsert(Design_Renamed.Id)

@@ -237,6 +237,40 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesRefusesANewDesignIdThatIsNoNumberAndStaysOpen()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        Dim chosen = Module1.DSGValue
+        Dim designs = Query("select count(*) from I4IDSP", 1)
+        Module1.DSGValue = 0
+        TakeMessages()
+        Dim failure As Exception = Nothing
+        Dim stayed As Boolean
+        WhenShown(Of FrmDesignOnly)(Sub(properties) properties.BeginInvoke(New Action(Sub()
+                                                                                         Ctl(Of TextBox)(properties, "Id").Text = "x5"
+                                                                                         Ctl(Of TextBox)(properties, "ShortName").Text = "NOID"
+                                                                                         Try
+                                                                                             CallPrivate(properties, "BO_SAVE_Click", properties, EventArgs.Empty)
+                                                                                         Catch ex As Exception
+                                                                                             failure = ex
+                                                                                         End Try
+                                                                                         stayed = properties.Visible
+                                                                                         properties.Close()
+                                                                                     End Sub)))
+        Try
+            OnUi(Sub() DirectCast(RibbonControl(form, "Properties"), Button).PerformClick())
+        Finally
+            Module1.DSGValue = chosen
+            OnUi(Sub() control.LoadComboDesign())
+        End Try
+
+        Assert.Null(failure)
+        Assert.True(stayed)
+        Assert.Equal({form.RegionalSettings.StringOutput(2, 22, "", "")}, TakeMessages())
+        Assert.Equal(designs, Query("select count(*) from I4IDSP", 1))
+    End Sub
+
+    <Fact>
     Public Sub NewAreaWithScannedContentMarksItsRowsAndDeleteAreaRemovesIt()
         Dim control = OpenDesign()
         Dim number As String = Nothing
