@@ -18,14 +18,14 @@ Public Class InputFormatFieldClass
         End Get
         Set(ByVal value As String)
             valueMember_Renamed = value
-            ' A DisplayMember set beforehand is kept. Otherwise the first input entry whose key
-            ' ends with the current language code supplies it.
+            ' A DisplayMember set beforehand is kept. Otherwise the input entry whose key is this
+            ' code followed by the current language code supplies it.
             If String.IsNullOrEmpty(displayMember_Renamed) Then
 
                 Dim MainForm As GUI.MainForm = GlobalVar.GetGlobalVar().MainFormDisplay
                 Dim Idioma As String = MainForm.Param.Language_TMP
                 For Each oEntry As DictionaryEntry In MainForm.InputConfigSection
-                    If oEntry.Key.ToString.EndsWith(Idioma) Then
+                    If oEntry.Key.ToString = value & Idioma Then
                         displayMember_Renamed = oEntry.Value.ToString
                         Exit Property
                     End If

@@ -273,7 +273,7 @@ Public Class FrmArea
     End Sub
 
     Private Sub CmbParent_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbParent.SelectedIndexChanged
-        ARParent = AreaDef.RecordReadParentFromCombo(CLS.Module1.DSGValue, CmbParent.SelectedText)
+        ARParent = AreaDef.RecordReadParentFromCombo(CLS.Module1.DSGValue, CmbParent.GetItemText(CmbParent.SelectedItem))
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click

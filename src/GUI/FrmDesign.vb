@@ -178,6 +178,7 @@ Public Class FrmDesign
             rs.MoveNext()
             Exit Do
         Loop
+        layer.DisConnect()
 
         Return item.XSDESC
     End Function
