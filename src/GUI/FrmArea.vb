@@ -45,7 +45,7 @@ Public Class FrmArea
                 LineFrom.Text = ""
                 LineTo.Text = ""
                 PosInLine.Text = ""
-                Oriented.Text = ""
+                Oriented.Checked = False
                 AddHandler Oriented.Click, AddressOf Oriented_ClickEvent
                 AddHandler Oriented.Leave, AddressOf Oriented_Leave
 

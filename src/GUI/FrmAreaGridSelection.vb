@@ -26,6 +26,7 @@ Public Class FrmAreaGridSelection
             FIValue = 0
             frm = New FrmFieldGridNoLine
             frm.ShowDialog(Me)
+            frm.Dispose()
         End If
 
         Me.Close()

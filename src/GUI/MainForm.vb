@@ -42,12 +42,14 @@ Public Class MainForm
     Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As Form = New FrmGetData
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim frm As Form = New FrmPutData
         frm.ShowDialog(Me)
+        frm.Dispose()
        
     End Sub
 
@@ -55,18 +57,21 @@ Public Class MainForm
     Private Sub button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As Form = New ConfigFTP
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         
         Dim frm As Form = New LoadSpoolFile
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim frm As Form = New ConfigLanguage
         frm.ShowDialog(Me)
+        frm.Dispose()
 
         ' New instances replace the old ones before Activate reapplies captions, so the language
         ' chosen in the dialog shows at once. This handler is reached from the ribbon only after
@@ -249,6 +254,7 @@ Public Class MainForm
             Case "About"
                 Dim frm As New About
                 frm.ShowDialog(Me)
+                frm.Dispose()
             Case "Load Design"
                 spoolFileControl.LoadDesignClicked()
 
