@@ -250,6 +250,40 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesRefusesANewDesignIdThatIsNoNumberAndStaysOpen()
+        Dim control = OpenDesign()
+        Dim form = MainWindow()
+        Dim chosen = Module1.DSGValue
+        Dim designs = Query("select count(*) from I4IDSP", 1)
+        Module1.DSGValue = 0
+        TakeMessages()
+        Dim failure As Exception = Nothing
+        Dim stayed As Boolean
+        WhenShown(Of FrmDesignOnly)(Sub(properties) properties.BeginInvoke(New Action(Sub()
+                                                                                         Ctl(Of TextBox)(properties, "Id").Text = "x5"
+                                                                                         Ctl(Of TextBox)(properties, "ShortName").Text = "NOID"
+                                                                                         Try
+                                                                                             CallPrivate(properties, "BO_SAVE_Click", properties, EventArgs.Empty)
+                                                                                         Catch ex As Exception
+                                                                                             failure = ex
+                                                                                         End Try
+                                                                                         stayed = properties.Visible
+                                                                                         properties.Close()
+                                                                                     End Sub)))
+        Try
+            OnUi(Sub() DirectCast(RibbonControl(form, "Properties"), Button).PerformClick())
+        Finally
+            Module1.DSGValue = chosen
+            OnUi(Sub() control.LoadComboDesign())
+        End Try
+
+        Assert.Null(failure)
+        Assert.True(stayed)
+        Assert.Equal({form.RegionalSettings.StringOutput(2, 22, "", "")}, TakeMessages())
+        Assert.Equal(designs, Query("select count(*) from I4IDSP", 1))
+    End Sub
+
+    <Fact>
     Public Sub NewAreaWithScannedContentMarksItsRowsAndDeleteAreaRemovesIt()
         Dim control = OpenDesign()
         Dim number As String = Nothing
@@ -702,6 +736,35 @@ Public Class IdentifyAndDesignTests
         Assert.Equal("0", Query("select count(*)" & where, 1))
         Assert.Equal("0", Query("select count(*) from I4IDFP where DFDSGN = 500 and DFSEQU = 90", 1))
         Assert.Matches("^\d+ - InvoiceDate\|\|False$", panel)
+    End Sub
+
+    <Fact>
+    Public Sub ContentViewSavedWithNoTextPickedGivesTheCaretPosition()
+        Dim control = OpenDesign()
+        Dim failure As Exception = Nothing
+        Dim offered As String = Nothing
+        WhenShown(Of FrmField)(Sub(fieldForm)
+                                   WhenShown(Of GUI.FrmContentField)(Sub(span)
+                                                                         Ctl(Of TextBox)(span, "txtContent").Select(34, 0)
+                                                                         Try
+                                                                             Ctl(Of Button)(span, "BO_SAVE").PerformClick()
+                                                                         Catch ex As Exception
+                                                                             failure = ex
+                                                                         End Try
+                                                                     End Sub)
+                                   fieldForm.BeginInvoke(New Action(Sub()
+                                                                        Ctl(Of Button)(fieldForm, "BO_VIEW").PerformClick()
+                                                                        offered = Ctl(Of TextBox)(fieldForm, "PosStart").Text & "|" & Ctl(Of TextBox)(fieldForm, "Lenght").Text
+                                                                        fieldForm.Close()
+                                                                    End Sub))
+                               End Sub)
+        OnUi(Sub()
+                 RightClickRow(control, 0)
+                 Ctl(Of ToolStripMenuItem)(control, "OPCNEWF").PerformClick()
+             End Sub)
+
+        Assert.Null(failure)
+        Assert.Equal("35|0", offered)
     End Sub
 
     <Fact>
