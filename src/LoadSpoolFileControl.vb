@@ -1674,7 +1674,7 @@ TaleTale:
         Else
             Dim puntoTx As System.Drawing.Point
             puntoTx = Ruler.PointToScreen(e.Location)
-            RulerMenuStrip.Show(puntoTx)
+            RulerMenuStrip.Show(pnt)
         End If
     End Sub
 
