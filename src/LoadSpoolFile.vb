@@ -1220,11 +1220,11 @@ Public Partial Class LoadSpoolFile
         If Ruler.SelectedCells.Count = 0 Then
             Exit Sub
         End If
-        ' indexb is 1-based (first selected column + 1), and indexe is 0-based (last selected
-        ' column). With SelectedCells(0) in column 4 and the last in column 7, ColEnd becomes 5,
-        ' and ColStart and CurrCol become 7.
-        Dim indexb As Integer = Ruler.SelectedCells(0).ColumnIndex + 1
-        Dim indexe As Integer = Ruler.SelectedCells(Ruler.SelectedCells.Count - 1).ColumnIndex
+        ' ColStart and CurrCol are the lowest selected column and ColEnd one more than the highest,
+        ' whatever order SelectedCells lists them in: columns 4 to 7 give ColStart 4 and ColEnd 8.
+        Dim columns = Ruler.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.ColumnIndex)
+        Dim indexb As Integer = columns.Max() + 1
+        Dim indexe As Integer = columns.Min()
         CurrCol = indexe
         ColStart = indexe
         ColEnd = indexb

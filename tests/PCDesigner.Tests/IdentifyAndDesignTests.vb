@@ -853,7 +853,7 @@ Public Class IdentifyAndDesignTests
     End Sub
 
     <Fact>
-    Public Sub DesignFormRulerFindsOnlyTheFieldsOfTheLineShown()
+    Public Sub DesignFormRulerFindsOnlyTheFieldsOfTheLineShownAndTakesThePickedSpan()
         Dim form = OpenDesignForm()
         Dim shown = OnUi(Function()
                              Ctl(Of CheckBox)(form, "Check1").Checked = True
@@ -865,11 +865,18 @@ Public Class IdentifyAndDesignTests
                                  ClickRuler(form, click.Item2)
                                  found.Add(Ctl(Of TextBox)(form, "txtField").Text)
                              Next
+                             ' Columns 25 back to 20 picked: the span a new field from the ruler takes.
+                             Dim ruler = Ctl(Of DataGridView)(form, "Ruler")
+                             For column = 23 To 19 Step -1
+                                 ruler(column, 0).Selected = True
+                             Next
+                             CallPrivate(ruler, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(19, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+                             found.Add(Module1.ColStart & "-" & Module1.ColEnd)
                              form.Close()
                              Return found
                          End Function)
 
-        Assert.Equal({"20 - Customer", "10 - InvoiceNo", "10 - InvoiceNo"}, shown)
+        Assert.Equal({"20 - Customer", "10 - InvoiceNo", "10 - InvoiceNo", "19-25"}, shown)
     End Sub
 
     <Fact>
