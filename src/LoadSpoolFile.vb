@@ -462,7 +462,7 @@ Public Partial Class LoadSpoolFile
 
             For i As Integer = 1 To ARLine
                 ' Stops at the last grid row or at the end of the page, as UpdateTab marks only CurrPage.
-                If start >= dataGridView1.Rows.Count OrElse ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(0).Value, String)) <> CurrPage Then Exit For
+                If Not RowOnCurrPage(start) Then Exit For
                 dataGridView1.Rows(start).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(start).Cells(3).Value = i.ToString()
 
@@ -494,7 +494,7 @@ Public Partial Class LoadSpoolFile
         For i As Integer = 1 To max
             ' Rows past the end of the grid or of the page are skipped, so an area longer than the
             ' remaining rows is cut short.
-            If start < dataGridView1.Rows.Count AndAlso ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(0).Value, String)) = CurrPage Then
+            If RowOnCurrPage(start) Then
                 dataGridView1.Rows(start).Cells(2).Value = ARValue.ToString()
                 dataGridView1.Rows(start).Cells(3).Value = i.ToString()
 
@@ -659,6 +659,14 @@ Public Partial Class LoadSpoolFile
     End Sub
 
     ''' <summary>
+    ''' True when the grid has this row and it lies on CurrPage, the page UpdateTab marks. An area's
+    ''' relabel loops stop at the first row for which it is False.
+    ''' </summary>
+    Private Function RowOnCurrPage(ByVal rowIndex As Integer) As Boolean
+        Return rowIndex < dataGridView1.Rows.Count AndAlso ConvertToInt32(DirectCast(dataGridView1.Rows(rowIndex).Cells(0).Value, String)) = CurrPage
+    End Function
+
+    ''' <summary>
     ''' Marks every record on page CurrPage whose spool line equals LineNumber. The page comes from
     ''' CurrPage, not from a parameter, so CurrPage must be set before calling.
     ''' </summary>
@@ -725,7 +733,7 @@ Public Partial Class LoadSpoolFile
         End While
         start = firstRow
         For i = 1 To ARLine
-            If start >= dataGridView1.Rows.Count OrElse ConvertToInt32(DirectCast(dataGridView1.Rows(start).Cells(0).Value, String)) <> CurrPage Then Exit For
+            If Not RowOnCurrPage(start) Then Exit For
             dataGridView1.Rows(start).Cells(2).Value = ARValue.ToString()
             dataGridView1.Rows(start).Cells(3).Value = i.ToString()
             dataGridView1.Rows(start).Cells(2).Style.ForeColor = Color.Red
