@@ -93,7 +93,9 @@ Public Module TestHost
             If textField IsNot Nothing Then
                 Messages.Add(CStr(textField.GetValue(form)))
                 form.Tag = "answered"
-                form.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+                Dim answer = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+                ' Answered on the box's own thread: FTP sign-on messages show from a worker thread.
+                form.BeginInvoke(Sub() form.DialogResult = answer)
                 Continue For
             End If
             For Each handler In dialogHandlers.ToList()
