@@ -52,6 +52,17 @@ Public Class IdentifyAndDesignTests
         Return GridRows(control).Select(Function(row) String.Join("|", row.Split("|"c).Take(4))).ToList()
     End Function
 
+    ''' <summary>
+    ''' The marks loaded, with a three-line area new on the last grid row (page 3 line 5) and
+    ''' inserted on the last line of page 2: each copy keeps only its first line, on its own page.
+    ''' </summary>
+    Private Shared Function WithAreaOnLastLines(ByVal loaded As List(Of String), ByVal number As String) As List(Of String)
+        Dim expected = loaded.ToList()
+        expected(12) = "2|6|" & number & "|1"
+        expected(17) = "3|5|" & number & "|1"
+        Return expected
+    End Function
+
     ''' <summary>A control of a designer file, declared WithEvents (field "_name") or not.</summary>
     Private Shared Function Ctl(Of T)(ByVal owner As Object, ByVal name As String) As T
         Dim events = owner.GetType().GetField("_" & name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
@@ -500,9 +511,7 @@ Public Class IdentifyAndDesignTests
                                   Ctl(Of Button)(area, "btnSaveClose").PerformClick()
                               End Sub)
         DeleteArea(control, 17)
-        Dim expected = loaded.ToList()
-        expected(12) = "2|6|" & number & "|1"
-        expected(17) = "3|5|" & number & "|1"
+        Dim expected = WithAreaOnLastLines(loaded, number)
 
         Assert.Equal(expected, inserted)
         expected(12) = "2|6|20|2"
@@ -526,9 +535,7 @@ Public Class IdentifyAndDesignTests
         Dim control = OpenDesign()
         InsertArea(control, 17, number)
         DeleteArea(control, 17)
-        Dim expected = loaded.ToList()
-        expected(12) = "2|6|" & number & "|1"
-        expected(17) = "3|5|" & number & "|1"
+        Dim expected = WithAreaOnLastLines(loaded, number)
 
         Assert.Equal(expected, reloaded)
     End Sub
