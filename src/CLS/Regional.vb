@@ -36,7 +36,6 @@ Public Class Regional
                 End If
             Next
         Else
-            ' ----- 20071215-01 -----
             For i = 1 To UBound(LanDetail)
                 If LanDetail(i).RegionalCode.ToString = Parameters.Language And LanDetail(i).TypeId = Val(TypeId) And LanDetail(i).CodeNumber = Val(CodeNumber) And LanDetail(i).FormId = FormId Then
                     If LanDetail(i).LabelId = LabelId Then
@@ -45,7 +44,6 @@ Public Class Regional
                     End If
                 End If
             Next
-            ' ----- 20071215-01 -----
         End If
     End Function
 
