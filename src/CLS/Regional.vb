@@ -30,14 +30,14 @@ Public Class Regional
             For i = 1 To UBound(LanDetail)
                 ' Language is compared as text with the printed code, so a setting with leading
                 ' zeros or spaces never matches.
-                If LanDetail(i).RegionalCode.ToString = Parameters.Language And LanDetail(i).TypeId = Val(TypeId) And LanDetail(i).CodeNumber = Val(CodeNumber) Then
+                If LanDetail(i).RegionalCode.ToString = Parameters.Language And LanDetail(i).TypeId = TypeId And LanDetail(i).CodeNumber = CodeNumber Then
                     StringOutput = LanDetail(i).Description
                     Exit Function
                 End If
             Next
         Else
             For i = 1 To UBound(LanDetail)
-                If LanDetail(i).RegionalCode.ToString = Parameters.Language And LanDetail(i).TypeId = Val(TypeId) And LanDetail(i).CodeNumber = Val(CodeNumber) And LanDetail(i).FormId = FormId Then
+                If LanDetail(i).RegionalCode.ToString = Parameters.Language And LanDetail(i).TypeId = TypeId And LanDetail(i).CodeNumber = CodeNumber And LanDetail(i).FormId = FormId Then
                     If LanDetail(i).LabelId = LabelId Then
                         StringOutput = LanDetail(i).Description
                         Exit Function
