@@ -52,8 +52,7 @@ Public Class Ftp
     Public Function GetFiles(ByVal ServerIP As String, ByVal ServerUser As String, ByVal ServerPassword As String, ByVal FileLocal As String, ByVal FileRemote As String, ByVal bar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar) As Boolean
 
         UpdateProgressBar(bar, Convert.ToString(10))
-        Dim result = Connect(ServerIP, ServerUser, ServerPassword, True)
-        If result Then
+        If Connect(ServerIP, ServerUser, ServerPassword, True) Then
             ' Remote names are relative, so the folder must be changed before any file is fetched.
             If Not rcd(FileRemote) Then Return False
             Get1File("i4iodp", FileLocal)
@@ -108,8 +107,7 @@ Public Class Ftp
         Application.DoEvents()
 
         Dim strFullPath = LocalPath & FileRemote.ToUpper()
-        Dim bRetCD = Win32API.FtpPutFile(hConnection, strFullPath, (FileRemote), dwType + &H80000000L, 0)
-        Return bRetCD
+        Return Win32API.FtpPutFile(hConnection, strFullPath, (FileRemote), dwType + &H80000000L, 0)
     End Function
     Public Sub SendFiles(ByVal serverIP As String, ByVal serverUser As String, ByVal serverPassword As String, ByVal FileLocal As String, ByVal FileRemote As String, ByVal progressBar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar)
         If frmPutData IsNot Nothing Then
@@ -176,10 +174,9 @@ Public Class Ftp
         If hOpen = 0 Then
             ErrorOut(Err.LastDllError, "InternetOpen")
         End If
-        Dim cons = 0
         ' Port 0 means the default FTP port, and service 1 is INTERNET_SERVICE_FTP.
         hConnection = Win32API.InternetConnect(hOpen, Server, 0, User, Password, 1,
-                                               cons, 0)
+                                               0, 0)
         If hConnection <> 0 Then
             bActiveSession = True
         Else
@@ -201,8 +198,7 @@ Public Class Ftp
     Public Function TryConnection(ByVal Server As String, ByVal User As String, ByVal Password As String, ByVal Folder As String) As Boolean
         Connect(Server, User, Password, True)
 
-        Dim result2 = rcd(Folder)
-        Return result2
+        Return rcd(Folder)
     End Function
     ''' <summary>
     ''' The child connection handle is closed before its parent internet handle. Zeroing both makes
