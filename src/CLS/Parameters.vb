@@ -30,7 +30,7 @@ Public Class Parameters
     End Sub
 
     Private Sub Class_Initialize_Renamed()
-        Dim aoo As String
+        Dim configLine As String
         Dim i As Integer
         Dim StatusFile As Boolean
         Dim StatusFolder As Boolean
@@ -44,34 +44,34 @@ Public Class Parameters
         FileOpen(1, My.Application.Info.DirectoryPath & "\Configuration.ini", OpenMode.Input)
 
         Do While Not EOF(1)
-            aoo = LineInput(1)
-            If aoo.Trim.Length <= 0 Then Continue Do
+            configLine = LineInput(1)
+            If configLine.Trim.Length <= 0 Then Continue Do
 
-            Select Case Split(aoo, "=")(0)
+            Select Case Split(configLine, "=")(0)
                 Case "Language"
-                    Language = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
-                    Language_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    Language = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
+                    Language_TMP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
                 Case "RemoteHostIP"
-                    RemoteHostIP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
-                    RemoteHostIP_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    RemoteHostIP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
+                    RemoteHostIP_TMP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
                 Case "RemoteHostPath"
-                    RemoteHostPath = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
-                    RemoteHostPath_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    RemoteHostPath = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
+                    RemoteHostPath_TMP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
                 Case "RemoteHostUser"
-                    RemoteHostUser = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
-                    RemoteHostUser_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    RemoteHostUser = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
+                    RemoteHostUser_TMP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
                 Case "RemoteHostPass"
-                    RemoteHostPass = DeEncrip(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
-                    RemoteHostPass_TMP = DeEncrip(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
+                    RemoteHostPass = DecodePassword(configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim)
+                    RemoteHostPass_TMP = DecodePassword(configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim)
                 Case "TempFolder"
-                    TempFolder = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
-                    TempFolder_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    TempFolder = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
+                    TempFolder_TMP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
                 Case "Import"
-                    ImportTimes = Integer.Parse(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
-                    ImportTimes_TMP = Integer.Parse(aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim)
+                    ImportTimes = Integer.Parse(configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim)
+                    ImportTimes_TMP = Integer.Parse(configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim)
                 Case "Version"
-                    VApplication = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
-                    VApplication_TMP = aoo.Substring(InStr(1, aoo, "=") + 1 - 1, aoo.Length - InStr(1, aoo, "=")).Trim
+                    VApplication = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
+                    VApplication_TMP = configLine.Substring(InStr(1, configLine, "=") + 1 - 1, configLine.Length - InStr(1, configLine, "=")).Trim
             End Select
         Loop
         FileClose(1)
@@ -86,8 +86,8 @@ Public Class Parameters
     End Sub
 
     Public Sub SaveParameters()
-        Dim aoo As String
-        Dim bo As String
+        Dim configLine As String
+        Dim outputLine As String
         Dim FileTmp As String
         Dim FileName As String
         Dim TempFolderSaved As Boolean
@@ -98,31 +98,31 @@ Public Class Parameters
         FileOpen(2, FileTmp, OpenMode.Output)
         FileOpen(1, FileName, OpenMode.Input)
         Do While Not EOF(1)
-            aoo = LineInput(1)
-            If aoo.Trim.Length <= 0 Then Continue Do
+            configLine = LineInput(1)
+            If configLine.Trim.Length <= 0 Then Continue Do
 
-            Select Case Split(aoo, "=")(0)
+            Select Case Split(configLine, "=")(0)
                 Case "Language"
-                    bo = "Language=" & Language_TMP
+                    outputLine = "Language=" & Language_TMP
                 Case "RemoteHostIP"
-                    bo = "RemoteHostIP=" & RemoteHostIP_TMP
+                    outputLine = "RemoteHostIP=" & RemoteHostIP_TMP
                 Case "RemoteHostPath"
-                    bo = "RemoteHostPath=" & RemoteHostPath_TMP
+                    outputLine = "RemoteHostPath=" & RemoteHostPath_TMP
                 Case "RemoteHostUser"
-                    bo = "RemoteHostUser=" & RemoteHostUser_TMP
+                    outputLine = "RemoteHostUser=" & RemoteHostUser_TMP
                 Case "RemoteHostPass"
-                    bo = "RemoteHostPass=" & Encript(RemoteHostPass_TMP)
+                    outputLine = "RemoteHostPass=" & EncodePassword(RemoteHostPass_TMP)
                 Case "TempFolder"
-                    bo = "TempFolder=" & TempFolder_TMP
+                    outputLine = "TempFolder=" & TempFolder_TMP
                     TempFolderSaved = True
                 Case "Import"
-                    bo = "Import=" & ImportTimes_TMP
+                    outputLine = "Import=" & ImportTimes_TMP
                 Case "Version"
-                    bo = "Version=" & VApplication_TMP
+                    outputLine = "Version=" & VApplication_TMP
                 Case Else
-                    bo = aoo
+                    outputLine = configLine
             End Select
-            PrintLine(2, bo)
+            PrintLine(2, outputLine)
         Loop
         If Not TempFolderSaved Then PrintLine(2, "TempFolder=" & TempFolder_TMP)
         FileClose(1)
@@ -133,7 +133,7 @@ Public Class Parameters
         Call Class_Initialize_Renamed()
     End Sub
 
-    Private Function Encript(ByVal Sstring As String) As String
+    Private Function EncodePassword(ByVal Sstring As String) As String
         Dim HConfidential As String
         Dim temp As String
         Dim i As Integer
@@ -150,7 +150,7 @@ Public Class Parameters
 
     End Function
 
-    Private Function DeEncrip(ByVal Sstring As String) As String
+    Private Function DecodePassword(ByVal Sstring As String) As String
         Dim HConfidential As String
         Dim temp As String
         Dim i As Integer
