@@ -21,7 +21,7 @@ Public Class FrmGetData
 
     Private ReadOnly FTPHOST As New Ftp
     Private ReadOnly XMLStructure As New CLS_XMLStructure
-    Private GetFiles As Boolean = False
+    Private filesReceived As Boolean = False
     Private isThreadRunning As Boolean = False
 
 
@@ -46,13 +46,13 @@ Public Class FrmGetData
     ''' in finished returns and the running flag is cleared. FileImport runs only when GetFiles
     ''' returned True.
     ''' </summary>
-    Private Sub PutFiles()
+    Private Sub GetAndImportFiles()
 
         Try
 
             Try
 
-                GetFiles = FTPHOST.GetFiles(MainForm.Param.RemoteHostIP, MainForm.Param.RemoteHostUser, MainForm.Param.RemoteHostPass, MainForm.Param.TempFolder & "\" _
+                filesReceived = FTPHOST.GetFiles(MainForm.Param.RemoteHostIP, MainForm.Param.RemoteHostUser, MainForm.Param.RemoteHostPass, MainForm.Param.TempFolder & "\" _
                 , MainForm.Param.RemoteHostPath, ultraProgressBar1)
             Catch ex As Exception
                 MessageBox.Show("Error at GetFiles!")
@@ -62,7 +62,7 @@ Public Class FrmGetData
             'CHECK IF FILE WAS RECEIVE AND THEN IMPORT TO DATABASE
             Try
 
-                If GetFiles Then FileImport()
+                If filesReceived Then FileImport()
             Catch ex As Exception
                 MessageBox.Show("Error at FileImport!")
                 Throw (ex)
@@ -72,7 +72,7 @@ Public Class FrmGetData
             MessageBox.Show(ex.Message, "Error at GetFiles/FileImport")
         Finally
             ' The bar is forced to 100 only when the download reported success.
-            If GetFiles = True Then
+            If filesReceived = True Then
                 UpdateProgressBar(ultraProgressBar1, 100.ToString)
             End If
         End Try
@@ -113,8 +113,8 @@ Public Class FrmGetData
         ultraProgressBar1.Visible = True
         ' Disabled so this handler, and its AddHandler, run only once per dialog.
         BO_SEND.Enabled = False
-        Dim method As New MethodInvoker(AddressOf PutFiles)
-        ' PutFiles runs on the thread pool and finished is called there when it ends.
+        Dim method As New MethodInvoker(AddressOf GetAndImportFiles)
+        ' GetAndImportFiles runs on the thread pool and finished is called there when it ends.
         method.BeginInvoke(New AsyncCallback(AddressOf finished), Nothing)
     End Sub
 
@@ -140,7 +140,7 @@ Public Class FrmGetData
     End Sub
 
     Private Sub finished(ByVal results As IAsyncResult)
-        ' EndInvoke pairs with BeginInvoke and would rethrow an exception that left PutFiles.
+        ' EndInvoke pairs with BeginInvoke and would rethrow an exception that left GetAndImportFiles.
         Dim caller As MethodInvoker = DirectCast(DirectCast(results, System.Runtime.Remoting.Messaging.AsyncResult).AsyncDelegate, MethodInvoker)
         caller.EndInvoke(results)
         isThreadRunning = False
