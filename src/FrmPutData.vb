@@ -61,7 +61,7 @@ Public Class FrmPutData
         End Try
     End Sub
 
-    Private Sub UpdateConsole(ByVal value As Integer)
+    Private Sub SetBarValue(ByVal value As Integer)
         ultraProgressBar1.Value = value
     End Sub
 
@@ -70,7 +70,7 @@ Public Class FrmPutData
     ''' </summary>
     Private Sub UpdateProgressBar(ByVal bar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar, ByVal value As Integer)
         If bar.InvokeRequired Then
-            bar.Invoke(New Action(Of Integer)(AddressOf UpdateConsole), value)
+            bar.Invoke(New Action(Of Integer)(AddressOf SetBarValue), value)
         End If
     End Sub
 

@@ -23,12 +23,12 @@ Public Class Ftp
     Public frmPutData As FrmPutData
     Private ReadOnly MainForm As GUI.MainForm = GlobalVar.GetGlobalVar().MainFormDisplay
     Private ReadOnly filesHelper As New Files
-    Public Delegate Sub UpdateConsoleDelegate(ByVal obj As Object, ByVal msg As String)
+    Public Delegate Sub SetBarValueDelegate(ByVal obj As Object, ByVal msg As String)
     ''' <summary>
     ''' The value arrives as text and is parsed back with Convert.ToInt32, so it must be a whole
     ''' number in the bar's range. Anything that is not a progress bar is ignored.
     ''' </summary>
-    Private Sub UpdateConsole(ByVal obj As Object, ByVal msg As String)
+    Private Sub SetBarValue(ByVal obj As Object, ByVal msg As String)
         Dim bar = TryCast(obj, Infragistics.Win.UltraWinProgressBar.UltraProgressBar)
         If bar IsNot Nothing Then
             bar.Value = Convert.ToInt32(msg)
@@ -38,10 +38,10 @@ Public Class Ftp
         ' Downloads and uploads may run off the UI thread. In that case the update is marshalled
         ' through Invoke so the bar is only touched on its own thread.
         If bar.InvokeRequired Then
-            Dim del As New UpdateConsoleDelegate(AddressOf UpdateConsole)
+            Dim del As New SetBarValueDelegate(AddressOf SetBarValue)
             bar.Invoke(del, New Object() {bar, value})
         Else
-            UpdateConsole(bar, value)
+            SetBarValue(bar, value)
         End If
     End Sub
     ''' <summary>

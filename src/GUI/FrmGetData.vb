@@ -79,12 +79,12 @@ Public Class FrmGetData
 
     End Sub
 
-    Public Delegate Sub UpdateConsoleDelegate(ByVal obj As Object, ByVal msg As String)
+    Public Delegate Sub SetBarValueDelegate(ByVal obj As Object, ByVal msg As String)
 
     ''' <summary>
     ''' Runs on the UI thread; msg must hold an integer or Convert.ToInt32 throws.
     ''' </summary>
-    Private Sub UpdateConsole(ByVal obj As Object, ByVal msg As String)
+    Private Sub SetBarValue(ByVal obj As Object, ByVal msg As String)
         Dim ProgsBar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar = TryCast(obj, Infragistics.Win.UltraWinProgressBar.UltraProgressBar)
         If Not ProgsBar Is Nothing Then
             ProgsBar.Value = Convert.ToInt32(msg)
@@ -97,7 +97,7 @@ Public Class FrmGetData
     ''' </summary>
     Private Sub UpdateProgressBar(ByVal bar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar, ByVal value As String)
         If bar.InvokeRequired Then
-            Dim d As New UpdateConsoleDelegate(AddressOf UpdateConsole)
+            Dim d As New SetBarValueDelegate(AddressOf SetBarValue)
             bar.Invoke(d, New Object() {bar, value})
         End If
     End Sub
