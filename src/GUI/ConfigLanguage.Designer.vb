@@ -21,7 +21,7 @@ Partial Class ConfigLanguage
         Me.groupBox1 = New System.Windows.Forms.GroupBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.pictureBox1 = New System.Windows.Forms.PictureBox
-        Me.Combo1 = New System.Windows.Forms.ComboBox
+        Me.LanguageCombo = New System.Windows.Forms.ComboBox
         Me.BO_SAVE = New System.Windows.Forms.Button
         Me.groupBox1.SuspendLayout()
         CType(Me.pictureBox1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -31,7 +31,7 @@ Partial Class ConfigLanguage
         '
         Me.groupBox1.Controls.Add(Me.Label1)
         Me.groupBox1.Controls.Add(Me.pictureBox1)
-        Me.groupBox1.Controls.Add(Me.Combo1)
+        Me.groupBox1.Controls.Add(Me.LanguageCombo)
         Me.groupBox1.Location = New System.Drawing.Point(2, 1)
         Me.groupBox1.Name = "groupBox1"
         Me.groupBox1.Size = New System.Drawing.Size(303, 84)
@@ -56,14 +56,14 @@ Partial Class ConfigLanguage
         Me.pictureBox1.TabIndex = 1
         Me.pictureBox1.TabStop = False
         '
-        'Combo1
+        'LanguageCombo
         '
-        Me.Combo1.FormattingEnabled = True
-        Me.Combo1.Location = New System.Drawing.Point(129, 33)
-        Me.Combo1.Name = "Combo1"
-        Me.Combo1.Size = New System.Drawing.Size(153, 21)
-        Me.Combo1.TabIndex = 0
-        AddHandler Me.Combo1.SelectedIndexChanged, AddressOf Me.Combo1_SelectedIndexChanged
+        Me.LanguageCombo.FormattingEnabled = True
+        Me.LanguageCombo.Location = New System.Drawing.Point(129, 33)
+        Me.LanguageCombo.Name = "LanguageCombo"
+        Me.LanguageCombo.Size = New System.Drawing.Size(153, 21)
+        Me.LanguageCombo.TabIndex = 0
+        AddHandler Me.LanguageCombo.SelectedIndexChanged, AddressOf Me.LanguageCombo_SelectedIndexChanged
         '
         'BO_SAVE
         '
@@ -97,7 +97,7 @@ Partial Class ConfigLanguage
     End Sub
     Private groupBox1 As System.Windows.Forms.GroupBox
     Private pictureBox1 As System.Windows.Forms.PictureBox
-    Private Combo1 As System.Windows.Forms.ComboBox
+    Private LanguageCombo As System.Windows.Forms.ComboBox
     Private BO_SAVE As System.Windows.Forms.Button
     Private Label1 As System.Windows.Forms.Label
 End Class

@@ -17,7 +17,7 @@ Public Class ConfigLanguage
     ''' <remarks></remarks>
     Private Sub LoadCombo()
 
-        Combo1.Items.Clear()
+        LanguageCombo.Items.Clear()
 
         Dim CurrentItem As Integer = 0
 
@@ -25,7 +25,7 @@ Public Class ConfigLanguage
         ' matches the current language, the first entry is selected.
         For Index As Integer = 1 To Module1.LanSelection.Length - 1
 
-            Combo1.Items.Add(Module1.LanSelection(Index).LangDesc)
+            LanguageCombo.Items.Add(Module1.LanSelection(Index).LangDesc)
 
             If Not MainForm.RegionalSettings.LanguageDesc = Module1.LanSelection(Index).LangDesc Then Continue For
             CurrentItem = Index - 1
@@ -34,7 +34,7 @@ Public Class ConfigLanguage
 
         ' Setting the index raises SelectedIndexChanged, so Language_TMP is set from the
         ' preselected entry.
-        Combo1.SelectedIndex = CurrentItem
+        LanguageCombo.SelectedIndex = CurrentItem
 
 
     End Sub
@@ -42,10 +42,10 @@ Public Class ConfigLanguage
     ''' <summary>
     ''' Only Language_TMP changes here. The choice is kept only when Save is pressed.
     ''' </summary>
-    Private Sub Combo1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LanguageCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        For Index As Integer = 1 To Combo1.Items.Count
-            If Not Module1.LanSelection(Index).LangDesc = VB6.GetItemString(Combo1, Combo1.SelectedIndex).Trim() Then Continue For
+        For Index As Integer = 1 To LanguageCombo.Items.Count
+            If Not Module1.LanSelection(Index).LangDesc = VB6.GetItemString(LanguageCombo, LanguageCombo.SelectedIndex).Trim() Then Continue For
             MainForm.Param.Language_TMP = Module1.LanSelection(Index).LangId.ToString
             Exit For
         Next Index

@@ -157,7 +157,7 @@ Public Class SettingsTests
         Try
             WhenShown(Of ConfigLanguage)(Sub(dialog)
                                              Try
-                                                 Dim combo = Field(Of ComboBox)(dialog, "Combo1")
+                                                 Dim combo = Field(Of ComboBox)(dialog, "LanguageCombo")
                                                  combo.SelectedIndex = combo.Items.IndexOf("Deutsch")
                                                  Field(Of Button)(dialog, "BO_SAVE").PerformClick()
                                              Finally
