@@ -2,7 +2,7 @@ Option Strict On
 Option Explicit On
 Imports PC_Designer.GUI
 Imports PC_Designer.CLS
-Imports PC_Designer.CLS.Module1
+Imports PC_Designer.CLS.Globals
 
 ''' <summary>
 ''' Lets the user pick an area of the current design; the result goes back through ARValue, ARLine

@@ -26,11 +26,11 @@ Public Class FrmField
 
     Private Sub BO_SAVE_Click(ByVal sender As Object, ByVal e As EventArgs)
         ' FIValue 0 means a new field and a positive value means an existing one.
-        If Module1.FIValue = 0 Then
+        If Globals.FIValue = 0 Then
             identifyFields.FieldIdCount = 1
             identifyFields.FieldIdIndex = 1
-            identifyFields.DesignId = Module1.DSGValue
-            identifyFields.AreaNumber = Module1.ARValue
+            identifyFields.DesignId = Globals.DSGValue
+            identifyFields.AreaNumber = Globals.ARValue
             ' Val reads only the leading number and Fix drops the fraction, so "12abc" gives 12
             ' and an empty box gives 0.
             identifyFields.FieldId = CInt(Fix(Val(Id.Text)))
@@ -68,17 +68,17 @@ Public Class FrmField
             Call ProcessInsert()
 
 
-            If Module1.GloStatusField = "New" Then
+            If Globals.GloStatusField = "New" Then
                 ProcessInsert()
                 Exit Sub
             End If
         End If
 
-        If Module1.FIValue > 0 Then
+        If Globals.FIValue > 0 Then
             identifyFields.FieldIdCount = 1
             identifyFields.FieldIdIndex = 1
-            identifyFields.DesignId = Module1.DSGValue
-            identifyFields.AreaNumber = Module1.ARValue
+            identifyFields.DesignId = Globals.DSGValue
+            identifyFields.AreaNumber = Globals.ARValue
             identifyFields.FieldId = _fieldID
             identifyFields.NewFieldId = CInt(Fix(Val(Id.Text)))
             identifyFields.Line = CInt(Fix(Val(FLine.Text)))
@@ -119,7 +119,7 @@ Public Class FrmField
                 End If
             End If
 
-            If Module1.FieldContents Is Nothing OrElse Not Module1.FieldContents.Length > 0 Then
+            If Globals.FieldContents Is Nothing OrElse Not Globals.FieldContents.Length > 0 Then
             Else
                 Close()
             End If
@@ -128,26 +128,26 @@ Public Class FrmField
     End Sub
 
     Private Sub ProcessInsert()
-        AreaNumber.Text = Module1.ARValue.ToString
-        Id.Text = identifyFields.RetrieveNextID(Module1.DSGValue, Module1.ARValue).ToString
-        FLine.Text = (Val(Module1.CurrLine.ToString)).ToString
-        PosStart.Text = Val(Convert.ToString(Module1.ColStart + 1)).ToString
-        PosEnd.Text = (Val(Module1.ColEnd.ToString)).ToString
+        AreaNumber.Text = Globals.ARValue.ToString
+        Id.Text = identifyFields.RetrieveNextID(Globals.DSGValue, Globals.ARValue).ToString
+        FLine.Text = (Val(Globals.CurrLine.ToString)).ToString
+        PosStart.Text = Val(Convert.ToString(Globals.ColStart + 1)).ToString
+        PosEnd.Text = (Val(Globals.ColEnd.ToString)).ToString
         ' Start and end positions are inclusive, and the start is shown as ColStart + 1. For
         ' example, ColStart 4 and ColEnd 10 give start 5, end 10 and length 6.
-        Lenght.Text = Convert.ToString(Val(Module1.ColEnd.ToString()) - Val(PosStart.Text) + 1)
+        Lenght.Text = Convert.ToString(Val(Globals.ColEnd.ToString()) - Val(PosStart.Text) + 1)
         NumFraction.Text = ""
         FName.Text = ""
         CmdFormatField.SelectedIndex = 0
         CmbType.SelectedIndex = 0
         ' The type is guessed from the sampled content. Numeric text comes first, then text
         ' containing "/" means date, and any other text means alpha.
-        If Not (String.IsNullOrEmpty(Module1.FieldContents) OrElse Not Module1.FieldContents.Length > 0) Then
-            If IsNumeric(Module1.FieldContents) Then
+        If Not (String.IsNullOrEmpty(Globals.FieldContents) OrElse Not Globals.FieldContents.Length > 0) Then
+            If IsNumeric(Globals.FieldContents) Then
                 CmbType.SelectedIndex = 1
-            ElseIf InStr(Module1.FieldContents, "/") > 0 Then
+            ElseIf InStr(Globals.FieldContents, "/") > 0 Then
                 CmbType.SelectedIndex = 2
-            ElseIf Module1.FieldContents.Length > 0 Then
+            ElseIf Globals.FieldContents.Length > 0 Then
                 CmbType.SelectedIndex = 0
             Else
                 CmbType.SelectedIndex = -1
@@ -158,9 +158,9 @@ Public Class FrmField
 
 
     Private Sub ProcessUpdate()
-        AreaNumber.Text = Module1.ARValue.ToString
+        AreaNumber.Text = Globals.ARValue.ToString
 
-        identifyFields.RecordReadOneRecord(Module1.DSGValue, Module1.ARValue, Module1.FIValue)
+        identifyFields.RecordReadOneRecord(Globals.DSGValue, Globals.ARValue, Globals.FIValue)
 
         identifyFields.FieldIdIndex = 1
         Id.Text = identifyFields.FieldId.ToString
@@ -239,7 +239,7 @@ Public Class FrmField
 
         BO_SAVE.Enabled = False
 
-        If Module1.FIValue > 0 Then
+        If Globals.FIValue > 0 Then
             If BO_SAVE.Enabled Then
                 Exit Sub
             End If
@@ -248,7 +248,7 @@ Public Class FrmField
                 Exit Sub
             End If
             BO_SAVE.Enabled = True
-        ElseIf Module1.FIValue = 0 Then
+        ElseIf Globals.FIValue = 0 Then
             If BO_SAVE.Enabled Then
                 Exit Sub
             End If
@@ -299,7 +299,7 @@ Public Class FrmField
 
     Private Sub FrmField_Load(ByVal sender As Object, ByVal e As EventArgs)
         Call LoadCombo()
-        If Module1.FIValue = 0 Then
+        If Globals.FIValue = 0 Then
             Call ProcessInsert()
         Else
             Call ProcessUpdate()
@@ -321,13 +321,13 @@ Public Class FrmField
     End Sub
 
     Private Sub FrmField_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-        If Module1.GloStatusField = "New" Then
+        If Globals.GloStatusField = "New" Then
             ' This is also called directly from Load. For a new field, both buttons start disabled
             ' until the input passes CheckSeleccion.
             Me.Text = MainForm.RegionalSettings.StringOutput(1, 0, "frmCheckRuler", "OPCNEWF")
             BO_SAVE.Enabled = False
             BO_DEL.Enabled = False
-        ElseIf Module1.GloStatusField = "Edit" Then
+        ElseIf Globals.GloStatusField = "Edit" Then
             Me.Text = MainForm.RegionalSettings.StringOutput(1, 0, "frmCheckRuler", "OPCEDITF")
         End If
 
@@ -412,8 +412,8 @@ Public Class FrmField
     Private Sub BO_DEL_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         ' All records for the field id captured at load are removed, with its output-design rows.
-        identifyFields.RecordDeleteAllForField(Module1.DSGValue, Module1.ARValue, _fieldID)
-        _desAreaFields.RecordDeleteFromField(Module1.DSGValue, Module1.ARValue, _fieldID)
+        identifyFields.RecordDeleteAllForField(Globals.DSGValue, Globals.ARValue, _fieldID)
+        _desAreaFields.RecordDeleteFromField(Globals.DSGValue, Globals.ARValue, _fieldID)
         Me.Close()
 
     End Sub

@@ -1,4 +1,4 @@
-Imports PC_Designer.CLS.Module1
+Imports PC_Designer.CLS.Globals
 ''' <summary>
 ''' Picker dialog. Save closes it with DialogResult.Yes and Close with No, so callers read
 ''' OutDesignID and OutDesignDescription only after Yes.

@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 Imports PC_Designer.CLS
-Imports PC_Designer.CLS.Module1
+Imports PC_Designer.CLS.Globals
 
 ''' <summary>
 ''' Exports the current design (DSGValue) to the host files in the temp folder and sends them to

@@ -1,5 +1,5 @@
 Imports Microsoft.VisualBasic.Compatibility
-Imports PC_Designer.Module1
+Imports PC_Designer.Globals
 Namespace CLS
 Public Class Identify
     Private Data As DataLayer

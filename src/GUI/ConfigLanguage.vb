@@ -23,11 +23,11 @@ Public Class ConfigLanguage
 
         ' LanSelection is 1-based, so entry Index appears at combo position Index - 1. If no entry
         ' matches the current language, the first entry is selected.
-        For Index As Integer = 1 To Module1.LanSelection.Length - 1
+        For Index As Integer = 1 To Globals.LanSelection.Length - 1
 
-            LanguageCombo.Items.Add(Module1.LanSelection(Index).LangDesc)
+            LanguageCombo.Items.Add(Globals.LanSelection(Index).LangDesc)
 
-            If Not MainForm.RegionalSettings.LanguageDesc = Module1.LanSelection(Index).LangDesc Then Continue For
+            If Not MainForm.RegionalSettings.LanguageDesc = Globals.LanSelection(Index).LangDesc Then Continue For
             CurrentItem = Index - 1
 
         Next Index
@@ -45,8 +45,8 @@ Public Class ConfigLanguage
     Private Sub LanguageCombo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         For Index As Integer = 1 To LanguageCombo.Items.Count
-            If Not Module1.LanSelection(Index).LangDesc = VB6.GetItemString(LanguageCombo, LanguageCombo.SelectedIndex).Trim() Then Continue For
-            MainForm.Param.Language_TMP = Module1.LanSelection(Index).LangId.ToString
+            If Not Globals.LanSelection(Index).LangDesc = VB6.GetItemString(LanguageCombo, LanguageCombo.SelectedIndex).Trim() Then Continue For
+            MainForm.Param.Language_TMP = Globals.LanSelection(Index).LangId.ToString
             Exit For
         Next Index
     End Sub

@@ -34,7 +34,7 @@ Public Class FrmArea
 
                 ' Val reads only the leading number and Fix truncates, so "12abc" gives 12, "3.7"
                 ' gives 3 and "" gives 0.
-                Identify.RecordDelete(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text))), Integer.Parse(CmbCriteria.SelectedValue.ToString))
+                Identify.RecordDelete(CLS.Globals.DSGValue, CInt(Fix(Val(Id.Text))), Integer.Parse(CmbCriteria.SelectedValue.ToString))
 
                 'clear all fields on the form
                 CmbCriteria.Text = ""
@@ -85,12 +85,12 @@ Public Class FrmArea
         isNew = True
         ' The next criterion number for this area goes into the read-only text box in the combo's
         ' place, read under ARValue, the number SaveData stores it under, or for a new area under Id.
-        Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Module1.DSGValue, If(CLS.Module1.ARValue > 0, CLS.Module1.ARValue, CInt(Fix(Val(Id.Text))))))
+        Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Globals.DSGValue, If(CLS.Globals.ARValue > 0, CLS.Globals.ARValue, CInt(Fix(Val(Id.Text))))))
         Content.Text = ""
         CrFormat.Text = ""
-        PageFrom.Text = CStr(CLS.Module1.CurrPage)
+        PageFrom.Text = CStr(CLS.Globals.CurrPage)
         PageTo.Text = CStr(99999)
-        LineFrom.Text = CStr(CLS.Module1.CurrLine)
+        LineFrom.Text = CStr(CLS.Globals.CurrLine)
         LineTo.Text = CStr(100)
         PosInLine.Text = ""
         Oriented.Checked = False
@@ -103,13 +103,13 @@ Public Class FrmArea
     Private Function SaveArea() As Boolean
         Dim RecordExist As Integer = 0
         'Insert or Update Area Information
-        If CLS.Module1.ARValue = 0 Then
+        If CLS.Globals.ARValue = 0 Then
             'ProcessInsert
-            RecordExist = AreaDef.FindByDesignAreaNumber(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text))))
+            RecordExist = AreaDef.FindByDesignAreaNumber(CLS.Globals.DSGValue, CInt(Fix(Val(Id.Text))))
             ' A result of 0 is treated as no area with this number in the design.
             If RecordExist = 0 Then
                 AreaDef.AreaIndex = 1
-                AreaDef.Id = CLS.Module1.DSGValue
+                AreaDef.Id = CLS.Globals.DSGValue
                 AreaDef.Number = CInt(Fix(Val(Id.Text)))
                 AreaDef.Name = AName.Text
                 AreaDef.Parent = CInt(Fix(Val(ARParent.ToString)))
@@ -117,8 +117,8 @@ Public Class FrmArea
                 AreaDef.RecordInsert()
                 ' ARValue becomes the new number, so the ARValue > 0 block below also runs and
                 ' updates the record just inserted with the same values.
-                CLS.Module1.ARValue = CInt(Fix(Val(Id.Text)))
-                CLS.Module1.ARLine = 1
+                CLS.Globals.ARValue = CInt(Fix(Val(Id.Text)))
+                CLS.Globals.ARLine = 1
             Else
                 Windows.Forms.MessageBox.Show( _
                     MainForm.RegionalSettings.StringOutput(1, 0, "frmArea", "SameAreaNumberMessage"))
@@ -128,23 +128,23 @@ Public Class FrmArea
 
         ' A number in Id that differs from ARValue renumbers the area, which is allowed only if no
         ' area in the design already has that number.
-        If CLS.Module1.ARValue > 0 Then
+        If CLS.Globals.ARValue > 0 Then
             'If the same number, then proceed to update
-            If CLS.Module1.ARValue = CInt(Fix(Val(Id.Text))) Then
+            If CLS.Globals.ARValue = CInt(Fix(Val(Id.Text))) Then
                 'ProcessUpdate
                 'Area information
                 AreaDef.Name = AName.Text
                 AreaDef.Parent = CInt(Fix(Val(ARParent.ToString)))
                 AreaDef.Lines = CInt(Fix(Val(Lines.Text)))
-                AreaDef.RecordUpdateOne(CLS.Module1.DSGValue, CLS.Module1.ARValue, CInt(Fix(Val(Id.Text))))
+                AreaDef.RecordUpdateOne(CLS.Globals.DSGValue, CLS.Globals.ARValue, CInt(Fix(Val(Id.Text))))
             Else
                 'ProcessUpdateOne
-                RecordExist = AreaDef.FindByDesignAreaNumber(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text))))
+                RecordExist = AreaDef.FindByDesignAreaNumber(CLS.Globals.DSGValue, CInt(Fix(Val(Id.Text))))
                 If RecordExist = 0 Then
                     AreaDef.Name = AName.Text
                     AreaDef.Parent = CInt(Fix(Val(ARParent.ToString)))
                     AreaDef.Lines = CInt(Fix(Val(Lines.Text)))
-                    AreaDef.RecordUpdateOne(CLS.Module1.DSGValue, CLS.Module1.ARValue, CInt(Fix(Val(Id.Text))))
+                    AreaDef.RecordUpdateOne(CLS.Globals.DSGValue, CLS.Globals.ARValue, CInt(Fix(Val(Id.Text))))
                 Else
                     Windows.Forms.MessageBox.Show( _
                         MainForm.RegionalSettings.StringOutput(1, 0, "frmArea", "SameAreaNumberMessage"))
@@ -152,7 +152,7 @@ Public Class FrmArea
                 End If
             End If
         End If
-        CLS.Module1.ARLine = CInt(Fix(Val(Lines.Text)))
+        CLS.Globals.ARLine = CInt(Fix(Val(Lines.Text)))
         Return True
     End Function
 
@@ -163,7 +163,7 @@ Public Class FrmArea
     Protected Sub SaveData()
         isTextChanged = False
         ' Load sets CancelForm to True; every save sets it back to False.
-        CLS.Module1.CancelForm = False
+        CLS.Globals.CancelForm = False
 
         ' The area is saved first, because it can set ARValue, which the criterion's Number is
         ' taken from below. A refused area number stops the save, leaving ARValue as it was.
@@ -173,12 +173,12 @@ Public Class FrmArea
         Identify.IdentifyIndex = 1
         Identify.IdentifyCount = 1
 
-        Identify.Id = CLS.Module1.DSGValue
+        Identify.Id = CLS.Globals.DSGValue
 
         ' ARValue is nonzero once SaveArea has stored the area; otherwise the number typed in Id
         ' is used.
-        If CLS.Module1.ARValue > 0 Then
-            Identify.Number = CLS.Module1.ARValue
+        If CLS.Globals.ARValue > 0 Then
+            Identify.Number = CLS.Globals.ARValue
         Else
             Identify.Number = CInt(Fix(Val(Id.Text)))
         End If
@@ -220,7 +220,7 @@ Public Class FrmArea
         BO_SAVECR.Enabled = False
         ' ARValue follows Id, so later saves update the area under its current number, and the
         ' criteria below are read under it.
-        CLS.Module1.ARValue = CInt(Fix(Val(Id.Text)))
+        CLS.Globals.ARValue = CInt(Fix(Val(Id.Text)))
 
         If isNew = True Then
             isNew = False
@@ -249,7 +249,7 @@ Public Class FrmArea
     Private Sub CmbCriteria_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbCriteria.SelectedIndexChanged
         If CmbCriteria.SelectedIndex > -1 Then
             'Get Criteria Information
-            Identify.RecordReadOneRecord(CLS.Module1.DSGValue, CLS.Module1.ARValue, Convert.ToInt32(CmbCriteria.SelectedValue))
+            Identify.RecordReadOneRecord(CLS.Globals.DSGValue, CLS.Globals.ARValue, Convert.ToInt32(CmbCriteria.SelectedValue))
             Criteria.Text = CmbCriteria.Text
             Identify.IdentifyIndex = 1
             'Content
@@ -273,7 +273,7 @@ Public Class FrmArea
     End Sub
 
     Private Sub CmbParent_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbParent.SelectedIndexChanged
-        ARParent = AreaDef.RecordReadParentFromCombo(CLS.Module1.DSGValue, CmbParent.GetItemText(CmbParent.SelectedItem))
+        ARParent = AreaDef.RecordReadParentFromCombo(CLS.Globals.DSGValue, CmbParent.GetItemText(CmbParent.SelectedItem))
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click
@@ -307,7 +307,7 @@ Public Class FrmArea
     Private Sub FrmArea_Load(sender As Object, e As EventArgs) Handles Me.Load
         BO_DEL.Enabled = True
         Criteria.Visible = False
-        CLS.Module1.CancelForm = True
+        CLS.Globals.CancelForm = True
         caption = MainForm.RegionalSettings.StringOutput(1, 0, "BO_SAVECR", "BO_SAVECR")
         SaveMessage = MainForm.RegionalSettings.StringOutput(1, 0, "frmArea", "SaveDataMessage") & "?"
 
@@ -317,7 +317,7 @@ Public Class FrmArea
 
         LoadComboCriteria()
 
-        If CLS.Module1.ARValue = 0 Then
+        If CLS.Globals.ARValue = 0 Then
             Me.Text = MainForm.RegionalSettings.StringOutput(1, 0, "frmCheckRuler", "OPCNEWA")
 
             ProcessInsert()
@@ -337,15 +337,15 @@ Public Class FrmArea
     ''' entry.
     ''' </summary>
     Private Sub ProcessInsert()
-        Id.Text = AreaDef.RetrieveNextID(CLS.Module1.DSGValue).ToString
+        Id.Text = AreaDef.RetrieveNextID(CLS.Globals.DSGValue).ToString
         AName.Text = ""
         Lines.Text = CStr(1)
         Criteria.Text = ""
         Content.Text = ""
         CrFormat.Text = ""
-        PageFrom.Text = CStr(CLS.Module1.CurrPage)
+        PageFrom.Text = CStr(CLS.Globals.CurrPage)
         PageTo.Text = CStr(99999)
-        LineFrom.Text = CStr(CLS.Module1.CurrLine)
+        LineFrom.Text = CStr(CLS.Globals.CurrLine)
         LineTo.Text = CStr(100)
         PosInLine.Text = ""
         Oriented.Checked = False
@@ -362,20 +362,20 @@ Public Class FrmArea
         Criteria.ReadOnly = True
         CmbCriteria.Visible = False
         isNew = True
-        Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text)))))
+        Criteria.Text = CStr(Identify.RecordReadNextRecord(CLS.Globals.DSGValue, CInt(Fix(Val(Id.Text)))))
         Content.Text = ""
         CrFormat.Text = ""
-        PageFrom.Text = CStr(CLS.Module1.CurrPage)
+        PageFrom.Text = CStr(CLS.Globals.CurrPage)
         PageTo.Text = CStr(99999)
-        LineFrom.Text = CStr(CLS.Module1.CurrLine)
+        LineFrom.Text = CStr(CLS.Globals.CurrLine)
         LineTo.Text = CStr(100)
         PosInLine.Text = ""
         Oriented.Checked = False
     End Sub
 
     Private Sub ProcessUpdate()
-        AreaDef.RecordReadOneRecord(CLS.Module1.DSGValue, CLS.Module1.ARValue)
-        Id.Text = CLS.Module1.ARValue.ToString
+        AreaDef.RecordReadOneRecord(CLS.Globals.DSGValue, CLS.Globals.ARValue)
+        Id.Text = CLS.Globals.ARValue.ToString
         AName.Text = AreaDef.Name
         Lines.Text = AreaDef.Lines.ToString
         ARParent = AreaDef.Parent
@@ -390,9 +390,9 @@ Public Class FrmArea
         End If
         Content.Text = ""
         CrFormat.Text = ""
-        PageFrom.Text = CStr(CLS.Module1.CurrPage)
+        PageFrom.Text = CStr(CLS.Globals.CurrPage)
         PageTo.Text = CStr(99999)
-        LineFrom.Text = CStr(CLS.Module1.CurrLine)
+        LineFrom.Text = CStr(CLS.Globals.CurrLine)
         LineTo.Text = CStr(100)
         PosInLine.Text = ""
         Oriented.Checked = False
@@ -434,7 +434,7 @@ Public Class FrmArea
 
         combo.Add(comboValue)
 
-        AreaDef.RecordReadAllParent(CLS.Module1.DSGValue)
+        AreaDef.RecordReadAllParent(CLS.Globals.DSGValue)
 
         AreaDef.AreaIndex = 1
 
@@ -458,7 +458,7 @@ Public Class FrmArea
     Private Sub SelectComboParent()
         Dim i As Integer = 0
         Do While i <= CmbParent.Items.Count - 1
-            If ARParent = AreaDef.RecordReadParentFromCombo(CLS.Module1.DSGValue, VB6.GetItemString(CmbParent, i)) Then
+            If ARParent = AreaDef.RecordReadParentFromCombo(CLS.Globals.DSGValue, VB6.GetItemString(CmbParent, i)) Then
                 CmbParent.SelectedIndex = i
                 Exit Sub
             End If
@@ -472,7 +472,7 @@ Public Class FrmArea
 
         CmbCriteria.DataSource = Nothing
         ' For a new area ARValue is 0, so criteria are read for area 0.
-        Identify.RecordReadAllCriteria(CLS.Module1.DSGValue, CInt(Fix(Val(CLS.Module1.ARValue.ToString))))
+        Identify.RecordReadAllCriteria(CLS.Globals.DSGValue, CInt(Fix(Val(CLS.Globals.ARValue.ToString))))
 
         Identify.IdentifyIndex = 1
 

@@ -280,7 +280,7 @@ Public Class FrmDesign
     End Sub
 
     Private Sub ProcessUpdate()
-        Design_Renamed.RecordRead(CLS.Module1.DSGValue)
+        Design_Renamed.RecordRead(CLS.Globals.DSGValue)
 
         Id.Text = Design_Renamed.Id.ToString
         ShortName.Text = Design_Renamed.ShortName
@@ -400,7 +400,7 @@ Public Class FrmDesign
         db = New CLS.OutputDesign.DesignType(OutputDesign_Renamed.DataDesign.Length - 1) {}
         OutputDesign_Renamed.DataDesign.CopyTo(db, 0)
 
-        OutputDesign_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
+        OutputDesign_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Globals.DSGOutValue)
         If Val(OutputDesign_Renamed.RowsTotal.ToString) <= 0 Then
             GoTo SearchCopy_Design
         End If
@@ -485,7 +485,7 @@ SearchCopy_Design:
         ' state.
         OutputDesign_Renamed = New CLS.OutputDesign
 
-        DesignIO_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
+        DesignIO_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Globals.DSGOutValue)
         If Val(DesignIO_Renamed.RowsTotal.ToString) <= 0 Then
             GoTo SearchCopy_AreaField
         End If
@@ -510,7 +510,7 @@ SearchCopy_Design:
         Loop
 SearchCopy_AreaField:
         DesignIO_Renamed = New CLS.DesignIO
-        OutputDesign_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
+        OutputDesign_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Globals.DSGOutValue)
         If Val(OutputDesign_Renamed.RowsTotal.ToString) <= 0 Then
             GoTo End_Sub
         End If
@@ -520,7 +520,7 @@ SearchCopy_AreaField:
         Do While OutputDesign_Renamed.DesignCount >= OutputDesign_Renamed.DesignIndex
             ' Area fields are read for the source output selected in the grid. The read repeats
             ' for each output row found at 873.
-            DesignerAreasFileds_Renamed.RecordReadForDesign(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
+            DesignerAreasFileds_Renamed.RecordReadForDesign(CInt(Fix(Val(Id.Text))), Globals.DSGOutValue)
             If DesignerAreasFileds_Renamed.RowsTotal <= 0 Then
                 GoTo SearchCopyNext_AreaField
             End If
@@ -579,8 +579,8 @@ Refresh_End:
         ODescr.Text = OutputGrid.FocusedItem.SubItems(1).Text
         ' DSGOutValue is shared module state and tells the area editor which output to use. It is
         ' also the copy source in BO_COPY_Click.
-        Module1.DSGOutValue = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
-        ODesignId.Text = Module1.DSGOutValue.ToString
+        Globals.DSGOutValue = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
+        ODesignId.Text = Globals.DSGOutValue.ToString
         Dim frm As FrmDesignAreaFields = New FrmDesignAreaFields()
 
         ' The structure passed in is the current combo value, which holds an XSXMID.
@@ -614,8 +614,8 @@ Refresh_End:
         End If
 
         ODescrSh.Text = OutputGrid.FocusedItem.Text
-        Module1.DSGOutValue = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
-        ODesignId.Text = Module1.DSGOutValue.ToString
+        Globals.DSGOutValue = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
+        ODesignId.Text = Globals.DSGOutValue.ToString
         ODescr.Text = CStr(OutputGrid.FocusedItem.SubItems(1).Text)
         ' Populate XML Combo
         Dim valueMember As Int32 = Convert.ToInt32(OutputGrid.FocusedItem.SubItems(4).Tag)

@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 Imports PC_Designer.CLS
-Imports PC_Designer.CLS.Module1
+Imports PC_Designer.CLS.Globals
 Imports PC_Designer.CLS.Ftp
 Imports PC_Designer.CLS.CLS_XMLStructure
 

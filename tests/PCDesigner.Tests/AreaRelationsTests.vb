@@ -5,7 +5,7 @@ Public Class AreaRelationsTests
         Dim design = ImportHostDesign()
         TakeMessages()
         OnUi(Sub()
-                 PC_Designer.CLS.Module1.DSGValue = design
+                 PC_Designer.CLS.Globals.DSGValue = design
                  Using form As New PC_Designer.FrmOutDesign
                      form.Show()
                      Dim grid = Field(Of ListView)(form, "RelationGrid")

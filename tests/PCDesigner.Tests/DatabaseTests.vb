@@ -106,7 +106,7 @@ Public Class DatabaseTests
     <Fact>
     Public Sub ImportReplacesTheGivenDesignWithTheExportedRows()
         MainWindow()
-        Dim chosen = Module1.DSGValue
+        Dim chosen = Globals.DSGValue
         Try
             Dim rows = OnUi(Function()
                                 Dim data As New DataLayer
@@ -122,7 +122,7 @@ Public Class DatabaseTests
                                 areas.RecordRead(907)
                                 areas.ExportText()
                                 data.Exec("UPDATE I4IIHP SET IHAREA = 'CHANGED' WHERE IHDSGN = 907 AND IHARNR = 10")
-                                Module1.DSGValue = 908
+                                Globals.DSGValue = 908
                                 areas.ImportText(907)
                                 Return OutputDesignTests.DbRows("select XSDSGN || XSTYPE || XSDESC from I4IXSP where XSDSGN = 907") _
                                     .Concat(OutputDesignTests.DbRows("select IHAREA from I4IIHP where IHDSGN in (907, 908) and IHARNR = 10 order by IHDSGN")).ToList()
@@ -130,7 +130,7 @@ Public Class DatabaseTests
 
             Assert.Equal({"907 ", "EXPORTED", "OTHER"}, rows)
         Finally
-            Module1.DSGValue = chosen
+            Globals.DSGValue = chosen
         End Try
     End Sub
 

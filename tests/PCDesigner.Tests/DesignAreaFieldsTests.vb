@@ -83,8 +83,8 @@ Public Class DesignAreaFieldsTests
     ''' <summary>The dialog as FrmDesign's area-fields button opens it for an output design.</summary>
     Private Function OpenAreaFields(ByVal design As Integer, ByVal output As Integer) As FrmDesignAreaFields
         Return OnUi(Function()
-                        Module1.DSGValue = design
-                        Module1.DSGOutValue = output
+                        Globals.DSGValue = design
+                        Globals.DSGOutValue = output
                         Dim form As New FrmDesignAreaFields With {.XmlStructureId = 1, .FrmDesignODesignId = output.ToString()}
                         form.Show()
                         Return form

@@ -243,19 +243,19 @@ Public Class IdentifyAndDesignTests
     Public Sub PropertiesWithNoDesignChosenRefillsTheListAndChoosesNone()
         Dim control = OpenDesign()
         Dim form = MainWindow()
-        Dim chosen = Module1.DSGValue
-        Module1.DSGValue = 0
+        Dim chosen = Globals.DSGValue
+        Globals.DSGValue = 0
         WhenShown(Of FrmDesignOnly)(Sub(properties) properties.BeginInvoke(New Action(AddressOf properties.Close)))
         Try
             Dim shown = OnUi(Function()
                                  DirectCast(RibbonControl(form, "Properties"), Button).PerformClick()
-                                 Return Module1.DSGValue & "|" & RibbonControl(form, "Properties").Enabled & "|" &
+                                 Return Globals.DSGValue & "|" & RibbonControl(form, "Properties").Enabled & "|" &
                                      DirectCast(RibbonControl(form, "Design Template"), ComboBox).SelectedIndex & "|" & Ctl(Of ComboBox)(control, "CmbDesign").SelectedIndex
                              End Function)
 
             Assert.Equal("0|True|-1|-1", shown)
         Finally
-            Module1.DSGValue = chosen
+            Globals.DSGValue = chosen
             OnUi(Sub() control.LoadComboDesign())
         End Try
     End Sub
@@ -264,9 +264,9 @@ Public Class IdentifyAndDesignTests
     Public Sub PropertiesRefusesANewDesignIdThatIsNoNumberAndStaysOpen()
         Dim control = OpenDesign()
         Dim form = MainWindow()
-        Dim chosen = Module1.DSGValue
+        Dim chosen = Globals.DSGValue
         Dim designs = Query("select count(*) from I4IDSP", 1)
-        Module1.DSGValue = 0
+        Globals.DSGValue = 0
         TakeMessages()
         Dim failure As Exception = Nothing
         Dim stayed As Boolean
@@ -284,7 +284,7 @@ Public Class IdentifyAndDesignTests
         Try
             OnUi(Sub() DirectCast(RibbonControl(form, "Properties"), Button).PerformClick())
         Finally
-            Module1.DSGValue = chosen
+            Globals.DSGValue = chosen
             OnUi(Sub() control.LoadComboDesign())
         End Try
 
@@ -878,7 +878,7 @@ Public Class IdentifyAndDesignTests
                                  ruler(column, 0).Selected = True
                              Next
                              CallPrivate(ruler, "OnCellMouseClick", New DataGridViewCellMouseEventArgs(19, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
-                             found.Add(Module1.ColStart & "-" & Module1.ColEnd)
+                             found.Add(Globals.ColStart & "-" & Globals.ColEnd)
                              form.Close()
                              Return found
                          End Function)

@@ -34,26 +34,26 @@ Public Class OutputDesignTests
     <Fact>
     Public Sub PropertiesCreateADesignWhenNoneIsChosenThenSaveChanges()
         MainWindow()
-        Dim chosen = Module1.DSGValue
+        Dim chosen = Globals.DSGValue
         Try
-            Module1.DSGValue = 0
+            Globals.DSGValue = 0
             Dim nextId = DbRows("select coalesce(max(DSDSGN), 0) + 10 from I4IDSP")(0)
             Dim id = SaveProperties("T9PROP", "Properties test")
             Assert.Equal(nextId, id)
             Assert.Equal({"T9PROP|Properties test"}, DbRows("select DSSHRT || '|' || DSDESC from I4IDSP where DSDSGN = " & id))
             Assert.Empty(DbRows("select DSSHRT from I4IDSP where DSDSGN = 0"))
 
-            Module1.DSGValue = CInt(id)
+            Globals.DSGValue = CInt(id)
             Assert.Equal(id, SaveProperties("T9PROP2", "Properties changed"))
             Assert.Equal({"T9PROP2|Properties changed"}, DbRows("select DSSHRT || '|' || DSDESC from I4IDSP where DSDSGN = " & id))
         Finally
-            Module1.DSGValue = chosen
+            Globals.DSGValue = chosen
         End Try
     End Sub
 
     ''' <summary>Opens FrmDesign for the imported design, clicks New, types and saves.</summary>
     Private Shared Function SaveNewOutput(ByVal shortName As String, ByVal description As String) As (Id As String, Grid As List(Of String))
-        Module1.DSGValue = ImportHostDesign()
+        Globals.DSGValue = ImportHostDesign()
         Return OnUi(Function()
                         Using form As New PC_Designer.GUI.FrmDesign
                             form.Show()

@@ -17,7 +17,7 @@ Public Class SendDataToHostTests
         For Each hostFile In Directory.GetFiles(served)
             File.Delete(hostFile)
         Next
-        PC_Designer.CLS.Module1.DSGValue = design
+        PC_Designer.CLS.Globals.DSGValue = design
         TakeMessages()
 
         WhenShown(Of FrmPutData)(Sub(putData) CallPrivate(putData, "BO_SEND_Click", putData, EventArgs.Empty))
@@ -44,8 +44,8 @@ Public Class SendDataToHostTests
         ImportHostDesign()
         Dim served = Path.Combine(StartFtpServer(), "host")
         Dim before = Directory.GetFiles(served).Select(Function(f) Path.GetFileName(f) & "|" & File.ReadAllText(f)).ToList()
-        Dim chosen = PC_Designer.CLS.Module1.DSGValue
-        PC_Designer.CLS.Module1.DSGValue = 0
+        Dim chosen = PC_Designer.CLS.Globals.DSGValue
+        PC_Designer.CLS.Globals.DSGValue = 0
         TakeMessages()
         Try
             WhenShown(Of FrmPutData)(Sub(putData) putData.BeginInvoke(New Action(Sub()
@@ -54,7 +54,7 @@ Public Class SendDataToHostTests
                                                                                 End Sub)))
             OnUi(Sub() CallPrivate(form, "button3_Click", form, EventArgs.Empty))
         Finally
-            PC_Designer.CLS.Module1.DSGValue = chosen
+            PC_Designer.CLS.Globals.DSGValue = chosen
         End Try
 
         Assert.Equal({form.RegionalSettings.StringOutput(2, 15, "", "")}, TakeMessages())

@@ -181,7 +181,7 @@ Public Module TestHost
                      CallPrivate(getData, "FileImport")
                  End Using
              End Sub)
-        importedDesign = PC_Designer.CLS.Module1.DSGValue
+        importedDesign = PC_Designer.CLS.Globals.DSGValue
         Return importedDesign
     End Function
 

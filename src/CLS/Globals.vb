@@ -1,7 +1,7 @@
 Imports System.Runtime.InteropServices
 
 Namespace CLS
-Public Module Module1
+Public Module Globals
 #Region "Variables"
     Public ARCriteria As Integer
     Public ARLine As Integer
