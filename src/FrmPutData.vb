@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 Imports PC_Designer.CLS
-Imports PC_Designer.CLS.Module1
+Imports PC_Designer.CLS.Globals
 
 ''' <summary>
 ''' Exports the current design (DSGValue) to the host files in the temp folder and sends them to
@@ -61,7 +61,7 @@ Public Class FrmPutData
         End Try
     End Sub
 
-    Private Sub UpdateConsole(ByVal value As Integer)
+    Private Sub SetBarValue(ByVal value As Integer)
         ultraProgressBar1.Value = value
     End Sub
 
@@ -70,7 +70,7 @@ Public Class FrmPutData
     ''' </summary>
     Private Sub UpdateProgressBar(ByVal bar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar, ByVal value As Integer)
         If bar.InvokeRequired Then
-            bar.Invoke(New Action(Of Integer)(AddressOf UpdateConsole), value)
+            bar.Invoke(New Action(Of Integer)(AddressOf SetBarValue), value)
         End If
     End Sub
 

@@ -23,12 +23,12 @@ Public Class Ftp
     Public frmPutData As FrmPutData
     Private ReadOnly MainForm As GUI.MainForm = GlobalVar.GetGlobalVar().MainFormDisplay
     Private ReadOnly filesHelper As New Files
-    Public Delegate Sub UpdateConsoleDelegate(ByVal obj As Object, ByVal msg As String)
+    Public Delegate Sub SetBarValueDelegate(ByVal obj As Object, ByVal msg As String)
     ''' <summary>
     ''' The value arrives as text and is parsed back with Convert.ToInt32, so it must be a whole
     ''' number in the bar's range. Anything that is not a progress bar is ignored.
     ''' </summary>
-    Private Sub UpdateConsole(ByVal obj As Object, ByVal msg As String)
+    Private Sub SetBarValue(ByVal obj As Object, ByVal msg As String)
         Dim bar = TryCast(obj, Infragistics.Win.UltraWinProgressBar.UltraProgressBar)
         If bar IsNot Nothing Then
             bar.Value = Convert.ToInt32(msg)
@@ -38,10 +38,10 @@ Public Class Ftp
         ' Downloads and uploads may run off the UI thread. In that case the update is marshalled
         ' through Invoke so the bar is only touched on its own thread.
         If bar.InvokeRequired Then
-            Dim del As New UpdateConsoleDelegate(AddressOf UpdateConsole)
+            Dim del As New SetBarValueDelegate(AddressOf SetBarValue)
             bar.Invoke(del, New Object() {bar, value})
         Else
-            UpdateConsole(bar, value)
+            SetBarValue(bar, value)
         End If
     End Sub
     ''' <summary>
@@ -52,8 +52,7 @@ Public Class Ftp
     Public Function GetFiles(ByVal ServerIP As String, ByVal ServerUser As String, ByVal ServerPassword As String, ByVal FileLocal As String, ByVal FileRemote As String, ByVal bar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar) As Boolean
 
         UpdateProgressBar(bar, Convert.ToString(10))
-        Dim result = Connect(ServerIP, ServerUser, ServerPassword, True)
-        If result Then
+        If Connect(ServerIP, ServerUser, ServerPassword, True) Then
             ' Remote names are relative, so the folder must be changed before any file is fetched.
             If Not rcd(FileRemote) Then Return False
             Get1File("i4iodp", FileLocal)
@@ -108,8 +107,7 @@ Public Class Ftp
         Application.DoEvents()
 
         Dim strFullPath = LocalPath & FileRemote.ToUpper()
-        Dim bRetCD = Win32API.FtpPutFile(hConnection, strFullPath, (FileRemote), dwType + &H80000000L, 0)
-        Return bRetCD
+        Return Win32API.FtpPutFile(hConnection, strFullPath, (FileRemote), dwType + &H80000000L, 0)
     End Function
     Public Sub SendFiles(ByVal serverIP As String, ByVal serverUser As String, ByVal serverPassword As String, ByVal FileLocal As String, ByVal FileRemote As String, ByVal progressBar As Infragistics.Win.UltraWinProgressBar.UltraProgressBar)
         If frmPutData IsNot Nothing Then
@@ -176,10 +174,9 @@ Public Class Ftp
         If hOpen = 0 Then
             ErrorOut(Err.LastDllError, "InternetOpen")
         End If
-        Dim cons = 0
         ' Port 0 means the default FTP port, and service 1 is INTERNET_SERVICE_FTP.
         hConnection = Win32API.InternetConnect(hOpen, Server, 0, User, Password, 1,
-                                               cons, 0)
+                                               0, 0)
         If hConnection <> 0 Then
             bActiveSession = True
         Else
@@ -201,8 +198,7 @@ Public Class Ftp
     Public Function TryConnection(ByVal Server As String, ByVal User As String, ByVal Password As String, ByVal Folder As String) As Boolean
         Connect(Server, User, Password, True)
 
-        Dim result2 = rcd(Folder)
-        Return result2
+        Return rcd(Folder)
     End Function
     ''' <summary>
     ''' The child connection handle is closed before its parent internet handle. Zeroing both makes
