@@ -37,7 +37,7 @@ Public Class InputFormatFieldClass
 
 End Class
 
-Public Class OuputFormatFieldClass
+Public Class OutputFormatFieldClass
     Private displayMember_Renamed As String
     Public Property DisplayMember() As String
         Get

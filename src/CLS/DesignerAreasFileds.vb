@@ -25,7 +25,7 @@ Public Class DesignerAreasFileds
         ''' Each row gets its own format object, so the reads can set OutputFormat.ValueMember
         ''' without creating it first.
         ''' </summary>
-        Public outputOuputFormat As New OuputFormatFieldClass
+        Public outputOuputFormat As New OutputFormatFieldClass
         Public IgnoreFlag As String
         Public BreakLine As String
         Public NBreaklines As Integer
@@ -121,12 +121,12 @@ Public Class DesignerAreasFileds
         End Set
     End Property
 
-    Public Property OutputFormat() As OuputFormatFieldClass
+    Public Property OutputFormat() As OutputFormatFieldClass
         Get
             If DataAreasField(WInd) Is Nothing Then DataAreasField(WInd) = New AreasFieldType
             OutputFormat = DataAreasField(WInd).outputOuputFormat
         End Get
-        Set(ByVal Value As OuputFormatFieldClass)
+        Set(ByVal Value As OutputFormatFieldClass)
             If DataAreasField(WInd) Is Nothing Then DataAreasField(WInd) = New AreasFieldType
             DataAreasField(WInd).outputOuputFormat = Value
         End Set

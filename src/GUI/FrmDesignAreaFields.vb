@@ -111,12 +111,12 @@ Public Class FrmDesignAreaFields
         ' The output formats of App.config in the current language, after a blank entry. Setting
         ' ValueMember looks up the text shown.
         Dim formats As New ArrayList()
-        formats.Add(New OuputFormatFieldClass With {.DisplayMember = ""})
+        formats.Add(New OutputFormatFieldClass With {.DisplayMember = ""})
         For Each entry As DictionaryEntry In MainForm.OutputConfigSection
             If Not entry.Key.ToString.EndsWith(MainForm.Param.Language_TMP) Then
                 Continue For
             End If
-            Dim format As New OuputFormatFieldClass()
+            Dim format As New OutputFormatFieldClass()
             format.ValueMember = entry.Key.ToString.Substring(0, entry.Key.ToString.Length - 2)
             formats.Add(format)
         Next
@@ -188,7 +188,7 @@ Public Class FrmDesignAreaFields
         ' RecordReadOne does not read the position, so the name the grid shows selects it.
         XmlPositionCombo.SelectedIndex = Math.Max(0, XmlPositionCombo.FindStringExact(item.SubItems(12).Text.Trim))
         FormatCombo.SelectedIndex = 0
-        For Each format As OuputFormatFieldClass In FormatCombo.Items
+        For Each format As OutputFormatFieldClass In FormatCombo.Items
             If format.ValueMember = DesignerAreasFileds_Renamed.OutputFormat.ValueMember.Trim Then
                 FormatCombo.SelectedItem = format
             End If
