@@ -132,7 +132,7 @@ Partial Class MainForm
         Me.ITM00020.Text = "Get Data From Host"
         Me.ITM00020.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.ITM00020.UseVisualStyleBackColor = True
-        AddHandler Me.ITM00020.Click, New System.EventHandler(AddressOf Me.button1_Click)
+        AddHandler Me.ITM00020.Click, New System.EventHandler(AddressOf Me.GetDataFromHost_Click)
         '
         'ITM00011
         '
@@ -144,7 +144,7 @@ Partial Class MainForm
         Me.ITM00011.Text = "Identify and Design"
         Me.ITM00011.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.ITM00011.UseVisualStyleBackColor = True
-        AddHandler Me.ITM00011.Click, New System.EventHandler(AddressOf Me.button2_Click)
+        AddHandler Me.ITM00011.Click, New System.EventHandler(AddressOf Me.IdentifyAndDesign_Click)
         '
         'ITM00021
         '
@@ -157,7 +157,7 @@ Partial Class MainForm
         Me.ITM00021.Text = "Send Data To Host"
         Me.ITM00021.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.ITM00021.UseVisualStyleBackColor = True
-        AddHandler Me.ITM00021.Click, New System.EventHandler(AddressOf Me.button3_Click)
+        AddHandler Me.ITM00021.Click, New System.EventHandler(AddressOf Me.SendDataToHost_Click)
         '
         'ITM0011
         '
@@ -171,7 +171,7 @@ Partial Class MainForm
         Me.ITM0011.Text = "Language"
         Me.ITM0011.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.ITM0011.UseVisualStyleBackColor = True
-        AddHandler Me.ITM0011.Click, New System.EventHandler(AddressOf Me.button4_Click)
+        AddHandler Me.ITM0011.Click, New System.EventHandler(AddressOf Me.Language_Click)
         '
         'ITM0012
         '
@@ -183,7 +183,7 @@ Partial Class MainForm
         Me.ITM0012.Text = "FTP Server"
         Me.ITM0012.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.ITM0012.UseVisualStyleBackColor = True
-        AddHandler Me.ITM0012.Click, New System.EventHandler(AddressOf Me.button5_Click)
+        AddHandler Me.ITM0012.Click, New System.EventHandler(AddressOf Me.FtpServer_Click)
         '
         'BoAbout
         '

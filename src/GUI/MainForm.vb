@@ -39,13 +39,13 @@ Public Class MainForm
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
-    Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GetDataFromHost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As Form = New FrmGetData
         frm.ShowDialog(Me)
         frm.Dispose()
     End Sub
 
-    Private Sub button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SendDataToHost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim frm As Form = New FrmPutData
         frm.ShowDialog(Me)
@@ -54,20 +54,20 @@ Public Class MainForm
     End Sub
 
 
-    Private Sub button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FtpServer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frm As Form = New ConfigFTP
         frm.ShowDialog(Me)
         frm.Dispose()
     End Sub
 
-    Private Sub button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IdentifyAndDesign_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         
         Dim frm As Form = New LoadSpoolFile
         frm.ShowDialog(Me)
         frm.Dispose()
     End Sub
 
-    Private Sub button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Language_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         Dim frm As Form = New ConfigLanguage
         frm.ShowDialog(Me)
@@ -99,8 +99,7 @@ Public Class MainForm
             comboBox = TryCast(tool, Infragistics.Win.UltraWinToolbars.ComboBoxTool)
             If comboBox IsNot Nothing Then
                 cmbDesign = comboBox
-                Dim _label As String = RegionalSettings.StringOutput(1, 0, "LoadSpoolFile", "Label6")
-                cmbDesign.SharedProps.Caption = _label
+                cmbDesign.SharedProps.Caption = RegionalSettings.StringOutput(1, 0, "LoadSpoolFile", "Label6")
                 cmbDesign.SharedProps.Width = 300
                 Exit For
             End If
@@ -268,21 +267,21 @@ Public Class MainForm
 
 
             Case "FTP Server"
-                button5_Click(Nothing, Nothing)
+                FtpServer_Click(Nothing, Nothing)
             Case "Identify and Design Form"
-                button2_Click(Nothing, Nothing)
+                IdentifyAndDesign_Click(Nothing, Nothing)
             Case "Get Data From Host"
-                button1_Click(Nothing, Nothing)
+                GetDataFromHost_Click(Nothing, Nothing)
             Case "Identify and Design"
-                button2_Click(Nothing, Nothing)
+                IdentifyAndDesign_Click(Nothing, Nothing)
             Case "Send Data To Host"
-                button3_Click(Nothing, Nothing)
+                SendDataToHost_Click(Nothing, Nothing)
 
 
             Case "Language"
-                button4_Click(Nothing, Nothing)
+                Language_Click(Nothing, Nothing)
             Case "Settings"
-                button5_Click(Nothing, Nothing)
+                FtpServer_Click(Nothing, Nothing)
                 
         End Select
 

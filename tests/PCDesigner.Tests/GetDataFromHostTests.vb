@@ -61,7 +61,7 @@ Public Class GetDataFromHostTests
     ''' <summary>Ribbon "Get Data From Host", then the form's button; returns when the form closed.</summary>
     Private Shared Sub RunGetData(ByVal form As MainForm)
         WhenShown(Of FrmGetData)(Sub(getData) CallPrivate(getData, "BO_SEND_Click", getData, EventArgs.Empty))
-        OnUi(Sub() CallPrivate(form, "button1_Click", form, EventArgs.Empty))
+        OnUi(Sub() CallPrivate(form, "GetDataFromHost_Click", form, EventArgs.Empty))
     End Sub
 
     Private Shared Function ImportSetting() As Integer

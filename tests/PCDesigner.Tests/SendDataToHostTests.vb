@@ -21,7 +21,7 @@ Public Class SendDataToHostTests
         TakeMessages()
 
         WhenShown(Of FrmPutData)(Sub(putData) CallPrivate(putData, "BO_SEND_Click", putData, EventArgs.Empty))
-        OnUi(Sub() CallPrivate(form, "button3_Click", form, EventArgs.Empty))
+        OnUi(Sub() CallPrivate(form, "SendDataToHost_Click", form, EventArgs.Empty))
 
         Assert.Equal({form.RegionalSettings.StringOutput(2, 21, "", "")}, TakeMessages())
         Dim arrived = Directory.GetFiles(served).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(n) n, StringComparer.Ordinal)
@@ -52,7 +52,7 @@ Public Class SendDataToHostTests
                                                                                     CallPrivate(putData, "BO_SEND_Click", putData, EventArgs.Empty)
                                                                                     putData.Close()
                                                                                 End Sub)))
-            OnUi(Sub() CallPrivate(form, "button3_Click", form, EventArgs.Empty))
+            OnUi(Sub() CallPrivate(form, "SendDataToHost_Click", form, EventArgs.Empty))
         Finally
             PC_Designer.CLS.Module1.DSGValue = chosen
         End Try

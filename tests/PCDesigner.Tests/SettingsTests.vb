@@ -11,7 +11,7 @@ Public Class SettingsTests
     Private Shared Sub Restore(ByVal form As MainForm, ByVal ini As Byte())
         File.WriteAllBytes(IniFile, ini)
         WhenShown(Of ConfigLanguage)(Sub(dialog) dialog.Close())
-        OnUi(Sub() CallPrivate(form, "button4_Click", Nothing, EventArgs.Empty))
+        OnUi(Sub() CallPrivate(form, "Language_Click", Nothing, EventArgs.Empty))
     End Sub
 
     <Fact>
@@ -140,7 +140,7 @@ Public Class SettingsTests
         Try
             File.WriteAllLines(IniFile, File.ReadAllLines(IniFile).Where(Function(l) Not l.StartsWith("TempFolder=")))
             WhenShown(Of ConfigLanguage)(Sub(dialog) dialog.Close())
-            OnUi(Sub() CallPrivate(form, "button4_Click", Nothing, EventArgs.Empty))
+            OnUi(Sub() CallPrivate(form, "Language_Click", Nothing, EventArgs.Empty))
 
             Dim temporary = AppDir.TrimEnd("/"c) & "\Temporary"
             Assert.Equal(temporary, form.Param.TempFolder)
