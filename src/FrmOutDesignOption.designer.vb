@@ -79,7 +79,7 @@ Partial Class FrmOutDesignOption
         Me.btnSave.TabIndex = 1
         Me.btnSave.Text = "Save"
         Me.btnSave.UseVisualStyleBackColor = True
-        AddHandler Me.btnSave.Click, AddressOf Me.BO_NEXT_Click
+        AddHandler Me.btnSave.Click, AddressOf Me.btnSave_Click
         '
         'btnClose
         '

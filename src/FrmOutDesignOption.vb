@@ -32,7 +32,7 @@ Public Class FrmOutDesignOption
         LoadCombo()
     End Sub
 
-    Private Sub FrmLsines_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub FrmOutDesignOption_Load(ByVal sender As Object, ByVal e As EventArgs)
         CancelForm = True
         LoadCombo()
     End Sub
@@ -43,7 +43,7 @@ Public Class FrmOutDesignOption
         OutputDesign = New CLS.OutputDesign
         OutputDesign.RecordRead(DSGValue)
         OutputDesign.DesignIndex = 1
-        Dim temp As IList(Of GUI.XMLStructure) = New List(Of GUI.XMLStructure)
+        Dim outDesigns As IList(Of GUI.XMLStructure) = New List(Of GUI.XMLStructure)
         Dim tmpXMLStructure As GUI.XMLStructure
         ' DesignIndex runs from 1 to DesignCount inclusive. A DesignCount of 3 gives three
         ' entries, and 0 gives an empty list.
@@ -52,18 +52,18 @@ Public Class FrmOutDesignOption
             tmpXMLStructure = New GUI.XMLStructure
             tmpXMLStructure.XSDESC = OutputDesign.ShortName
             tmpXMLStructure.XSID = OutputDesign.OutputDesign_Renamed
-            temp.Add(tmpXMLStructure)
+            outDesigns.Add(tmpXMLStructure)
             OutputDesign.DesignIndex += 1
         Loop
         Me.cmbOutDesigns.DisplayMember = "XSDESC"
         Me.cmbOutDesigns.ValueMember = "XSID"
         ' This is set last, after DisplayMember and ValueMember, so the bound list shows XSDESC
         ' text.
-        Me.cmbOutDesigns.DataSource = temp
+        Me.cmbOutDesigns.DataSource = outDesigns
     End Sub
 
 
-    Private Sub BO_NEXT_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs)
 
     End Sub
 
