@@ -112,7 +112,7 @@ Public Class FrmArea
                 AreaDef.Id = CLS.Module1.DSGValue
                 AreaDef.Number = CInt(Fix(Val(Id.Text)))
                 AreaDef.Name = AName.Text
-                AreaDef.Parent = CInt(Fix(Val(ARParent.ToString)))
+                AreaDef.Parent = ARParent
                 AreaDef.Lines = CInt(Fix(Val(Lines.Text)))
                 AreaDef.RecordInsert()
                 ' ARValue becomes the new number, so the ARValue > 0 block below also runs and
@@ -134,7 +134,7 @@ Public Class FrmArea
                 'ProcessUpdate
                 'Area information
                 AreaDef.Name = AName.Text
-                AreaDef.Parent = CInt(Fix(Val(ARParent.ToString)))
+                AreaDef.Parent = ARParent
                 AreaDef.Lines = CInt(Fix(Val(Lines.Text)))
                 AreaDef.RecordUpdateOne(CLS.Module1.DSGValue, CLS.Module1.ARValue, CInt(Fix(Val(Id.Text))))
             Else
@@ -142,7 +142,7 @@ Public Class FrmArea
                 RecordExist = AreaDef.FindByDesignAreaNumber(CLS.Module1.DSGValue, CInt(Fix(Val(Id.Text))))
                 If RecordExist = 0 Then
                     AreaDef.Name = AName.Text
-                    AreaDef.Parent = CInt(Fix(Val(ARParent.ToString)))
+                    AreaDef.Parent = ARParent
                     AreaDef.Lines = CInt(Fix(Val(Lines.Text)))
                     AreaDef.RecordUpdateOne(CLS.Module1.DSGValue, CLS.Module1.ARValue, CInt(Fix(Val(Id.Text))))
                 Else
@@ -231,12 +231,12 @@ Public Class FrmArea
     End Sub
 
     Private Sub BO_View_Click(sender As Object, e As EventArgs) Handles BO_View.Click
-        Dim strContent As FrmContent = New FrmContent
-        Dim result As DialogResult = strContent.ShowDialog(Me)
+        Dim contentForm As FrmContent = New FrmContent
+        Dim result As DialogResult = contentForm.ShowDialog(Me)
 
         If (result = System.Windows.Forms.DialogResult.OK) Then
-            Content.Text = strContent.Content
-            PosInLine.Text = strContent.PosInLine.ToString()
+            Content.Text = contentForm.Content
+            PosInLine.Text = contentForm.PosInLine.ToString()
             CheckSeleccion()
         End If
 
@@ -256,11 +256,10 @@ Public Class FrmArea
             Content.Text = Identify.Content
             'Format
             CrFormat.Text = Identify.Format_Renamed
-            ' Val and ToString turn the stored number back into plain digits.
-            PageFrom.Text = Val(Identify.PageFrom.ToString).ToString
-            PageTo.Text = Val(Identify.PageTo.ToString).ToString
-            LineFrom.Text = Val(Identify.LineFrom.ToString).ToString
-            LineTo.Text = Val(Identify.LineTo.ToString).ToString
+            PageFrom.Text = Identify.PageFrom.ToString
+            PageTo.Text = Identify.PageTo.ToString
+            LineFrom.Text = Identify.LineFrom.ToString
+            LineTo.Text = Identify.LineTo.ToString
             PosInLine.Text = Identify.PosInLine.ToString
             Oriented.Checked = If(Identify.Oriented = "Y", 1, 0)
             'update the button
@@ -277,8 +276,8 @@ Public Class FrmArea
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click
-        Dim FrmHelpFormat As FrmHelpFormat = New FrmHelpFormat()
-        FrmHelpFormat.ShowDialog(Me)
+        Dim helpForm As FrmHelpFormat = New FrmHelpFormat()
+        helpForm.ShowDialog(Me)
     End Sub
 
     ''' <summary>
@@ -472,7 +471,7 @@ Public Class FrmArea
 
         CmbCriteria.DataSource = Nothing
         ' For a new area ARValue is 0, so criteria are read for area 0.
-        Identify.RecordReadAllCriteria(CLS.Module1.DSGValue, CInt(Fix(Val(CLS.Module1.ARValue.ToString))))
+        Identify.RecordReadAllCriteria(CLS.Module1.DSGValue, CLS.Module1.ARValue)
 
         Identify.IdentifyIndex = 1
 
@@ -537,7 +536,7 @@ Public Class FrmArea
         CheckSeleccion()
     End Sub
 
-    Private Sub FocuLoose(sender As Object, e As EventArgs) Handles PageFrom.Leave, PageTo.Leave, LineFrom.Leave, LineTo.Leave, PosInLine.Leave
+    Private Sub PageLineBounds_Leave(sender As Object, e As EventArgs) Handles PageFrom.Leave, PageTo.Leave, LineFrom.Leave, LineTo.Leave, PosInLine.Leave
         CheckSeleccion()
     End Sub
 
