@@ -42,9 +42,8 @@ Public Class FrmDesign
         ODescrSh.Enabled = True
         BO_SAVE1.Enabled = True
         Me.xmlComboBox.Enabled = True
-        ' The next output id is asked for per design. Val turns the result back into a clean
-        ' number string.
-        ODesignId.Text = Val(OutputDesign_Renamed.RecordNextId(CInt(Fix(Val(Id.Text)))).ToString).ToString
+        ' The next output id is asked for per design.
+        ODesignId.Text = OutputDesign_Renamed.RecordNextId(CInt(Fix(Val(Id.Text)))).ToString
         ODescr.Text = ""
         ODescrSh.Text = ""
 
@@ -289,7 +288,7 @@ Public Class FrmDesign
 
 
     Private Sub BO_DEL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim IntAux As Int32
+        Dim outputId As Int32
 
         ' Each early exit below leaves this flag False.
         Me.processActivatedEvent = False
@@ -301,16 +300,16 @@ Public Class FrmDesign
             Exit Sub
         End If
 
-        IntAux = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
+        outputId = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
 
         If MainForm.Messages.Confirmation(Me.MainForm, Me.MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then
 
-            IntAux = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
+            outputId = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
             ' Deleting an output also removes its styles and its area fields, all keyed by design
             ' id and output id.
-            OutputDesign_Renamed.RecordDeleteOne(CInt(Fix(Val(Id.Text))), CInt(Fix(Val(IntAux.ToString()))))
-            DesignIO_Renamed.RecordDeleteOutput(CInt(Fix(Val(Id.Text))), CInt(Fix(Val(IntAux.ToString()))))
-            DesignerAreasFileds_Renamed.RecordDeleteFromOutDesign(CInt(Fix(Val(Id.Text))), CInt(Fix(Val(IntAux.ToString()))))
+            OutputDesign_Renamed.RecordDeleteOne(CInt(Fix(Val(Id.Text))), outputId)
+            DesignIO_Renamed.RecordDeleteOutput(CInt(Fix(Val(Id.Text))), outputId)
+            DesignerAreasFileds_Renamed.RecordDeleteFromOutDesign(CInt(Fix(Val(Id.Text))), outputId)
 
         End If
 
@@ -367,10 +366,10 @@ Public Class FrmDesign
 
 
     Private Sub BO_COPY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim L_OutputDesignSCR As String
+        Dim L_OutputDesignSRC As String
         Dim L_OutputDesignDST As String
 
-        L_OutputDesignSCR = ""
+        L_OutputDesignSRC = ""
         L_OutputDesignDST = ""
 
 
@@ -392,7 +391,7 @@ Public Class FrmDesign
         CpyIdentifyParent = New CLS.IdentifyParent
         ' The new output id is taken once and stays in ODesignId. The output row, styles and area
         ' fields below all target it, so ODesignId must not change until the copy ends.
-        ODesignId.Text = Val(OutputDesign_Renamed.RecordNextId(CInt(Fix(Val(Id.Text)))).ToString).ToString
+        ODesignId.Text = OutputDesign_Renamed.RecordNextId(CInt(Fix(Val(Id.Text)))).ToString
 
         Dim db As CLS.OutputDesign.DesignType()
         ' Snapshot of every output loaded by LoadGrid. RecordReadOne below replaces DataDesign
@@ -401,7 +400,7 @@ Public Class FrmDesign
         OutputDesign_Renamed.DataDesign.CopyTo(db, 0)
 
         OutputDesign_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
-        If Val(OutputDesign_Renamed.RowsTotal.ToString) <= 0 Then
+        If OutputDesign_Renamed.RowsTotal <= 0 Then
             GoTo SearchCopy_Design
         End If
         OutputDesign_Renamed.DesignIndex = 1
@@ -465,7 +464,7 @@ Public Class FrmDesign
             CpyOutputDesign.InputDesign = CInt(Fix(Val(Id.Text)))
             CpyOutputDesign.ShortName = OutputDesign_Renamed.ShortName + "_" + v
             CpyOutputDesign.XMLStructureID = OutputDesign_Renamed.XMLStructureID
-            L_OutputDesignSCR = OutputDesign_Renamed.ShortName
+            L_OutputDesignSRC = OutputDesign_Renamed.ShortName
             L_OutputDesignDST = OutputDesign_Renamed.ShortName + "_" + v
 
 
@@ -486,7 +485,7 @@ SearchCopy_Design:
         OutputDesign_Renamed = New CLS.OutputDesign
 
         DesignIO_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
-        If Val(DesignIO_Renamed.RowsTotal.ToString) <= 0 Then
+        If DesignIO_Renamed.RowsTotal <= 0 Then
             GoTo SearchCopy_AreaField
         End If
         DesignIO_Renamed.DesignIndex = 1
@@ -511,7 +510,7 @@ SearchCopy_Design:
 SearchCopy_AreaField:
         DesignIO_Renamed = New CLS.DesignIO
         OutputDesign_Renamed.RecordReadOne(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
-        If Val(OutputDesign_Renamed.RowsTotal.ToString) <= 0 Then
+        If OutputDesign_Renamed.RowsTotal <= 0 Then
             GoTo End_Sub
         End If
         OutputDesign_Renamed.DesignIndex = 1
@@ -519,7 +518,7 @@ SearchCopy_AreaField:
 
         Do While OutputDesign_Renamed.DesignCount >= OutputDesign_Renamed.DesignIndex
             ' Area fields are read for the source output selected in the grid. The read repeats
-            ' for each output row found at 873.
+            ' for each output row found above.
             DesignerAreasFileds_Renamed.RecordReadForDesign(CInt(Fix(Val(Id.Text))), Module1.DSGOutValue)
             If DesignerAreasFileds_Renamed.RowsTotal <= 0 Then
                 GoTo SearchCopyNext_AreaField
@@ -527,7 +526,7 @@ SearchCopy_AreaField:
             DesignerAreasFileds_Renamed.AreasFieldIndex = 1
             Do While DesignerAreasFileds_Renamed.AreasFieldCount >= DesignerAreasFileds_Renamed.AreasFieldIndex
                 ' Rows with no positive area number are skipped and not copied.
-                If Val(DesignerAreasFileds_Renamed.AreaNumber.ToString) <= 0 Then
+                If DesignerAreasFileds_Renamed.AreaNumber <= 0 Then
                     GoTo SearchCopyNext_AreaField_2
                 End If
                 CpyDesignerAreasFileds.AreasFieldIndex = 1
@@ -559,7 +558,7 @@ End_Sub:
 
         ' The message names the last source and destination short names. Both stay empty if no
         ' output row was read.
-        v = MainForm.RegionalSettings.StringOutput(2, 27, "", "").Trim() + " " + L_OutputDesignSCR.Trim()
+        v = MainForm.RegionalSettings.StringOutput(2, 27, "", "").Trim() + " " + L_OutputDesignSRC.Trim()
         v = v + " " + MainForm.RegionalSettings.StringOutput(2, 28, "", "")
         v = v + " " + L_OutputDesignDST.Trim()
         MainForm.Messages.Information_Renamed(Me.MainForm, v)
@@ -616,7 +615,7 @@ Refresh_End:
         ODescrSh.Text = OutputGrid.FocusedItem.Text
         Module1.DSGOutValue = CInt(Fix(Val(OutputGrid.FocusedItem.SubItems(3).Text)))
         ODesignId.Text = Module1.DSGOutValue.ToString
-        ODescr.Text = CStr(OutputGrid.FocusedItem.SubItems(1).Text)
+        ODescr.Text = OutputGrid.FocusedItem.SubItems(1).Text
         ' Populate XML Combo
         Dim valueMember As Int32 = Convert.ToInt32(OutputGrid.FocusedItem.SubItems(4).Tag)
         SelectComboIndex(valueMember)
