@@ -6,7 +6,7 @@ Partial Public Class NewXMLStructureDialog
     ''' <summary>
     ''' 0 means no XSXMID has been captured yet for the structure being saved.
     ''' </summary>
-    Private _maxSID As Integer = 0
+    Private _structureXSXMID As Integer = 0
     Private ReadOnly selectedStruct As New XMLStructure()
     ''' <summary>
     ''' Nothing marks the row being inserted as the root of a copy.
@@ -107,7 +107,7 @@ Partial Public Class NewXMLStructureDialog
         ' Each level asks the database for MAX(XSID)+1 again, so its new ID sits above every row
         ' already copied. For example, with a maximum of 120 the root becomes 121, its X companion
         ' 122 and its first E child 123.
-        row.XSID = GetMaxDesignID()
+        row.XSID = GetNextXSID()
         Dim XSPRTID As Integer = 0
         Dim descrip As String = clonedStruct.XSDESC
         ' With parentRow Nothing the row is the copied root, so it takes the cloned name and
@@ -129,7 +129,7 @@ Partial Public Class NewXMLStructureDialog
         Dim index As Integer = 0
         For Each srow As StructRow In row.EchildDataSource
             ' E and A children are not checked against the database. They take row.XSID + counter
-            ' in turn, and all of these lie above the maximum read at 91.
+            ' in turn, and all of these lie above the maximum read by GetNextXSID.
             srow.XSID = row.XSID + counter
             counter += 1
             command = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & srow.XSID & ",'" & Replace(srow.XSDESC, "'", "''") & "','" & srow.XSTYPE & "'," & srow.XSDSGN & "," & clonedStruct.XSXMID & "," & row.XSID
@@ -254,7 +254,7 @@ Partial Public Class NewXMLStructureDialog
 
     End Sub
 
-    Private Function GetMaxDesignID() As Integer
+    Private Function GetNextXSID() As Integer
         Dim maxId As Integer = 0
         Dim maxQuery As [String] = "SELECT MAX (XSID) FROM I4IXSP WHERE XSDSGN=" & XSDSGN & ";"
         Dim maxRs As ADODB.Recordset = dataLayer.Exec(maxQuery)
@@ -386,10 +386,10 @@ Partial Public Class NewXMLStructureDialog
     Private ReadOnly m_MainForm As MainForm
 
     Private Sub newButton_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim _fomStrName As New FrmStructureName()
-        _fomStrName.StructureName = ""
-        Dim dr As DialogResult = _fomStrName.ShowDialog(Me)
-        If dr = DialogResult.OK AndAlso _fomStrName.StructureName.Trim() <> "" Then
+        Dim nameForm As New FrmStructureName()
+        nameForm.StructureName = ""
+        Dim dr As DialogResult = nameForm.ShowDialog(Me)
+        If dr = DialogResult.OK AndAlso nameForm.StructureName.Trim() <> "" Then
 
 
             Dim optionResult As DialogResult = MessageBox.Show(Me, m_MainForm.RegionalSettings.StringOutput(1, 0, "FrmStructureName", "StructureNameAddMessage"), m_MainForm.RegionalSettings.StringOutput(1, 0, "FrmDesignAreaFields", "ConfirmAssignCaption"), MessageBoxButtons.YesNo, _
@@ -397,9 +397,9 @@ Partial Public Class NewXMLStructureDialog
             If optionResult = DialogResult.No Then
                 ' Resetting to 0 makes the S save capture the next XSXMID, which the X row then
                 ' reuses.
-                _maxSID = 0
-                SaveXMLStructure(_fomStrName.StructureName, 0, "S")
-                SaveXMLStructure(_fomStrName.StructureName, 0, "X")
+                _structureXSXMID = 0
+                SaveXMLStructure(nameForm.StructureName, 0, "S")
+                SaveXMLStructure(nameForm.StructureName, 0, "X")
             Else
                 If optionResult <> DialogResult.Yes Then
                     Return
@@ -408,14 +408,14 @@ Partial Public Class NewXMLStructureDialog
                 Dim dr1 As DialogResult = frmOutDesignOption.ShowDialog(Me)
                 If dr1 = DialogResult.Yes Then
                     Dim _designID As Integer = frmOutDesignOption.OutDesignID
-                    _maxSID = 0
+                    _structureXSXMID = 0
                     'first save structure
-                    Dim xmlID As Integer = SaveXMLStructureForAutoTree(_fomStrName.StructureName, 0, "S")
+                    Dim xmlID As Integer = SaveXMLStructureForAutoTree(nameForm.StructureName, 0, "S")
                     ' It is read right after the S insert, so it is that row's XSID. It becomes
                     ' the parent of every area node.
                     Dim currentXSID As Integer = GetCurrentXSID(XSDSGN)
 
-                    Dim nodeXSid As Integer = SaveXMLStructureForAutoTree(_fomStrName.StructureName, 0, "X")
+                    Dim nodeXSid As Integer = SaveXMLStructureForAutoTree(nameForm.StructureName, 0, "X")
 
                     Dim outDesign As New OutputDesign()
                     outDesign.DesignCount = 1
@@ -433,8 +433,8 @@ Partial Public Class NewXMLStructureDialog
                     End If
 
                     'second save for nodes
-                    Dim areaFiled As New DesignerAreasFileds()
-                    Dim rsarea As ADODB.Recordset = areaFiled.RecordAreaForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID)
+                    Dim areaFields As New DesignerAreasFileds()
+                    Dim rsarea As ADODB.Recordset = areaFields.RecordAreaForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID)
                     ' With no areas the structure keeps only its S and X rows.
                     If rsarea Is Nothing Then
                         Return
@@ -449,22 +449,22 @@ Partial Public Class NewXMLStructureDialog
                         'save area node
                         Dim xid As Integer = SaveXMLStructure(areaName, currentXSID, "N")
                         Dim af As New DesignerAreasFileds()
-                        Dim rsFileds As ADODB.Recordset = af.RecordFieldsForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID, areaID)
-                        If rsFileds IsNot Nothing Then
-                            rsFileds.MoveFirst()
-                            While Not rsFileds.EOF
+                        Dim rsFields As ADODB.Recordset = af.RecordFieldsForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID, areaID)
+                        If rsFields IsNot Nothing Then
+                            rsFields.MoveFirst()
+                            While Not rsFields.EOF
                                 ' Fields with ID "0" do not become nodes.
-                                If rsFileds.Fields(0).Value.ToString() = "0" Then
-                                    rsFileds.MoveNext()
+                                If rsFields.Fields(0).Value.ToString() = "0" Then
+                                    rsFields.MoveNext()
                                     Continue While
                                 End If
                                 'save fields node
 
-                                Dim newid As Integer = SaveXMLStructure(rsFileds.Fields(1).Value.ToString(), xid, "E")
+                                Dim newid As Integer = SaveXMLStructure(rsFields.Fields(1).Value.ToString(), xid, "E")
                                 ' The new node's XSID is written back to the field record.
-                                af.UpdateForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID, areaID, Int32.Parse(rsFileds.Fields(0).Value.ToString()), newid)
+                                af.UpdateForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID, areaID, Int32.Parse(rsFields.Fields(0).Value.ToString()), newid)
 
-                                rsFileds.MoveNext()
+                                rsFields.MoveNext()
                             End While
                         End If
                         rsarea.MoveNext()
@@ -482,16 +482,16 @@ Partial Public Class NewXMLStructureDialog
         Dim maxMId As Integer = 0
         GetXSID(maxId, maxMId, XSDSGN)
         If XSTYPE = "S" OrElse XSTYPE = "X" Then
-            ' _maxSID is set only once per structure, so the S row, its X row and every N and E
+            ' _structureXSXMID is set only once per structure, so the S row, its X row and every N and E
             ' node saved afterwards share one XSXMID. Callers must reset it to 0 before starting a
             ' new structure.
-            If _maxSID = 0 Then
-                _maxSID = maxMId
+            If _structureXSXMID = 0 Then
+                _structureXSXMID = maxMId
             End If
 
         End If
 
-        Dim command As String = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(structureName, "'", "''") & "','" & XSTYPE & "'," & XSDSGN & "," & _maxSID & "," & parentID & ");"
+        Dim command As String = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(structureName, "'", "''") & "','" & XSTYPE & "'," & XSDSGN & "," & _structureXSXMID & "," & parentID & ");"
         dataLayer.Exec(command)
         LoadGrid()
         Dim rowCollection As DataGridViewRowCollection = dataGridView1.Rows
@@ -511,13 +511,13 @@ Partial Public Class NewXMLStructureDialog
         Dim maxMId As Integer = 0
         GetXSID(maxId, maxMId, XSDSGN)
         If XSTYPE = "S" Then
-            If _maxSID = 0 Then
-                _maxSID = maxMId
+            If _structureXSXMID = 0 Then
+                _structureXSXMID = maxMId
             End If
 
         End If
 
-        Dim command As String = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(structureName, "'", "''") & "','" & XSTYPE & "'," & XSDSGN & "," & _maxSID & "," & parentID & ");"
+        Dim command As String = " INSERT INTO I4IXSP (XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID) Values (" & maxId & ",'" & Replace(structureName, "'", "''") & "','" & XSTYPE & "'," & XSDSGN & "," & _structureXSXMID & "," & parentID & ");"
         dataLayer.Exec(command)
         LoadGrid()
         Dim rowCollection As DataGridViewRowCollection = dataGridView1.Rows
@@ -530,7 +530,7 @@ Partial Public Class NewXMLStructureDialog
         Next
         ' This returns the structure's XSXMID, not the new row's XSID. It is the value stored as
         ' the output design's XMLStructureID.
-        Return _maxSID
+        Return _structureXSXMID
     End Function
 
 
