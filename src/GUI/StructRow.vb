@@ -2,7 +2,7 @@ Imports PC_Designer.Utilities
 Namespace GUI
 Public Class StructRow
     ''' <summary>
-    ''' bind the child rows to the DBheading data sourece
+    ''' The child rows of type A (attributes).
     ''' </summary>
     Public Property AchildDataSource() As IList(Of StructRow)
         Get
@@ -13,7 +13,7 @@ Public Class StructRow
         End Set
     End Property
     ''' <summary>
-    ''' bind the child rows to the EquipmentGroup data sourece
+    ''' The child rows of type E (elements).
     ''' </summary>
     Public Property EchildDataSource() As IList(Of StructRow)
         Get
