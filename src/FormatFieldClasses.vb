@@ -64,7 +64,7 @@ Public Class OutputFormatFieldClass
             For Each oEntry As DictionaryEntry In MainForm.OutputConfigSection
                 If oEntry.Key.ToString.EndsWith(Idioma) Then
                     ' Keys are the format code plus a two-character language suffix, e.g. key
-                    ' "TXTEN" with language "EN" matches code "TXT".
+                    ' "TEXT10" with language "10" matches code "TEXT".
                     If oEntry.Key.ToString.Substring(0, oEntry.Key.ToString.Length - 2) = valueMember_Renamed Then
                         displayMember_Renamed = oEntry.Value.ToString
                         Exit For
