@@ -73,12 +73,12 @@ Public Class FrmDesign
 
             Dim item1 As ListViewItem.ListViewSubItem
             ' Column 4 shows the structure description, but its Tag holds the XMLStructureID.
-            ' BO_EDIT_Click reads the Tag to select the combo entry.
+            ' EditFocusedOutput reads the Tag to select the combo entry.
             item1 = item.SubItems.Add(GetXSXMIDDescription(OutputDesign_Renamed.XMLStructureID))
             item1.Tag = OutputDesign_Renamed.XMLStructureID
 
             ' The first output fills the edit fields. The combo may have no data source yet here;
-            ' BO_EDIT_Click sets the selection again later.
+            ' EditFocusedOutput sets the selection again later.
             If OutputDesign_Renamed.DesignIndex = 1 Then
                 ODesignId.Text = OutputDesign_Renamed.OutputDesign_Renamed.ToString
                 ODescr.Text = OutputDesign_Renamed.Description
@@ -124,7 +124,7 @@ Public Class FrmDesign
             Call ProcessUpdate()
         End If
         ' The grid is filled before the combo. The combo selection that sticks comes from
-        ' BO_EDIT_Click, run through the Activated routine after LoadXmlCombo.
+        ' EditFocusedOutput, run through the Activated routine after LoadXmlCombo.
         LoadGrid()
         LoadXmlCombo()
 
@@ -262,7 +262,7 @@ Public Class FrmDesign
         ' Focuses the first row and loads it into the edit fields.
         If OutputGrid.Items.Count > 0 Then
             OutputGrid.FocusedItem = OutputGrid.Items(0)
-            Call BO_EDIT_Click()
+            Call EditFocusedOutput()
         End If
     End Sub
 
@@ -593,7 +593,7 @@ Refresh_End:
     End Sub
 
 
-    Private Sub BO_EDIT_Click()
+    Private Sub EditFocusedOutput()
         If OutputGrid.Items.Count = 0 Then
             Exit Sub
         End If
@@ -643,7 +643,7 @@ Refresh_End:
     Private Sub OutputGrid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' A click also raises SelectedIndexChanged. Both call the same routine, which only copies
         ' the focused row into the fields.
-        Call BO_EDIT_Click()
+        Call EditFocusedOutput()
     End Sub
 
 
@@ -665,7 +665,7 @@ Refresh_End:
     End Sub
 
     Private Sub OutputGrid_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Call BO_EDIT_Click()
+        Call EditFocusedOutput()
     End Sub
 
     Private Sub xmlCreateButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
