@@ -756,7 +756,7 @@ Public Partial Class LoadSpoolFile
     ''' Reads the spool file into DataSpool and fills both grids from it.
     ''' </summary>
     Private Sub LoadSpoolFile_Renamed()
-        Dim gCollectionOfRows As List(Of [MyClass]) = New List(Of [MyClass])()
+        Dim spoolRows As List(Of SpoolRow) = New List(Of SpoolRow)()
         BO_SAVE.Enabled = False
         Dim file As String = MainForm.Param.TempFolder & "\I4ISOP"
         ' A missing spool file leaves both grids as they were.
@@ -887,13 +887,13 @@ Public Partial Class LoadSpoolFile
             Next
 
 
-            Dim Page As [MyClass] = New [MyClass]()
-            Page.Page = SOPAGN
-            Page.Line1 = SOPLNN
-            Page.Area = SORAREA
-            Page.Line2 = SOALIN
-            Page.Report = SOPLIN
-            gCollectionOfRows.Add(Page)
+            Dim row As SpoolRow = New SpoolRow()
+            row.Page = SOPAGN
+            row.Line1 = SOPLNN
+            row.Area = SORAREA
+            row.Line2 = SOALIN
+            row.Report = SOPLIN
+            spoolRows.Add(row)
 
 
             ' The current record goes into slot Count - 1. The spare slot is filled only by the
@@ -921,10 +921,10 @@ Public Partial Class LoadSpoolFile
         Check1.Visible = True
 
         Dim maxwidthColumn As DataGridViewColumn = Nothing
-        ' Columns are generated from the MyClass properties. Other handlers read cell 0 as page, 1
+        ' Columns are generated from the SpoolRow properties. Other handlers read cell 0 as page, 1
         ' as spool line, 2 as area id, 3 as area line and 4 as report text. The header renames
         ' below are for display only.
-        Me.dataGridView1.DataSource = gCollectionOfRows
+        Me.dataGridView1.DataSource = spoolRows
         For Each column As DataGridViewColumn In Me.dataGridView1.Columns
             column.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
             ' Not below the MinimumWidth that ColumnAdded sets, which Mono's grid refuses.

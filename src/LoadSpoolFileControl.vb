@@ -1034,7 +1034,7 @@ Partial Public Class LoadSpoolFileControl
     ''' </summary>
     Private Sub LoadSpoolFile_Renamed()
 
-        Dim DataList As New List(Of [MyClass])
+        Dim DataList As New List(Of SpoolRow)
         Dim LineNumber As String
         Me.BO_SAVE.Enabled = False
 
@@ -1186,7 +1186,7 @@ Partial Public Class LoadSpoolFileControl
                 End If
             Next
 
-            Dim datum As New [MyClass]
+            Dim datum As New SpoolRow
             datum.Page = Page
             datum.Line1 = vDescription
             datum.Area = vArea

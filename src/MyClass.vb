@@ -3,7 +3,7 @@
 ''' was set. A grid bound to a list of them shows the properties as columns in declaration order,
 ''' which LoadSpoolFileControl reads as 0 = page, 1 = spool line, 2 = area, 3 = area line, 4 = text.
 ''' </summary>
-Class [MyClass]
+Class SpoolRow
     Private _page As String = ""
     Public Property Page() As String
         Get
