@@ -17,7 +17,7 @@ Public Class FrmLines
 #End Region
 
 #Region "Events"
-    Private Sub FrmLsines_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FrmLines_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         Me.Text = MainForm.RegionalSettings.StringOutput(1, 0, Me.Name, "Title")
         Label1.Text = MainForm.RegionalSettings.StringOutput(1, 0, Me.Name, "Label1")
         BO_NEXT.Text = MainForm.RegionalSettings.StringOutput(1, 0, "BO_NEXT", "BO_NEXT")

@@ -1789,7 +1789,7 @@ TaleTale:
 
 
 
-    Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         AutoSave()
         ' Toggling Check1 redraws the ruler with the saved values. It reads the area's fields
         ' again, so FieldIdIndex is put back on the field the panel shows, for the next Save.
