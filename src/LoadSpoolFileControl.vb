@@ -1038,16 +1038,16 @@ Partial Public Class LoadSpoolFileControl
         Dim LineNumber As String
         Me.BO_SAVE.Enabled = False
 
-        Dim Line1 As String
-        Dim Line2 As String
-        Dim Page As String
-        Dim vArea As String
+        Dim SOFLNN As String
+        Dim SOPLIN As String
+        Dim SOPAGN As String
+        Dim SORAREA As String
         Dim ACount As Integer
         Dim AreaCount As Integer
-        Dim vDescription As String
-        Dim ValueOne As String
-        Dim ValueThree As String
-        Dim ValueTwo As String
+        Dim SOPLNN As String
+        Dim SOGOTL As String
+        Dim SOALIN As String
+        Dim SOSKIP As String
         Dim cvLine1 As Integer
         Dim cvLine2 As Integer
         Dim cvPage As Integer
@@ -1091,55 +1091,55 @@ Partial Public Class LoadSpoolFileControl
             p = p + 1
             ' Val turns each numeric field into its plain number text: "000012" becomes "12", and
             ' a field with no digits becomes "0".
-            Page = Val(line.Substring(0, 6)).ToString
-            vDescription = Val(line.Substring(6, 3)).ToString
-            Line1 = Val(line.Substring(9, 8)).ToString
-            ValueOne = Val(line.Substring(17, 4)).ToString
-            ValueTwo = Val(line.Substring(21, 4)).ToString
-            vArea = Val(line.Substring(25, 6)).ToString
-            ValueThree = Val(line.Substring(31, 3)).ToString
+            SOPAGN = Val(line.Substring(0, 6)).ToString
+            SOPLNN = Val(line.Substring(6, 3)).ToString
+            SOFLNN = Val(line.Substring(9, 8)).ToString
+            SOGOTL = Val(line.Substring(17, 4)).ToString
+            SOSKIP = Val(line.Substring(21, 4)).ToString
+            SORAREA = Val(line.Substring(25, 6)).ToString
+            SOALIN = Val(line.Substring(31, 3)).ToString
             ' A line shorter than 34 characters throws on this Substring, so every data line must
             ' reach the report text offset.
-            Line2 = line.Substring(34)
+            SOPLIN = line.Substring(34)
             ' MaxColValue ends as the length of the longest report text. It sizes the ruler
             ' columns and TabRuler.
-            If Line2.Length > MaxColValue Then
-                MaxColValue = Line2.Length
+            If SOPLIN.Length > MaxColValue Then
+                MaxColValue = SOPLIN.Length
             End If
 
-            If Page.Trim.Length <= 0 Then
-                GoTo TaleTale
+            If SOPAGN.Trim.Length <= 0 Then
+                GoTo NextLine
             End If
-            MyItem = SpoolGrid.Items.Add(Page)
+            MyItem = SpoolGrid.Items.Add(SOPAGN)
             If MyItem.SubItems.Count <= 1 Then
-                MyItem.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, vDescription))
+                MyItem.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOPLNN))
             Else
-                MyItem.SubItems(1).Text = vDescription
+                MyItem.SubItems(1).Text = SOPLNN
             End If
 
             If MyItem.SubItems.Count <= 2 Then
-                MyItem.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, Line1))
+                MyItem.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOFLNN))
             Else
-                MyItem.SubItems(2).Text = Line1
+                MyItem.SubItems(2).Text = SOFLNN
             End If
 
             If MyItem.SubItems.Count <= 3 Then
-                MyItem.SubItems.Insert(3, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, ValueOne))
+                MyItem.SubItems.Insert(3, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOGOTL))
             Else
-                MyItem.SubItems(3).Text = ValueOne
+                MyItem.SubItems(3).Text = SOGOTL
             End If
             If MyItem.SubItems.Count <= 4 Then
-                MyItem.SubItems.Insert(4, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, ValueTwo))
+                MyItem.SubItems.Insert(4, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOSKIP))
             Else
-                MyItem.SubItems(4).Text = ValueTwo
+                MyItem.SubItems(4).Text = SOSKIP
             End If
             ' Area and area line values of 0 are shown as a single space, so lines without an area
             ' look empty.
-            If Convert.ToInt32(vArea) > 0 Then
+            If Convert.ToInt32(SORAREA) > 0 Then
                 If MyItem.SubItems.Count <= 5 Then
-                    MyItem.SubItems.Insert(5, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, vArea))
+                    MyItem.SubItems.Insert(5, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SORAREA))
                 Else
-                    MyItem.SubItems(5).Text = vArea
+                    MyItem.SubItems(5).Text = SORAREA
                 End If
             Else
                 If MyItem.SubItems.Count <= 5 Then
@@ -1149,11 +1149,11 @@ Partial Public Class LoadSpoolFileControl
 
                 End If
             End If
-            If Convert.ToInt32(ValueThree) > 0 Then
+            If Convert.ToInt32(SOALIN) > 0 Then
                 If MyItem.SubItems.Count <= 6 Then
-                    MyItem.SubItems.Insert(6, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, ValueThree))
+                    MyItem.SubItems.Insert(6, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOALIN))
                 Else
-                    MyItem.SubItems(6).Text = ValueThree
+                    MyItem.SubItems(6).Text = SOALIN
                 End If
             Else
                 If MyItem.SubItems.Count <= 6 Then
@@ -1164,9 +1164,9 @@ Partial Public Class LoadSpoolFileControl
                 End If
             End If
             If MyItem.SubItems.Count <= 7 Then
-                MyItem.SubItems.Insert(7, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, Line2))
+                MyItem.SubItems.Insert(7, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOPLIN))
             Else
-                MyItem.SubItems(7).Text = Line2
+                MyItem.SubItems(7).Text = SOPLIN
             End If
 
 
@@ -1187,25 +1187,25 @@ Partial Public Class LoadSpoolFileControl
             Next
 
             Dim datum As New SpoolRow
-            datum.Page = Page
-            datum.Line1 = vDescription
-            datum.Area = vArea
-            datum.Line2 = ValueThree
-            datum.Report = Line2
+            datum.Page = SOPAGN
+            datum.Line1 = SOPLNN
+            datum.Area = SORAREA
+            datum.Line2 = SOALIN
+            datum.Report = SOPLIN
             DataList.Add(datum)
 
-            DataSpool(p - 1).SOPAGN = Page
-            DataSpool(p - 1).SOPLNN = vDescription
-            DataSpool(p - 1).SOFLNN = Line1
-            DataSpool(p - 1).SOGOTL = ValueOne
-            DataSpool(p - 1).SOSKIP = ValueTwo
-            DataSpool(p - 1).SORAREA = vArea
-            DataSpool(p - 1).SOALIN = ValueThree
-            DataSpool(p - 1).SOPLIN = Line2
+            DataSpool(p - 1).SOPAGN = SOPAGN
+            DataSpool(p - 1).SOPLNN = SOPLNN
+            DataSpool(p - 1).SOFLNN = SOFLNN
+            DataSpool(p - 1).SOGOTL = SOGOTL
+            DataSpool(p - 1).SOSKIP = SOSKIP
+            DataSpool(p - 1).SORAREA = SORAREA
+            DataSpool(p - 1).SOALIN = SOALIN
+            DataSpool(p - 1).SOPLIN = SOPLIN
 
-            cvLine1 = Convert.ToInt32(Page)
-            cvLine2 = Convert.ToInt32(Line1)
-TaleTale:
+            cvLine1 = Convert.ToInt32(SOPAGN)
+            cvLine2 = Convert.ToInt32(SOFLNN)
+NextLine:
         Loop
         FileClose(1)
         SetGrid(2)
