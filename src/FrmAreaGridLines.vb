@@ -52,7 +52,7 @@ Public Class FrmAreaGridLines
     ''' AreaCount; an AreaCount of 0 leaves the grid empty.
     ''' </summary>
     Private Sub LoadGrid()
-        Dim NLI As ListViewItem
+        Dim areaItem As ListViewItem
         'INITIAL GRID SETTINGS
         FieldGrid.Items.Clear()
         'LOAD DATA TO FIELDGRID
@@ -61,10 +61,10 @@ Public Class FrmAreaGridLines
         AreaDef.AreaIndex = 1
         'LIST DATA TO THE GRID
         Do While AreaDef.AreaCount >= AreaDef.AreaIndex
-            NLI = FieldGrid.Items.Add(AreaDef.Number.ToString())
-            NLI.SubItems.Add(AreaDef.Name)
-            NLI.SubItems.Add(AreaDef.Parent.ToString())
-            NLI.SubItems.Add(AreaDef.Lines.ToString())
+            areaItem = FieldGrid.Items.Add(AreaDef.Number.ToString())
+            areaItem.SubItems.Add(AreaDef.Name)
+            areaItem.SubItems.Add(AreaDef.Parent.ToString())
+            areaItem.SubItems.Add(AreaDef.Lines.ToString())
             AreaDef.AreaIndex = AreaDef.AreaIndex + 1
         Loop
     End Sub

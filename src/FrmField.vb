@@ -4,7 +4,7 @@ Imports PC_Designer.GUI
 Public Class FrmField
     Private ReadOnly MainForm As PC_Designer.GUI.MainForm
     ''' <summary>
-    ''' This one instance holds the record read in ProcessUpdate. CheckSeleccion compares the boxes
+    ''' This one instance holds the record read in ProcessUpdate. CheckSelection compares the boxes
     ''' against it, and the save handlers fill it before writing.
     ''' </summary>
     Private ReadOnly identifyFields As IdentifyFields = New IdentifyFields()
@@ -110,8 +110,8 @@ Public Class FrmField
             If identifyFields.FieldId = identifyFields.NewFieldId Then
                 identifyFields.RecordUpdate()
             Else
-                Dim countFreeFields As Integer = _desAreaFields.FindByDesignAreaNumberAndFieldID(identifyFields.DesignId, identifyFields.AreaNumber, identifyFields.NewFieldId)
-                If countFreeFields = 0 Then
+                Dim idInUse As Integer = _desAreaFields.FindByDesignAreaNumberAndFieldID(identifyFields.DesignId, identifyFields.AreaNumber, identifyFields.NewFieldId)
+                If idInUse = 0 Then
                     identifyFields.RecordUpdate()
                 Else
                     MessageBox.Show(MainForm.RegionalSettings.StringOutput(1, 0, "frmField", "SameFieldIDMessage"))
@@ -186,7 +186,7 @@ Public Class FrmField
         LoadComboFormat(identifyFields.FormatField)
 
         FName.Text = identifyFields.FieldName
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub LoadComboFormat(inputFormatKey As String)
@@ -197,7 +197,7 @@ Public Class FrmField
         CmdFormatField.ValueMember = "ValueMember"
 
         Dim reportFormatItems As ArrayList = New ArrayList()
-        Dim currenLanguage = MainForm.Param.Language_TMP
+        Dim currentLanguage = MainForm.Param.Language_TMP
 
         ' The blank first item lets the format stay empty. ProcessInsert selects it through index
         ' 0.
@@ -207,7 +207,7 @@ Public Class FrmField
 
         Dim selectedItem As InputFormatFieldClass = Nothing
         For Each DE As DictionaryEntry In MainForm.InputConfigSection
-            If Not DE.Key.ToString().EndsWith(currenLanguage) Then
+            If Not DE.Key.ToString().EndsWith(currentLanguage) Then
                 Continue For
             End If
             Dim formatFieldItem = New InputFormatFieldClass()
@@ -234,7 +234,7 @@ Public Class FrmField
         End If
     End Sub
 
-    Private Sub CheckSeleccion()
+    Private Sub CheckSelection()
 
 
         BO_SAVE.Enabled = False
@@ -265,36 +265,36 @@ Public Class FrmField
     End Sub
 
     Private Sub BO_VIEW_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim MyFrm As New PC_Designer.GUI.FrmContentField
-        MyFrm.PosStart = PosStart.Text
-        MyFrm.Length = Lenght.Text
+        Dim contentForm As New PC_Designer.GUI.FrmContentField
+        contentForm.PosStart = PosStart.Text
+        contentForm.Length = Lenght.Text
 
         ' A negative length stops here, before the content dialog is shown.
         If Val(Lenght.Text) < 0 Then Exit Sub
-        Dim Y As DialogResult = MyFrm.ShowDialog(Me)
+        Dim result As DialogResult = contentForm.ShowDialog(Me)
 
-        If Y = System.Windows.Forms.DialogResult.OK Then
-            PosStart.Text = Convert.ToString(MyFrm.PosStart)
-            PosEnd.Text = Convert.ToString(MyFrm.PosEnd)
-            Lenght.Text = MyFrm.Length
+        If result = System.Windows.Forms.DialogResult.OK Then
+            PosStart.Text = Convert.ToString(contentForm.PosStart)
+            PosEnd.Text = Convert.ToString(contentForm.PosEnd)
+            Lenght.Text = contentForm.Length
 
-            If IsNumeric(MyFrm.SelectedText) Then
+            If IsNumeric(contentForm.SelectedText) Then
                 CmbType.SelectedIndex = 1
-            ElseIf InStr(MyFrm.SelectedText, "/") > 0 Then
+            ElseIf InStr(contentForm.SelectedText, "/") > 0 Then
                 CmbType.SelectedIndex = 2
-            ElseIf MyFrm.SelectedText.Length > 0 Then
+            ElseIf contentForm.SelectedText.Length > 0 Then
                 CmbType.SelectedIndex = 0
             Else
                 CmbType.SelectedIndex = -1
             End If
         End If
-        MyFrm.Dispose()
+        contentForm.Dispose()
 
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub FLine_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub FrmField_Load(ByVal sender As Object, ByVal e As EventArgs)
@@ -310,7 +310,7 @@ Public Class FrmField
         Call FrmField_Activated(Nothing, Nothing)
         FName.Focus()
         ' Attached only after the format combo has been bound and preselected, so that filling the
-        ' combo does not run CheckSeleccion.
+        ' combo does not run CheckSelection.
         AddHandler CmdFormatField.SelectedIndexChanged,
             AddressOf CmdFormatField_SelectedIndexChanged
         ' Captured after ProcessInsert or ProcessUpdate has filled Id, so it keeps the id the
@@ -323,7 +323,7 @@ Public Class FrmField
     Private Sub FrmField_Activated(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
         If Module1.GloStatusField = "New" Then
             ' This is also called directly from Load. For a new field, both buttons start disabled
-            ' until the input passes CheckSeleccion.
+            ' until the input passes CheckSelection.
             Me.Text = MainForm.RegionalSettings.StringOutput(1, 0, "frmCheckRuler", "OPCNEWF")
             BO_SAVE.Enabled = False
             BO_DEL.Enabled = False
@@ -358,7 +358,7 @@ Public Class FrmField
     End Sub
 
     Private Sub FormatField_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub Lenght_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -367,7 +367,7 @@ Public Class FrmField
         Else
             Lenght.ForeColor = Color.FromArgb(8388616)
         End If
-        CheckSeleccion()
+        CheckSelection()
         Application.DoEvents()
     End Sub
 
@@ -378,31 +378,31 @@ Public Class FrmField
     End Sub
 
     Private Sub FName_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub NumFraction_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub PosEnd_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
         ' Inclusive length is end - start + 1, so start 5 and end 5 give 1. An end before the
         ' start gives zero or less, and Lenght_TextChanged shows a negative length in red.
         Lenght.Text = Convert.ToString(Val(PosEnd.Text) - Val(PosStart.Text) + 1)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub PosStart_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
         Lenght.Text = Convert.ToString(Val(PosEnd.Text) - Val(PosStart.Text) + 1)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub CmbType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub CmdFormatField_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub FrmField_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)

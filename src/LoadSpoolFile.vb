@@ -179,9 +179,9 @@ Public Partial Class LoadSpoolFile
 
 #Region "Ruler Handling"
 
-    Private Sub AdjustLowerPanel(ByVal visibile As Boolean)
-        panel2.Visible = visibile
-        If visibile Then
+    Private Sub AdjustLowerPanel(ByVal visible As Boolean)
+        panel2.Visible = visible
+        If visible Then
             groupBox2.Size = New Size(groupBox2.Width, 180)
         Else
             ' 50 leaves room for the Check1 row only.
@@ -1231,11 +1231,11 @@ Public Partial Class LoadSpoolFile
         ' ColStart and CurrCol are the lowest selected column and ColEnd one more than the highest,
         ' whatever order SelectedCells lists them in: columns 4 to 7 give ColStart 4 and ColEnd 8.
         Dim columns = Ruler.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.ColumnIndex)
-        Dim indexb As Integer = columns.Max() + 1
-        Dim indexe As Integer = columns.Min()
-        CurrCol = indexe
-        ColStart = indexe
-        ColEnd = indexb
+        Dim endColumn As Integer = columns.Max() + 1
+        Dim startColumn As Integer = columns.Min()
+        CurrCol = startColumn
+        ColStart = startColumn
+        ColEnd = endColumn
     End Sub
 
 

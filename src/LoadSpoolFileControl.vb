@@ -566,8 +566,8 @@ Partial Public Class LoadSpoolFileControl
         Next
         If Not foundData Then Exit Sub
         FIValue = 0
-        Dim ex As New FrmFieldGrid
-        If ex.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+        Dim dialog As New FrmFieldGrid
+        If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             SetFieldsDescription()
         End If
 
@@ -629,8 +629,8 @@ Partial Public Class LoadSpoolFileControl
         ' ARValue is zeroed before FrmArea opens. Unless the dialog sets ARValue and ARLine, the
         ' check below ends the method.
         ARValue = 0
-        Dim Ex As New GUI.FrmArea
-        Ex.ShowDialog(Me)
+        Dim dialog As New GUI.FrmArea
+        dialog.ShowDialog(Me)
 
         If Val(ARValue.ToString) <= 0 OrElse Val(ARLine.ToString) <= 0 Then
             Exit Sub
@@ -667,8 +667,8 @@ Partial Public Class LoadSpoolFileControl
         ' CurrPage selects which page UpdateTab changes.
         CurrPage = ConvertToInt32(selRow.Cells(0).Value)
         ARValue = 0
-        Dim Ex As New FrmAreaGridLines
-        Ex.ShowDialog(Me)
+        Dim dialog As New FrmAreaGridLines
+        dialog.ShowDialog(Me)
 
         If ARValue <= 0 Then Exit Sub
 
@@ -705,14 +705,14 @@ Partial Public Class LoadSpoolFileControl
         Dim startRow As Integer = selRow.Index
         Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
-        Dim newLine As Integer = ConvertToInt32(selRow.Cells(2).Value)
+        Dim selectedArea As Integer = ConvertToInt32(selRow.Cells(2).Value)
         Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
         Dim cvValueToBeDeleted As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
         ' Walks down from the selected row while column 2 keeps the same area and column 3 does
         ' not decrease. A drop in the area line marks the next occurrence of the same area, which
         ' is left in place. Rows above the selected one are not touched.
-        While startRow < dataGridView1.Rows.Count AndAlso newLine = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
-            If Not (newLine <> newAreaNumber OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
+        While startRow < dataGridView1.Rows.Count AndAlso selectedArea = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
+            If Not (selectedArea <> newAreaNumber OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
                 cvValueToBeDeleted = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
                 DeleteTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value))
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
@@ -821,11 +821,11 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Private Sub dataGridView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dataGridView1.MouseDoubleClick
-        Dim puntoTx As System.Drawing.Point
-        puntoTx = dataGridView1.PointToScreen(e.Location)
+        Dim menuPoint As System.Drawing.Point
+        menuPoint = dataGridView1.PointToScreen(e.Location)
         ' A double-click opens the same row menu at the pointer.
         SetContextMenu()
-        Me.contextMenuStrip1.Show(puntoTx)
+        Me.contextMenuStrip1.Show(menuPoint)
     End Sub
 
     ''' <summary>
@@ -908,8 +908,8 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCPARENT_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCPARENT.Click
-        Dim Y As New FrmOutDesign
-        Y.ShowDialog()
+        Dim dialog As New FrmOutDesign
+        dialog.ShowDialog()
     End Sub
 
     Public Sub OPCEDITA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCEDITA.Click
@@ -930,8 +930,8 @@ Partial Public Class LoadSpoolFileControl
             ' ARLine is zeroed before FrmArea opens; SaveArea sets it only when it stored the area,
             ' however the dialog is closed.
             ARLine = 0
-            Dim Ex As New GUI.FrmArea
-            Ex.ShowDialog(Me)
+            Dim dialog As New GUI.FrmArea
+            dialog.ShowDialog(Me)
             If ARLine <= 0 Then Exit Sub
 
             Dim startRow As Integer = selRow.Index
@@ -1253,15 +1253,15 @@ NextLine:
     ''' </summary>
     Private Function CountSpoolRecord(ByVal File As String) As Integer
         Dim Line As String
-        Dim LineLenName As Integer
-        Dim NumLen As Long
+        Dim maxLineLength As Integer
+        Dim fileLength As Long
         Dim Lin1 As String
         Dim Count As Integer
 
-        LineLenName = 0
-        NumLen = 0
+        maxLineLength = 0
+        fileLength = 0
         Count = 0
-        NumLen = Files_Renamed.FileLenght(File)
+        fileLength = Files_Renamed.FileLenght(File)
 
         ' File number 1 is also used by the load and save loops, so it must be closed here before
         ' they open it.
@@ -1271,18 +1271,18 @@ NextLine:
         Do While Not EOF(1) AndAlso Count <= 50
             Line = LineInput(1)
             Count += 1
-            If Line.Length <= LineLenName Then
+            If Line.Length <= maxLineLength Then
                 Continue Do
             End If
 
-            LineLenName = Line.Length
+            maxLineLength = Line.Length
         Loop
         FileClose(1)
 
         ' The result is file length over the longest line, ignoring line breaks. For example,
         ' 10,000 bytes with a 250-character line gives 40. An empty file gives 0.
-        If LineLenName = 0 Then Return 0
-        Return NumLen \ LineLenName
+        If maxLineLength = 0 Then Return 0
+        Return fileLength \ maxLineLength
     End Function
 
     Private Sub BO_SAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_SAVE.Click
@@ -1302,7 +1302,7 @@ NextLine:
         Dim v_SOALIN As New Compatibility.VB6.FixedLengthString(3)
         Dim v_SOPLIN As New Compatibility.VB6.FixedLengthString(225)
         Dim CountSpool As Integer
-        Dim RecordIn As String
+        Dim outputLine As String
 
         Dim lj As Integer = 0
         ' This path differs from the load path only in letter case, which Windows file names
@@ -1331,8 +1331,8 @@ NextLine:
             v_SORAREA.Value = DataSpool(i).SORAREA
             v_SOALIN.Value = DataSpool(i).SOALIN
             v_SOPLIN.Value = DataSpool(i).SOPLIN
-            RecordIn = v_SOPAGN.Value & v_SOPLNN.Value & v_SOFLNN.Value & v_SOGOTL.Value & v_SOSKIP.Value & v_SORAREA.Value & v_SOALIN.Value & v_SOPLIN.Value
-            PrintLine(1, RecordIn)
+            outputLine = v_SOPAGN.Value & v_SOPLNN.Value & v_SOFLNN.Value & v_SOGOTL.Value & v_SOSKIP.Value & v_SORAREA.Value & v_SOALIN.Value & v_SOPLIN.Value
+            PrintLine(1, outputLine)
         Next
         FileClose(1)
 
@@ -1480,10 +1480,10 @@ NextLine:
                     ' Records with a blank name are skipped in both lists, keeping their indexes
                     ' aligned.
                     If Trim(Record.Fields(0).Value).Length > 0 Then
-                        Dim val As New GUI.ComboBoxValue()
-                        val.DisplayValue = Record.Fields(0).Value
-                        val.DataValue = Convert.ToInt32(Record.Fields(1).Value)
-                        myList.Add(val)
+                        Dim designValue As New GUI.ComboBoxValue()
+                        designValue.DisplayValue = Record.Fields(0).Value
+                        designValue.DataValue = Convert.ToInt32(Record.Fields(1).Value)
+                        myList.Add(designValue)
                         Dim newItem As New Infragistics.Win.ValueListItem()
                         newItem.DataValue = Convert.ToInt32(Record.Fields(1).Value)
                         newItem.DisplayText = Record.Fields(0).Value
@@ -1491,7 +1491,7 @@ NextLine:
                         rowId += 1
                         ' selectedRow stays -1 when DSGValue is 0 or not found, leaving no design
                         ' selected.
-                        If (DSGValue > 0) AndAlso (DSGValue = val.DataValue) Then
+                        If (DSGValue > 0) AndAlso (DSGValue = designValue.DataValue) Then
                             selectedRow = rowId
                         End If
                     End If
@@ -1519,8 +1519,8 @@ NextLine:
 
     Private Sub BO_PROP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_PROP.Click
 
-        Dim Y As New FrmDesignOnly
-        Y.ShowDialog(Me)
+        Dim dialog As New FrmDesignOnly
+        dialog.ShowDialog(Me)
         LoadComboDesign()
 
     End Sub
@@ -1528,8 +1528,8 @@ NextLine:
     Private Sub BO_DESIGN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_DESIGN.Click
         Design_Renamed.RecordRead(CmbDesign.SelectedValue)
         DSGValue = Design_Renamed.Id
-        Dim Y As New GUI.FrmDesign
-        Y.ShowDialog(Me)
+        Dim dialog As New GUI.FrmDesign
+        dialog.ShowDialog(Me)
 
     End Sub
 
@@ -1612,11 +1612,11 @@ NextLine:
     Private Sub SetGlobalsDueToRuler()
         If Ruler.SelectedCells.Count = 0 Then Exit Sub
         Dim columns = Ruler.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.ColumnIndex)
-        Dim y As Integer = columns.Max() + 1
-        Dim x As Integer = columns.Min()
-        CurrCol = x
-        ColStart = x
-        ColEnd = y
+        Dim endColumn As Integer = columns.Max() + 1
+        Dim startColumn As Integer = columns.Min()
+        CurrCol = startColumn
+        ColStart = startColumn
+        ColEnd = endColumn
     End Sub
 
     Private pnt As System.Drawing.Point
