@@ -130,12 +130,12 @@ Public Class FrmField
     Private Sub ProcessInsert()
         AreaNumber.Text = Module1.ARValue.ToString
         Id.Text = identifyFields.RetrieveNextID(Module1.DSGValue, Module1.ARValue).ToString
-        FLine.Text = (Val(Module1.CurrLine.ToString)).ToString
-        PosStart.Text = Val(Convert.ToString(Module1.ColStart + 1)).ToString
-        PosEnd.Text = (Val(Module1.ColEnd.ToString)).ToString
+        FLine.Text = Module1.CurrLine.ToString
+        PosStart.Text = (Module1.ColStart + 1).ToString
+        PosEnd.Text = Module1.ColEnd.ToString
         ' Start and end positions are inclusive, and the start is shown as ColStart + 1. For
         ' example, ColStart 4 and ColEnd 10 give start 5, end 10 and length 6.
-        Lenght.Text = Convert.ToString(Val(Module1.ColEnd.ToString()) - Val(PosStart.Text) + 1)
+        Lenght.Text = Convert.ToString(Module1.ColEnd - Val(PosStart.Text) + 1)
         NumFraction.Text = ""
         FName.Text = ""
         CmdFormatField.SelectedIndex = 0

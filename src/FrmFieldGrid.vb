@@ -17,7 +17,7 @@ Public Class FrmFieldGrid
     Private Sub FieldGrid_DoubleClick(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
         ' Column 0 holds the field id as text, so that text must stay an integer.
         FIValue = Integer.Parse(FieldGrid.FocusedItem.Text)
-        If Val(FIValue.ToString) > 0 Then
+        If FIValue > 0 Then
             GloStatusField = "Edit"
             Dim FF As New FrmField()
             FF.ShowDialog(Me)
@@ -82,16 +82,16 @@ Public Class FrmFieldGrid
         ' Field indexes are 1-based; a count of zero adds no rows.
         Do Until IDF.FieldIdCount < IDF.FieldIdIndex
             FGItem = FieldGrid.Items.Add(IDF.FieldId.ToString)
-            DAF.RecordReadOne(DSGValue, CInt(Fix(Val(DSGOutValue.ToString))), _
+            DAF.RecordReadOne(DSGValue, DSGOutValue, _
             ARValue, IDF.FieldId)
             DAF.AreasFieldIndex = 1
             ' Zero or negative values show a blank cell.
-            FGItem.SubItems.Add(If(DAF.SequenceN > 0, Val(DAF.SequenceN.ToString).ToString, " "))
+            FGItem.SubItems.Add(If(DAF.SequenceN > 0, DAF.SequenceN.ToString, " "))
             FGItem.SubItems.Add(IDF.FieldName)
-            FGItem.SubItems.Add(If(Val(IDF.Line.ToString) > 0, Val(IDF.Line.ToString).ToString, " "))
-            FGItem.SubItems.Add(If(Val(IDF.PosStart.ToString) > 0, Val(IDF.PosStart.ToString).ToString, " "))
-            FGItem.SubItems.Add(If(Val(IDF.PosEnd.ToString) > 0, Val(IDF.PosEnd.ToString).ToString, " "))
-            FGItem.SubItems.Add(If(Val(IDF.Length.ToString) > 0, Val(IDF.Length.ToString).ToString, " "))
+            FGItem.SubItems.Add(If(IDF.Line > 0, IDF.Line.ToString, " "))
+            FGItem.SubItems.Add(If(IDF.PosStart > 0, IDF.PosStart.ToString, " "))
+            FGItem.SubItems.Add(If(IDF.PosEnd > 0, IDF.PosEnd.ToString, " "))
+            FGItem.SubItems.Add(If(IDF.Length > 0, IDF.Length.ToString, " "))
             FGItem.SubItems.Add(IDF.TypeField)
             FGItem.SubItems.Add(IDF.FormatField)
             System.Console.WriteLine(IDF.FormatField)

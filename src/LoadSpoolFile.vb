@@ -455,7 +455,7 @@ Public Partial Class LoadSpoolFile
         ' ignored.
         ARValue = 0
         Dim resdialog As DialogResult = (New GUI.FrmArea).ShowDialog(Me)
-        If Val(ARValue.ToString()) > 0 AndAlso Val(ARLine.ToString()) > 0 Then
+        If ARValue > 0 AndAlso ARLine > 0 Then
             ' ARLine rows starting at the selected one get the area id and line numbers 1 to
             ' ARLine. They show in red until saved.
             Dim start As Integer = currrow.Index
@@ -518,7 +518,7 @@ Public Partial Class LoadSpoolFile
 
         ' ARValue comes from the row under the context menu and was set when the menu was
         ' requested.
-        If Val(ARValue.ToString()) <= 0 Then
+        If ARValue <= 0 Then
             Exit Sub
         End If
 
@@ -648,8 +648,8 @@ Public Partial Class LoadSpoolFile
         ' Stops one slot short of the end. Loading always leaves a spare last entry whose fields
         ' are Nothing, and Double.Parse would throw on them.
         While i <= DataSpool.Length - 1 - 1
-            If Val(DataSpool(i).SOPLNN) = Val(LineNumber.ToString()) AndAlso Double.Parse(DataSpool(i).SORAREA) = Val(Area.ToString()) _
-            AndAlso Double.Parse(DataSpool(i).SOALIN) = Val(Line.ToString()) AndAlso CurrPage = Val(DataSpool(i).SOPAGN) Then
+            If Val(DataSpool(i).SOPLNN) = LineNumber AndAlso Double.Parse(DataSpool(i).SORAREA) = Area _
+            AndAlso Double.Parse(DataSpool(i).SOALIN) = Line AndAlso CurrPage = Val(DataSpool(i).SOPAGN) Then
                 DataSpool(i).SORAREA = 0.ToString()
                 DataSpool(i).SOALIN = 0.ToString()
             End If
@@ -704,7 +704,7 @@ Public Partial Class LoadSpoolFile
         LineContent = currrow.Cells(4).Value.ToString()
 
         FIValue = 0
-        If Not (Val(ARValue.ToString()) > 0) Then
+        If Not (ARValue > 0) Then
             Exit Sub
         End If
         Dim dr = (New GUI.FrmArea).ShowDialog(Me)
@@ -1213,7 +1213,7 @@ Public Partial Class LoadSpoolFile
         FIValue = FieldId
 
 
-        If Val(FIValue.ToString()) > 0 Then
+        If FIValue > 0 Then
             If MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then
                 ' Removes every record for this field in the current design and area, then reloads
                 ' the design's fields so the ruler is redrawn without it.

@@ -632,7 +632,7 @@ Partial Public Class LoadSpoolFileControl
         Dim dialog As New GUI.FrmArea
         dialog.ShowDialog(Me)
 
-        If Val(ARValue.ToString) <= 0 OrElse Val(ARLine.ToString) <= 0 Then
+        If ARValue <= 0 OrElse ARLine <= 0 Then
             Exit Sub
         End If
 
@@ -701,7 +701,7 @@ Partial Public Class LoadSpoolFileControl
 
         ' ARValue comes from the row last right-clicked or double-clicked; 0 means the row has no
         ' area.
-        If Val(ARValue.ToString) <= 0 Then Exit Sub
+        If ARValue <= 0 Then Exit Sub
         Dim startRow As Integer = selRow.Index
         Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
@@ -852,7 +852,7 @@ Partial Public Class LoadSpoolFileControl
         ' whose Nothing fields would make Double.Parse throw. Only records of page CurrPage are
         ' cleared, as UpdateTab marks only CurrPage.
         Do While i <= DataSpool.Length - 1 - 1
-            If Val(DataSpool(i).SOPLNN) <> Val(LineNumber.ToString) OrElse Double.Parse(DataSpool(i).SORAREA) <> Val(Area.ToString) OrElse Double.Parse(DataSpool(i).SOALIN) <> Val(Line.ToString) OrElse CurrPage <> Val(DataSpool(i).SOPAGN) Then
+            If Val(DataSpool(i).SOPLNN) <> LineNumber OrElse Double.Parse(DataSpool(i).SORAREA) <> Area OrElse Double.Parse(DataSpool(i).SOALIN) <> Line OrElse CurrPage <> Val(DataSpool(i).SOPAGN) Then
                 i += 1
                 Continue Do
             End If
@@ -926,7 +926,7 @@ Partial Public Class LoadSpoolFileControl
 
 
         FIValue = 0
-        If Val(ARValue.ToString) > 0 Then
+        If ARValue > 0 Then
             ' ARLine is zeroed before FrmArea opens; SaveArea sets it only when it stored the area,
             ' however the dialog is closed.
             ARLine = 0
@@ -980,7 +980,7 @@ Partial Public Class LoadSpoolFileControl
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
 
-        If Val(ARValue.ToString) > 0 Then
+        If ARValue > 0 Then
             Dim startRow As Integer = selRow.Index
             Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
@@ -1592,7 +1592,7 @@ NextLine:
         If n <= 0 Then Exit Sub
 
         FIValue = n
-        If Val(FIValue.ToString) <= 0 Then Exit Sub
+        If FIValue <= 0 Then Exit Sub
 
         If Not MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then Exit Sub
         identifyFieldsObj.RecordDeleteAllForField(DSGValue, ARValue, FIValue)

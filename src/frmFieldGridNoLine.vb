@@ -24,7 +24,7 @@ Public Class FrmFieldGridNoLine
         If MainForm.Messages.Confirmation(MainForm, "Supress Field from Design ? ") Then
             ' Val takes the leading number of the hidden id text, and text with no number gives 0.
             FIValue = Val(FieldGrid.FocusedItem.Text)
-            DesignerAreasFileds.RecordDeleteOne(DSGValue, Val(DSGOutValue.ToString()), Val(ARValue.ToString()), Val(FIValue.ToString()))
+            DesignerAreasFileds.RecordDeleteOne(DSGValue, DSGOutValue, ARValue, FIValue)
             ' Resets the shared field id once the delete is done.
             FIValue = 0
             LoadGrid()
@@ -38,14 +38,14 @@ Public Class FrmFieldGridNoLine
         FIValue = Val(FieldGrid.FocusedItem.Text)
 
         ' If the link already exists, an error is shown and nothing is inserted.
-        If DesignerAreasFileds.RecordExist(DSGValue, Val(DSGOutValue.ToString()), Val(ARValue.ToString()), Val(FIValue.ToString())) Then
+        If DesignerAreasFileds.RecordExist(DSGValue, DSGOutValue, ARValue, FIValue) Then
             MainForm.Messages.Error_Renamed(MainForm, MainForm.RegionalSettings.StringOutput(2, 22, "", ""))
         Else
             DesignerAreasFileds.AreasFieldIndex = 1
             DesignerAreasFileds.AreasFieldCount = 1
             DesignerAreasFileds.SourceDesignID = DSGValue
-            DesignerAreasFileds.TargetDesignID = Val(DSGOutValue.ToString())
-            DesignerAreasFileds.AreaNumber = Val(ARValue.ToString())
+            DesignerAreasFileds.TargetDesignID = DSGOutValue
+            DesignerAreasFileds.AreaNumber = ARValue
             DesignerAreasFileds.FieldId = Val(FieldGrid.FocusedItem.Text)
             DesignerAreasFileds.IgnoreFlag = " "
             DesignerAreasFileds.BreakLine = " "
@@ -66,8 +66,8 @@ Public Class FrmFieldGridNoLine
         DesignerAreasFileds.AreasFieldIndex = 1
         DesignerAreasFileds.AreasFieldCount = 1
         DesignerAreasFileds.SourceDesignID = DSGValue
-        DesignerAreasFileds.TargetDesignID = Val(DSGOutValue.ToString())
-        DesignerAreasFileds.AreaNumber = Val(ARValue.ToString())
+        DesignerAreasFileds.TargetDesignID = DSGOutValue
+        DesignerAreasFileds.AreaNumber = ARValue
         DesignerAreasFileds.FieldId = 0
         DesignerAreasFileds.IgnoreFlag = " "
         DesignerAreasFileds.BreakLine = " "
@@ -78,8 +78,8 @@ Public Class FrmFieldGridNoLine
         'ADD INFORMATION IN THE IDENTIFY FIELD TABLE
         IdentifyFields.FieldIdCount = 1
         IdentifyFields.FieldIdIndex = 1
-        IdentifyFields.DesignId = Val(DSGValue.ToString())
-        IdentifyFields.AreaNumber = Val(ARValue.ToString())
+        IdentifyFields.DesignId = DSGValue
+        IdentifyFields.AreaNumber = ARValue
         IdentifyFields.FieldId = 0
         IdentifyFields.FieldName = "Default Field"
         IdentifyFields.Line = 0
@@ -106,21 +106,21 @@ Public Class FrmFieldGridNoLine
         DesignerAreasFileds.AreasFieldIndex = 1
         DesignerAreasFileds.AreasFieldCount = 1
         DesignerAreasFileds.SourceDesignID = DSGValue
-        DesignerAreasFileds.TargetDesignID = Val(DSGOutValue.ToString())
-        DesignerAreasFileds.AreaNumber = Val(ARValue.ToString())
+        DesignerAreasFileds.TargetDesignID = DSGOutValue
+        DesignerAreasFileds.AreaNumber = ARValue
         DesignerAreasFileds.FieldId = Val(FieldGrid.FocusedItem.Text)
         DesignerAreasFileds.IgnoreFlag = " "
         DesignerAreasFileds.BreakLine = " "
         DesignerAreasFileds.ColumnNum = 0
         DesignerAreasFileds.OnlyOneOcc = 0
-        IdentifyFields.RecordReadForArea(DSGValue, Val(ARValue.ToString()))
+        IdentifyFields.RecordReadForArea(DSGValue, ARValue)
         IdentifyFields.FieldIdIndex = 1
         ' Field indices are 1-based and run up to FieldIdCount inclusive. A count of zero inserts
         ' nothing.
         While IdentifyFields.FieldIdIndex <= IdentifyFields.FieldIdCount
             ' FieldId is read after each index change, so every insert takes the field at the
             ' current index. The FieldId set above is replaced on the first pass.
-            DesignerAreasFileds.FieldId = Val(IdentifyFields.FieldId.ToString())
+            DesignerAreasFileds.FieldId = IdentifyFields.FieldId
             ' RecordInsert turns a zero sequence into the field id, so each field starts from zero.
             DesignerAreasFileds.SequenceN = 0
             DesignerAreasFileds.RecordInsert()
@@ -187,7 +187,7 @@ Public Class FrmFieldGridNoLine
 
             ' Loads the link record for this field to get its sequence. Index 1 selects the first
             ' record read.
-            DesignerAreasFileds.RecordReadOne(DSGValue, Val(DSGOutValue.ToString()), ARValue, IdentifyFields.FieldId)
+            DesignerAreasFileds.RecordReadOne(DSGValue, DSGOutValue, ARValue, IdentifyFields.FieldId)
             DesignerAreasFileds.AreasFieldIndex = 1
             ' Adds eight placeholder sub-items so that, with the item text, the row holds nine
             ' cells, one per column. The checks below then overwrite cells 1 to 8.
@@ -243,7 +243,7 @@ Public Class FrmFieldGridNoLine
             End If
             ' A row is red when the field already has a link for this source design, output design
             ' and area.
-            If DesignerAreasFileds.RecordExist(DSGValue, Val(DSGOutValue.ToString()), Val(ARValue.ToString()), Val(IdentifyFields.FieldId.ToString())) Then
+            If DesignerAreasFileds.RecordExist(DSGValue, DSGOutValue, ARValue, IdentifyFields.FieldId) Then
                 li.ForeColor = ColorTranslator.FromOle(RGB(255, 0, 0))
                 li.SubItems(1).ForeColor = ColorTranslator.FromOle(RGB(255, 0, 0))
                 li.SubItems(2).ForeColor = ColorTranslator.FromOle(RGB(255, 0, 0))
