@@ -357,7 +357,6 @@ Public Partial Class LoadSpoolFile
                 IdentifyFields_Renamed.RecordRead(DSGValue)
             End If
         End If
-        Dim flagreadcurrvalue As Boolean = False
         For Each row As DataGridViewRow In dataGridView1.SelectedRows
             CurrPage = ConvertToInt32(DirectCast(row.Cells(0).Value, String))
             CurrLine = ConvertToInt32(DirectCast(row.Cells(1).Value, String))
@@ -1003,7 +1002,6 @@ Public Partial Class LoadSpoolFile
 
         Dim total As Integer = CountSpoolRecord(file)
 
-        Dim contator As Integer = 0
         Application.DoEvents()
 
         file = MainForm.Param.TempFolder & "\I4ISOP"

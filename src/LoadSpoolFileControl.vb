@@ -205,7 +205,6 @@ Partial Public Class LoadSpoolFileControl
         Me.SpoolGrid.Columns(6).Width = CInt(Fix(VB6.TwipsToPixelsX(1200.75)))
         Me.SpoolGrid.Columns(7).Width = CInt(Fix(VB6.TwipsToPixelsX(899.71)))
         Me.SpoolGrid.Columns(8).Width = CInt(Fix(VB6.TwipsToPixelsX(29300.03)))
-        Dim MyItem As System.Windows.Forms.ListViewItem, k As Integer
     End Sub
 
     ''' <summary>
@@ -342,11 +341,9 @@ Partial Public Class LoadSpoolFileControl
         Next
 
         identifyFieldsObj.FieldIdIndex = 1
-        Dim Isfirst As Boolean = True
         Do While identifyFieldsObj.FieldIdIndex <= identifyFieldsObj.FieldIdCount
             ' Only fields defined for this area line, LinValue from column 3, are drawn.
             If LinValue = identifyFieldsObj.Line Then
-                Isfirst = True
                 For i = identifyFieldsObj.PosStart To identifyFieldsObj.PosEnd
                     ' Positions are 1-based and map to column i - 1. Only positions 1 to
                     ' MaxColValue - 1 are painted and recorded.
@@ -362,7 +359,6 @@ Partial Public Class LoadSpoolFileControl
                                 Ruler(i - 1, 0).Style.ForeColor = Color.White
 
                             End If
-                            Isfirst = False
                         Catch
                         End Try
                         ' TabRuler maps a column to the field id drawn there.
@@ -657,9 +653,6 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCINSA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCINSA.Click
-        Dim LineNumber As String
-        Dim cvLines As Integer
-        Dim cvArea As Integer
 
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
@@ -692,9 +685,6 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCCLEA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCCLEA.Click
-        Dim LineNumber As String
-        Dim cvArea As Integer
-        Dim cvLines As Integer
 
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
@@ -971,10 +961,6 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCDELA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCDELA.Click
-        Dim LineNumber As String
-        Dim ACount As Integer
-        Dim cvLines As Integer
-        Dim cvArea As Integer
         DSGValue = Design_Renamed.RecordReadFromCombo(CmbDesign.Text)
 
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
@@ -1035,30 +1021,22 @@ Partial Public Class LoadSpoolFileControl
     Private Sub LoadSpoolFile_Renamed()
 
         Dim DataList As New List(Of SpoolRow)
-        Dim LineNumber As String
         Me.BO_SAVE.Enabled = False
 
         Dim SOFLNN As String
         Dim SOPLIN As String
         Dim SOPAGN As String
         Dim SORAREA As String
-        Dim ACount As Integer
-        Dim AreaCount As Integer
         Dim SOPLNN As String
         Dim SOGOTL As String
         Dim SOALIN As String
         Dim SOSKIP As String
         Dim cvLine1 As Integer
         Dim cvLine2 As Integer
-        Dim cvPage As Integer
         Dim CountSpool As Integer
-        Dim u As Integer
         Dim p As Integer = 0
-        Dim MyItem As System.Windows.Forms.ListViewItem, k As Integer
-        Dim POS As Integer
-        Dim VV As Integer
+        Dim MyItem As System.Windows.Forms.ListViewItem
 
-        Dim File As String
         Dim mdataGridViewColumn As DataGridViewColumn
 
         Dim spoolFilePath As String = MainForm.Param.TempFolder & "\I4ISOP"
@@ -1255,7 +1233,6 @@ NextLine:
         Dim Line As String
         Dim maxLineLength As Integer
         Dim fileLength As Long
-        Dim Lin1 As String
         Dim Count As Integer
 
         maxLineLength = 0
@@ -1304,12 +1281,10 @@ NextLine:
         Dim CountSpool As Integer
         Dim outputLine As String
 
-        Dim lj As Integer = 0
         ' This path differs from the load path only in letter case, which Windows file names
         ' ignore, so the same file is read and written.
         Dim File As String = MainForm.Param.TempFolder & "\I4ISOP"
         CountSpool = CountSpoolRecord(File)
-        lj = 0
         System.Windows.Forms.Application.DoEvents()
 
         File = MainForm.Param.TempFolder & "\I4ISOP"
@@ -1465,7 +1440,6 @@ NextLine:
     Public Sub LoadComboDesign()
 
         Try
-            Dim DSGId As Integer = -1
             Dim myList As New List(Of GUI.ComboBoxValue)
             Dim rowId = -1, selectedRow = -1
             FillingDesigns = True
@@ -1672,8 +1646,6 @@ NextLine:
         If Not e.Button = Windows.Forms.MouseButtons.Right Then
             Return
         Else
-            Dim puntoTx As System.Drawing.Point
-            puntoTx = Ruler.PointToScreen(e.Location)
             RulerMenuStrip.Show(pnt)
         End If
     End Sub
