@@ -453,7 +453,7 @@ Public Partial Class LoadSpoolFile
         ' counts only when both ARValue and ARLine come back above 0; the dialog result itself is
         ' ignored.
         ARValue = 0
-        Dim resdialog As DialogResult = (New GUI.FrmArea).ShowDialog(Me)
+        Call New GUI.FrmArea().ShowDialog(Me)
         If ARValue > 0 AndAlso ARLine > 0 Then
             ' ARLine rows starting at the selected one get the area id and line numbers 1 to
             ' ARLine. They show in red until saved.
@@ -484,7 +484,7 @@ Public Partial Class LoadSpoolFile
 
         ' Same reset: only an id picked in the dialog passes the check below.
         ARValue = 0
-        Dim resdialog As DialogResult = (New FrmAreaGridLines).ShowDialog(Me)
+        Call New FrmAreaGridLines().ShowDialog(Me)
         If ARValue <= 0 Then
             Exit Sub
         End If
@@ -681,7 +681,7 @@ Public Partial Class LoadSpoolFile
     End Sub
 
     Public Sub OPCPARENT_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-        Dim resdialog As DialogResult = (New FrmOutDesign).ShowDialog()
+        Call New FrmOutDesign().ShowDialog()
     End Sub
 
     Public Sub OPCEDITA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
@@ -767,7 +767,7 @@ Public Partial Class LoadSpoolFile
 
         SpoolGrid.Enabled = True
 
-        Dim total As Integer = CountSpoolRecord(file)
+        CountSpoolRecord(file)
 
         Dim Count As Integer = 0
         Application.DoEvents()
@@ -1000,7 +1000,7 @@ Public Partial Class LoadSpoolFile
         ' case.
         Dim file As String = MainForm.Param.TempFolder & "\I4ISOP"
 
-        Dim total As Integer = CountSpoolRecord(file)
+        CountSpoolRecord(file)
 
         Application.DoEvents()
 
@@ -1081,7 +1081,6 @@ Public Partial Class LoadSpoolFile
 
     Private Sub LoadComboDesign()
         Dim RetPosition As Integer = -1
-        Dim IdCombo As Integer = -1
         Dim i As Integer = -1
         Dim listaComboBoxValue = New List(Of GUI.ComboBoxValue)()
         Try
@@ -1194,7 +1193,7 @@ Public Partial Class LoadSpoolFile
 
         GloStatusField = "Edit"
 
-        Dim resdialog As DialogResult = (New FrmField).ShowDialog(Me)
+        Call New FrmField().ShowDialog(Me)
     End Sub
 
     Private Sub OPCDELFR_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -1033,22 +1033,20 @@ Partial Public Class LoadSpoolFileControl
         Dim SOSKIP As String
         Dim cvLine1 As Integer
         Dim cvLine2 As Integer
-        Dim CountSpool As Integer
         Dim p As Integer = 0
         Dim MyItem As System.Windows.Forms.ListViewItem
 
         Dim mdataGridViewColumn As DataGridViewColumn
 
         Dim spoolFilePath As String = MainForm.Param.TempFolder & "\I4ISOP"
-        Dim response = Files_Renamed.FileExist(spoolFilePath)
         ' If the spool file is missing, the method returns and leaves the grids as they were.
         ' BO_SAVE has already been disabled above.
-        If Not response Then
+        If Not Files_Renamed.FileExist(spoolFilePath) Then
             Exit Sub
         End If
         Identify_Renamed.RecordRead(DSGValue)
         Me.SpoolGrid.Enabled = True
-        CountSpool = CountSpoolRecord(spoolFilePath)
+        CountSpoolRecord(spoolFilePath)
         p = 0
         ' DoEvents lets pending messages, such as repaints, run before the long read.
         System.Windows.Forms.Application.DoEvents()
@@ -1278,13 +1276,12 @@ NextLine:
         Dim v_SORAREA As New Compatibility.VB6.FixedLengthString(6)
         Dim v_SOALIN As New Compatibility.VB6.FixedLengthString(3)
         Dim v_SOPLIN As New Compatibility.VB6.FixedLengthString(225)
-        Dim CountSpool As Integer
         Dim outputLine As String
 
         ' This path differs from the load path only in letter case, which Windows file names
         ' ignore, so the same file is read and written.
         Dim File As String = MainForm.Param.TempFolder & "\I4ISOP"
-        CountSpool = CountSpoolRecord(File)
+        CountSpoolRecord(File)
         System.Windows.Forms.Application.DoEvents()
 
         File = MainForm.Param.TempFolder & "\I4ISOP"
