@@ -696,13 +696,13 @@ Partial Public Class LoadSpoolFileControl
         Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
         Dim selectedArea As Integer = ConvertToInt32(selRow.Cells(2).Value)
-        Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
+        Dim clearedArea As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
         Dim cvValueToBeDeleted As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
         ' Walks down from the selected row while column 2 keeps the same area and column 3 does
         ' not decrease. A drop in the area line marks the next occurrence of the same area, which
         ' is left in place. Rows above the selected one are not touched.
         While startRow < dataGridView1.Rows.Count AndAlso selectedArea = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
-            If Not (selectedArea <> newAreaNumber OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
+            If Not (selectedArea <> clearedArea OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
                 cvValueToBeDeleted = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
                 DeleteTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value))
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
@@ -926,7 +926,7 @@ Partial Public Class LoadSpoolFileControl
 
             Dim startRow As Integer = selRow.Index
             Dim LineCv As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
-            Dim newAreaNumber As Integer = ConvertToInt32(selRow.Cells(2).Value)
+            Dim oldAreaNumber As Integer = ConvertToInt32(selRow.Cells(2).Value)
             If (LineCv > 1) Then
                 While (LineCv >= 2)
                     startRow = startRow - 1
@@ -937,7 +937,7 @@ Partial Public Class LoadSpoolFileControl
             ' line is 1, then relabels from the area's first row with the new ARLine, up to the
             ' last row of the page. Both change the current page alone, as UpdateTab marks only CurrPage.
             Dim firstRow As Integer = startRow
-            While startRow < dataGridView1.Rows.Count AndAlso newAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value))) AndAlso (startRow = firstRow OrElse Val(dataGridView1.Rows(startRow).Cells(3).Value) <> 1)
+            While startRow < dataGridView1.Rows.Count AndAlso oldAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value))) AndAlso (startRow = firstRow OrElse Val(dataGridView1.Rows(startRow).Cells(3).Value) <> 1)
                 UpdateTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), 0, 0)
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
                 dataGridView1.Rows(startRow).Cells(3).Value = " "
@@ -955,7 +955,7 @@ Partial Public Class LoadSpoolFileControl
                 startRow += 1
             Next
             ' A new number goes to the area's rows on every page.
-            If ARValue <> newAreaNumber Then RenumberTab(newAreaNumber, ARValue)
+            If ARValue <> oldAreaNumber Then RenumberTab(oldAreaNumber, ARValue)
             BO_SAVE.Enabled = True
         End If
     End Sub
@@ -970,10 +970,10 @@ Partial Public Class LoadSpoolFileControl
             Dim startRow As Integer = selRow.Index
             Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
-            Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
-            ARValue = newAreaNumber
+            Dim deletedArea As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
+            ARValue = deletedArea
             ' Every copy of the area, on every page, loses its marks.
-            RenumberTab(newAreaNumber, 0)
+            RenumberTab(deletedArea, 0)
             BO_SAVE.Enabled = True
         End If
 
