@@ -179,9 +179,9 @@ Public Partial Class LoadSpoolFile
 
 #Region "Ruler Handling"
 
-    Private Sub AdjustLowerPanel(ByVal visibile As Boolean)
-        panel2.Visible = visibile
-        If visibile Then
+    Private Sub AdjustLowerPanel(ByVal visible As Boolean)
+        panel2.Visible = visible
+        If visible Then
             groupBox2.Size = New Size(groupBox2.Width, 180)
         Else
             ' 50 leaves room for the Check1 row only.
@@ -357,7 +357,6 @@ Public Partial Class LoadSpoolFile
                 IdentifyFields_Renamed.RecordRead(DSGValue)
             End If
         End If
-        Dim flagreadcurrvalue As Boolean = False
         For Each row As DataGridViewRow In dataGridView1.SelectedRows
             CurrPage = ConvertToInt32(DirectCast(row.Cells(0).Value, String))
             CurrLine = ConvertToInt32(DirectCast(row.Cells(1).Value, String))
@@ -454,8 +453,8 @@ Public Partial Class LoadSpoolFile
         ' counts only when both ARValue and ARLine come back above 0; the dialog result itself is
         ' ignored.
         ARValue = 0
-        Dim resdialog As DialogResult = (New GUI.FrmArea).ShowDialog(Me)
-        If Val(ARValue.ToString()) > 0 AndAlso Val(ARLine.ToString()) > 0 Then
+        Call New GUI.FrmArea().ShowDialog(Me)
+        If ARValue > 0 AndAlso ARLine > 0 Then
             ' ARLine rows starting at the selected one get the area id and line numbers 1 to
             ' ARLine. They show in red until saved.
             Dim start As Integer = currrow.Index
@@ -485,7 +484,7 @@ Public Partial Class LoadSpoolFile
 
         ' Same reset: only an id picked in the dialog passes the check below.
         ARValue = 0
-        Dim resdialog As DialogResult = (New FrmAreaGridLines).ShowDialog(Me)
+        Call New FrmAreaGridLines().ShowDialog(Me)
         If ARValue <= 0 Then
             Exit Sub
         End If
@@ -518,7 +517,7 @@ Public Partial Class LoadSpoolFile
 
         ' ARValue comes from the row under the context menu and was set when the menu was
         ' requested.
-        If Val(ARValue.ToString()) <= 0 Then
+        If ARValue <= 0 Then
             Exit Sub
         End If
 
@@ -648,8 +647,8 @@ Public Partial Class LoadSpoolFile
         ' Stops one slot short of the end. Loading always leaves a spare last entry whose fields
         ' are Nothing, and Double.Parse would throw on them.
         While i <= DataSpool.Length - 1 - 1
-            If Val(DataSpool(i).SOPLNN) = Val(LineNumber.ToString()) AndAlso Double.Parse(DataSpool(i).SORAREA) = Val(Area.ToString()) _
-            AndAlso Double.Parse(DataSpool(i).SOALIN) = Val(Line.ToString()) AndAlso CurrPage = Val(DataSpool(i).SOPAGN) Then
+            If Val(DataSpool(i).SOPLNN) = LineNumber AndAlso Double.Parse(DataSpool(i).SORAREA) = Area _
+            AndAlso Double.Parse(DataSpool(i).SOALIN) = Line AndAlso CurrPage = Val(DataSpool(i).SOPAGN) Then
                 DataSpool(i).SORAREA = 0.ToString()
                 DataSpool(i).SOALIN = 0.ToString()
             End If
@@ -682,7 +681,7 @@ Public Partial Class LoadSpoolFile
     End Sub
 
     Public Sub OPCPARENT_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
-        Dim resdialog As DialogResult = (New FrmOutDesign).ShowDialog()
+        Call New FrmOutDesign().ShowDialog()
     End Sub
 
     Public Sub OPCEDITA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
@@ -704,7 +703,7 @@ Public Partial Class LoadSpoolFile
         LineContent = currrow.Cells(4).Value.ToString()
 
         FIValue = 0
-        If Not (Val(ARValue.ToString()) > 0) Then
+        If Not (ARValue > 0) Then
             Exit Sub
         End If
         Dim dr = (New GUI.FrmArea).ShowDialog(Me)
@@ -756,7 +755,7 @@ Public Partial Class LoadSpoolFile
     ''' Reads the spool file into DataSpool and fills both grids from it.
     ''' </summary>
     Private Sub LoadSpoolFile_Renamed()
-        Dim gCollectionOfRows As List(Of [MyClass]) = New List(Of [MyClass])()
+        Dim spoolRows As List(Of SpoolRow) = New List(Of SpoolRow)()
         BO_SAVE.Enabled = False
         Dim file As String = MainForm.Param.TempFolder & "\I4ISOP"
         ' A missing spool file leaves both grids as they were.
@@ -768,7 +767,7 @@ Public Partial Class LoadSpoolFile
 
         SpoolGrid.Enabled = True
 
-        Dim total As Integer = CountSpoolRecord(file)
+        CountSpoolRecord(file)
 
         Dim Count As Integer = 0
         Application.DoEvents()
@@ -887,13 +886,13 @@ Public Partial Class LoadSpoolFile
             Next
 
 
-            Dim Page As [MyClass] = New [MyClass]()
-            Page.Page = SOPAGN
-            Page.Line1 = SOPLNN
-            Page.Area = SORAREA
-            Page.Line2 = SOALIN
-            Page.Report = SOPLIN
-            gCollectionOfRows.Add(Page)
+            Dim row As SpoolRow = New SpoolRow()
+            row.Page = SOPAGN
+            row.Line1 = SOPLNN
+            row.Area = SORAREA
+            row.Line2 = SOALIN
+            row.Report = SOPLIN
+            spoolRows.Add(row)
 
 
             ' The current record goes into slot Count - 1. The spare slot is filled only by the
@@ -921,10 +920,10 @@ Public Partial Class LoadSpoolFile
         Check1.Visible = True
 
         Dim maxwidthColumn As DataGridViewColumn = Nothing
-        ' Columns are generated from the MyClass properties. Other handlers read cell 0 as page, 1
+        ' Columns are generated from the SpoolRow properties. Other handlers read cell 0 as page, 1
         ' as spool line, 2 as area id, 3 as area line and 4 as report text. The header renames
         ' below are for display only.
-        Me.dataGridView1.DataSource = gCollectionOfRows
+        Me.dataGridView1.DataSource = spoolRows
         For Each column As DataGridViewColumn In Me.dataGridView1.Columns
             column.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
             ' Not below the MinimumWidth that ColumnAdded sets, which Mono's grid refuses.
@@ -1001,9 +1000,8 @@ Public Partial Class LoadSpoolFile
         ' case.
         Dim file As String = MainForm.Param.TempFolder & "\I4ISOP"
 
-        Dim total As Integer = CountSpoolRecord(file)
+        CountSpoolRecord(file)
 
-        Dim contator As Integer = 0
         Application.DoEvents()
 
         file = MainForm.Param.TempFolder & "\I4ISOP"
@@ -1083,7 +1081,6 @@ Public Partial Class LoadSpoolFile
 
     Private Sub LoadComboDesign()
         Dim RetPosition As Integer = -1
-        Dim IdCombo As Integer = -1
         Dim i As Integer = -1
         Dim listaComboBoxValue = New List(Of GUI.ComboBoxValue)()
         Try
@@ -1196,7 +1193,7 @@ Public Partial Class LoadSpoolFile
 
         GloStatusField = "Edit"
 
-        Dim resdialog As DialogResult = (New FrmField).ShowDialog(Me)
+        Call New FrmField().ShowDialog(Me)
     End Sub
 
     Private Sub OPCDELFR_Click(ByVal sender As Object, ByVal e As EventArgs)
@@ -1213,7 +1210,7 @@ Public Partial Class LoadSpoolFile
         FIValue = FieldId
 
 
-        If Val(FIValue.ToString()) > 0 Then
+        If FIValue > 0 Then
             If MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then
                 ' Removes every record for this field in the current design and area, then reloads
                 ' the design's fields so the ruler is redrawn without it.
@@ -1231,11 +1228,11 @@ Public Partial Class LoadSpoolFile
         ' ColStart and CurrCol are the lowest selected column and ColEnd one more than the highest,
         ' whatever order SelectedCells lists them in: columns 4 to 7 give ColStart 4 and ColEnd 8.
         Dim columns = Ruler.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.ColumnIndex)
-        Dim indexb As Integer = columns.Max() + 1
-        Dim indexe As Integer = columns.Min()
-        CurrCol = indexe
-        ColStart = indexe
-        ColEnd = indexb
+        Dim endColumn As Integer = columns.Max() + 1
+        Dim startColumn As Integer = columns.Min()
+        CurrCol = startColumn
+        ColStart = startColumn
+        ColEnd = endColumn
     End Sub
 
 

@@ -205,7 +205,6 @@ Partial Public Class LoadSpoolFileControl
         Me.SpoolGrid.Columns(6).Width = CInt(Fix(VB6.TwipsToPixelsX(1200.75)))
         Me.SpoolGrid.Columns(7).Width = CInt(Fix(VB6.TwipsToPixelsX(899.71)))
         Me.SpoolGrid.Columns(8).Width = CInt(Fix(VB6.TwipsToPixelsX(29300.03)))
-        Dim MyItem As System.Windows.Forms.ListViewItem, k As Integer
     End Sub
 
     ''' <summary>
@@ -342,11 +341,9 @@ Partial Public Class LoadSpoolFileControl
         Next
 
         identifyFieldsObj.FieldIdIndex = 1
-        Dim Isfirst As Boolean = True
         Do While identifyFieldsObj.FieldIdIndex <= identifyFieldsObj.FieldIdCount
             ' Only fields defined for this area line, LinValue from column 3, are drawn.
             If LinValue = identifyFieldsObj.Line Then
-                Isfirst = True
                 For i = identifyFieldsObj.PosStart To identifyFieldsObj.PosEnd
                     ' Positions are 1-based and map to column i - 1. Only positions 1 to
                     ' MaxColValue - 1 are painted and recorded.
@@ -362,7 +359,6 @@ Partial Public Class LoadSpoolFileControl
                                 Ruler(i - 1, 0).Style.ForeColor = Color.White
 
                             End If
-                            Isfirst = False
                         Catch
                         End Try
                         ' TabRuler maps a column to the field id drawn there.
@@ -566,8 +562,8 @@ Partial Public Class LoadSpoolFileControl
         Next
         If Not foundData Then Exit Sub
         FIValue = 0
-        Dim ex As New FrmFieldGrid
-        If ex.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+        Dim dialog As New FrmFieldGrid
+        If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             SetFieldsDescription()
         End If
 
@@ -629,10 +625,10 @@ Partial Public Class LoadSpoolFileControl
         ' ARValue is zeroed before FrmArea opens. Unless the dialog sets ARValue and ARLine, the
         ' check below ends the method.
         ARValue = 0
-        Dim Ex As New GUI.FrmArea
-        Ex.ShowDialog(Me)
+        Dim dialog As New GUI.FrmArea
+        dialog.ShowDialog(Me)
 
-        If Val(ARValue.ToString) <= 0 OrElse Val(ARLine.ToString) <= 0 Then
+        If ARValue <= 0 OrElse ARLine <= 0 Then
             Exit Sub
         End If
 
@@ -657,9 +653,6 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCINSA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCINSA.Click
-        Dim LineNumber As String
-        Dim cvLines As Integer
-        Dim cvArea As Integer
 
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
@@ -667,8 +660,8 @@ Partial Public Class LoadSpoolFileControl
         ' CurrPage selects which page UpdateTab changes.
         CurrPage = ConvertToInt32(selRow.Cells(0).Value)
         ARValue = 0
-        Dim Ex As New FrmAreaGridLines
-        Ex.ShowDialog(Me)
+        Dim dialog As New FrmAreaGridLines
+        dialog.ShowDialog(Me)
 
         If ARValue <= 0 Then Exit Sub
 
@@ -692,27 +685,24 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCCLEA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCCLEA.Click
-        Dim LineNumber As String
-        Dim cvArea As Integer
-        Dim cvLines As Integer
 
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
 
         ' ARValue comes from the row last right-clicked or double-clicked; 0 means the row has no
         ' area.
-        If Val(ARValue.ToString) <= 0 Then Exit Sub
+        If ARValue <= 0 Then Exit Sub
         Dim startRow As Integer = selRow.Index
         Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
-        Dim newLine As Integer = ConvertToInt32(selRow.Cells(2).Value)
-        Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
+        Dim selectedArea As Integer = ConvertToInt32(selRow.Cells(2).Value)
+        Dim clearedArea As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
         Dim cvValueToBeDeleted As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
         ' Walks down from the selected row while column 2 keeps the same area and column 3 does
         ' not decrease. A drop in the area line marks the next occurrence of the same area, which
         ' is left in place. Rows above the selected one are not touched.
-        While startRow < dataGridView1.Rows.Count AndAlso newLine = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
-            If Not (newLine <> newAreaNumber OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
+        While startRow < dataGridView1.Rows.Count AndAlso selectedArea = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
+            If Not (selectedArea <> clearedArea OrElse ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value) < cvValueToBeDeleted) Then
                 cvValueToBeDeleted = ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value)
                 DeleteTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value), ConvertToInt32(dataGridView1.Rows(startRow).Cells(3).Value))
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
@@ -821,11 +811,11 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Private Sub dataGridView1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles dataGridView1.MouseDoubleClick
-        Dim puntoTx As System.Drawing.Point
-        puntoTx = dataGridView1.PointToScreen(e.Location)
+        Dim menuPoint As System.Drawing.Point
+        menuPoint = dataGridView1.PointToScreen(e.Location)
         ' A double-click opens the same row menu at the pointer.
         SetContextMenu()
-        Me.contextMenuStrip1.Show(puntoTx)
+        Me.contextMenuStrip1.Show(menuPoint)
     End Sub
 
     ''' <summary>
@@ -852,7 +842,7 @@ Partial Public Class LoadSpoolFileControl
         ' whose Nothing fields would make Double.Parse throw. Only records of page CurrPage are
         ' cleared, as UpdateTab marks only CurrPage.
         Do While i <= DataSpool.Length - 1 - 1
-            If Val(DataSpool(i).SOPLNN) <> Val(LineNumber.ToString) OrElse Double.Parse(DataSpool(i).SORAREA) <> Val(Area.ToString) OrElse Double.Parse(DataSpool(i).SOALIN) <> Val(Line.ToString) OrElse CurrPage <> Val(DataSpool(i).SOPAGN) Then
+            If Val(DataSpool(i).SOPLNN) <> LineNumber OrElse Double.Parse(DataSpool(i).SORAREA) <> Area OrElse Double.Parse(DataSpool(i).SOALIN) <> Line OrElse CurrPage <> Val(DataSpool(i).SOPAGN) Then
                 i += 1
                 Continue Do
             End If
@@ -908,8 +898,8 @@ Partial Public Class LoadSpoolFileControl
     End Sub
 
     Public Sub OPCPARENT_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCPARENT.Click
-        Dim Y As New FrmOutDesign
-        Y.ShowDialog()
+        Dim dialog As New FrmOutDesign
+        dialog.ShowDialog()
     End Sub
 
     Public Sub OPCEDITA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCEDITA.Click
@@ -926,17 +916,17 @@ Partial Public Class LoadSpoolFileControl
 
 
         FIValue = 0
-        If Val(ARValue.ToString) > 0 Then
+        If ARValue > 0 Then
             ' ARLine is zeroed before FrmArea opens; SaveArea sets it only when it stored the area,
             ' however the dialog is closed.
             ARLine = 0
-            Dim Ex As New GUI.FrmArea
-            Ex.ShowDialog(Me)
+            Dim dialog As New GUI.FrmArea
+            dialog.ShowDialog(Me)
             If ARLine <= 0 Then Exit Sub
 
             Dim startRow As Integer = selRow.Index
             Dim LineCv As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
-            Dim newAreaNumber As Integer = ConvertToInt32(selRow.Cells(2).Value)
+            Dim oldAreaNumber As Integer = ConvertToInt32(selRow.Cells(2).Value)
             If (LineCv > 1) Then
                 While (LineCv >= 2)
                     startRow = startRow - 1
@@ -947,7 +937,7 @@ Partial Public Class LoadSpoolFileControl
             ' line is 1, then relabels from the area's first row with the new ARLine, up to the
             ' last row of the page. Both change the current page alone, as UpdateTab marks only CurrPage.
             Dim firstRow As Integer = startRow
-            While startRow < dataGridView1.Rows.Count AndAlso newAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value))) AndAlso (startRow = firstRow OrElse Val(dataGridView1.Rows(startRow).Cells(3).Value) <> 1)
+            While startRow < dataGridView1.Rows.Count AndAlso oldAreaNumber = CInt(Fix(Val(dataGridView1.Rows(startRow).Cells(2).Value))) AndAlso (startRow = firstRow OrElse Val(dataGridView1.Rows(startRow).Cells(3).Value) <> 1)
                 UpdateTab(ConvertToInt32(dataGridView1.Rows(startRow).Cells(1).Value), 0, 0)
                 dataGridView1.Rows(startRow).Cells(2).Value = " "
                 dataGridView1.Rows(startRow).Cells(3).Value = " "
@@ -965,29 +955,25 @@ Partial Public Class LoadSpoolFileControl
                 startRow += 1
             Next
             ' A new number goes to the area's rows on every page.
-            If ARValue <> newAreaNumber Then RenumberTab(newAreaNumber, ARValue)
+            If ARValue <> oldAreaNumber Then RenumberTab(oldAreaNumber, ARValue)
             BO_SAVE.Enabled = True
         End If
     End Sub
 
     Public Sub OPCDELA_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OPCDELA.Click
-        Dim LineNumber As String
-        Dim ACount As Integer
-        Dim cvLines As Integer
-        Dim cvArea As Integer
         DSGValue = Design_Renamed.RecordReadFromCombo(CmbDesign.Text)
 
         If dataGridView1.SelectedRows.Count = 0 Then Exit Sub
         Dim selRow As DataGridViewRow = dataGridView1.SelectedRows(0)
 
-        If Val(ARValue.ToString) > 0 Then
+        If ARValue > 0 Then
             Dim startRow As Integer = selRow.Index
             Dim cvValue As Integer = Convert.ToInt32(selRow.Cells(3).Value.ToString)
 
-            Dim newAreaNumber As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
-            ARValue = newAreaNumber
+            Dim deletedArea As Integer = ConvertToInt32(dataGridView1.Rows(startRow).Cells(2).Value)
+            ARValue = deletedArea
             ' Every copy of the area, on every page, loses its marks.
-            RenumberTab(newAreaNumber, 0)
+            RenumberTab(deletedArea, 0)
             BO_SAVE.Enabled = True
         End If
 
@@ -1034,43 +1020,33 @@ Partial Public Class LoadSpoolFileControl
     ''' </summary>
     Private Sub LoadSpoolFile_Renamed()
 
-        Dim DataList As New List(Of [MyClass])
-        Dim LineNumber As String
+        Dim DataList As New List(Of SpoolRow)
         Me.BO_SAVE.Enabled = False
 
-        Dim Line1 As String
-        Dim Line2 As String
-        Dim Page As String
-        Dim vArea As String
-        Dim ACount As Integer
-        Dim AreaCount As Integer
-        Dim vDescription As String
-        Dim ValueOne As String
-        Dim ValueThree As String
-        Dim ValueTwo As String
+        Dim SOFLNN As String
+        Dim SOPLIN As String
+        Dim SOPAGN As String
+        Dim SORAREA As String
+        Dim SOPLNN As String
+        Dim SOGOTL As String
+        Dim SOALIN As String
+        Dim SOSKIP As String
         Dim cvLine1 As Integer
         Dim cvLine2 As Integer
-        Dim cvPage As Integer
-        Dim CountSpool As Integer
-        Dim u As Integer
         Dim p As Integer = 0
-        Dim MyItem As System.Windows.Forms.ListViewItem, k As Integer
-        Dim POS As Integer
-        Dim VV As Integer
+        Dim MyItem As System.Windows.Forms.ListViewItem
 
-        Dim File As String
         Dim mdataGridViewColumn As DataGridViewColumn
 
         Dim spoolFilePath As String = MainForm.Param.TempFolder & "\I4ISOP"
-        Dim response = Files_Renamed.FileExist(spoolFilePath)
         ' If the spool file is missing, the method returns and leaves the grids as they were.
         ' BO_SAVE has already been disabled above.
-        If Not response Then
+        If Not Files_Renamed.FileExist(spoolFilePath) Then
             Exit Sub
         End If
         Identify_Renamed.RecordRead(DSGValue)
         Me.SpoolGrid.Enabled = True
-        CountSpool = CountSpoolRecord(spoolFilePath)
+        CountSpoolRecord(spoolFilePath)
         p = 0
         ' DoEvents lets pending messages, such as repaints, run before the long read.
         System.Windows.Forms.Application.DoEvents()
@@ -1091,55 +1067,55 @@ Partial Public Class LoadSpoolFileControl
             p = p + 1
             ' Val turns each numeric field into its plain number text: "000012" becomes "12", and
             ' a field with no digits becomes "0".
-            Page = Val(line.Substring(0, 6)).ToString
-            vDescription = Val(line.Substring(6, 3)).ToString
-            Line1 = Val(line.Substring(9, 8)).ToString
-            ValueOne = Val(line.Substring(17, 4)).ToString
-            ValueTwo = Val(line.Substring(21, 4)).ToString
-            vArea = Val(line.Substring(25, 6)).ToString
-            ValueThree = Val(line.Substring(31, 3)).ToString
+            SOPAGN = Val(line.Substring(0, 6)).ToString
+            SOPLNN = Val(line.Substring(6, 3)).ToString
+            SOFLNN = Val(line.Substring(9, 8)).ToString
+            SOGOTL = Val(line.Substring(17, 4)).ToString
+            SOSKIP = Val(line.Substring(21, 4)).ToString
+            SORAREA = Val(line.Substring(25, 6)).ToString
+            SOALIN = Val(line.Substring(31, 3)).ToString
             ' A line shorter than 34 characters throws on this Substring, so every data line must
             ' reach the report text offset.
-            Line2 = line.Substring(34)
+            SOPLIN = line.Substring(34)
             ' MaxColValue ends as the length of the longest report text. It sizes the ruler
             ' columns and TabRuler.
-            If Line2.Length > MaxColValue Then
-                MaxColValue = Line2.Length
+            If SOPLIN.Length > MaxColValue Then
+                MaxColValue = SOPLIN.Length
             End If
 
-            If Page.Trim.Length <= 0 Then
-                GoTo TaleTale
+            If SOPAGN.Trim.Length <= 0 Then
+                GoTo NextLine
             End If
-            MyItem = SpoolGrid.Items.Add(Page)
+            MyItem = SpoolGrid.Items.Add(SOPAGN)
             If MyItem.SubItems.Count <= 1 Then
-                MyItem.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, vDescription))
+                MyItem.SubItems.Insert(1, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOPLNN))
             Else
-                MyItem.SubItems(1).Text = vDescription
+                MyItem.SubItems(1).Text = SOPLNN
             End If
 
             If MyItem.SubItems.Count <= 2 Then
-                MyItem.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, Line1))
+                MyItem.SubItems.Insert(2, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOFLNN))
             Else
-                MyItem.SubItems(2).Text = Line1
+                MyItem.SubItems(2).Text = SOFLNN
             End If
 
             If MyItem.SubItems.Count <= 3 Then
-                MyItem.SubItems.Insert(3, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, ValueOne))
+                MyItem.SubItems.Insert(3, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOGOTL))
             Else
-                MyItem.SubItems(3).Text = ValueOne
+                MyItem.SubItems(3).Text = SOGOTL
             End If
             If MyItem.SubItems.Count <= 4 Then
-                MyItem.SubItems.Insert(4, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, ValueTwo))
+                MyItem.SubItems.Insert(4, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOSKIP))
             Else
-                MyItem.SubItems(4).Text = ValueTwo
+                MyItem.SubItems(4).Text = SOSKIP
             End If
             ' Area and area line values of 0 are shown as a single space, so lines without an area
             ' look empty.
-            If Convert.ToInt32(vArea) > 0 Then
+            If Convert.ToInt32(SORAREA) > 0 Then
                 If MyItem.SubItems.Count <= 5 Then
-                    MyItem.SubItems.Insert(5, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, vArea))
+                    MyItem.SubItems.Insert(5, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SORAREA))
                 Else
-                    MyItem.SubItems(5).Text = vArea
+                    MyItem.SubItems(5).Text = SORAREA
                 End If
             Else
                 If MyItem.SubItems.Count <= 5 Then
@@ -1149,11 +1125,11 @@ Partial Public Class LoadSpoolFileControl
 
                 End If
             End If
-            If Convert.ToInt32(ValueThree) > 0 Then
+            If Convert.ToInt32(SOALIN) > 0 Then
                 If MyItem.SubItems.Count <= 6 Then
-                    MyItem.SubItems.Insert(6, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, ValueThree))
+                    MyItem.SubItems.Insert(6, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOALIN))
                 Else
-                    MyItem.SubItems(6).Text = ValueThree
+                    MyItem.SubItems(6).Text = SOALIN
                 End If
             Else
                 If MyItem.SubItems.Count <= 6 Then
@@ -1164,9 +1140,9 @@ Partial Public Class LoadSpoolFileControl
                 End If
             End If
             If MyItem.SubItems.Count <= 7 Then
-                MyItem.SubItems.Insert(7, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, Line2))
+                MyItem.SubItems.Insert(7, New System.Windows.Forms.ListViewItem.ListViewSubItem(Nothing, SOPLIN))
             Else
-                MyItem.SubItems(7).Text = Line2
+                MyItem.SubItems(7).Text = SOPLIN
             End If
 
 
@@ -1186,26 +1162,26 @@ Partial Public Class LoadSpoolFileControl
                 End If
             Next
 
-            Dim datum As New [MyClass]
-            datum.Page = Page
-            datum.Line1 = vDescription
-            datum.Area = vArea
-            datum.Line2 = ValueThree
-            datum.Report = Line2
+            Dim datum As New SpoolRow
+            datum.Page = SOPAGN
+            datum.Line1 = SOPLNN
+            datum.Area = SORAREA
+            datum.Line2 = SOALIN
+            datum.Report = SOPLIN
             DataList.Add(datum)
 
-            DataSpool(p - 1).SOPAGN = Page
-            DataSpool(p - 1).SOPLNN = vDescription
-            DataSpool(p - 1).SOFLNN = Line1
-            DataSpool(p - 1).SOGOTL = ValueOne
-            DataSpool(p - 1).SOSKIP = ValueTwo
-            DataSpool(p - 1).SORAREA = vArea
-            DataSpool(p - 1).SOALIN = ValueThree
-            DataSpool(p - 1).SOPLIN = Line2
+            DataSpool(p - 1).SOPAGN = SOPAGN
+            DataSpool(p - 1).SOPLNN = SOPLNN
+            DataSpool(p - 1).SOFLNN = SOFLNN
+            DataSpool(p - 1).SOGOTL = SOGOTL
+            DataSpool(p - 1).SOSKIP = SOSKIP
+            DataSpool(p - 1).SORAREA = SORAREA
+            DataSpool(p - 1).SOALIN = SOALIN
+            DataSpool(p - 1).SOPLIN = SOPLIN
 
-            cvLine1 = Convert.ToInt32(Page)
-            cvLine2 = Convert.ToInt32(Line1)
-TaleTale:
+            cvLine1 = Convert.ToInt32(SOPAGN)
+            cvLine2 = Convert.ToInt32(SOFLNN)
+NextLine:
         Loop
         FileClose(1)
         SetGrid(2)
@@ -1253,15 +1229,14 @@ TaleTale:
     ''' </summary>
     Private Function CountSpoolRecord(ByVal File As String) As Integer
         Dim Line As String
-        Dim LineLenName As Integer
-        Dim NumLen As Long
-        Dim Lin1 As String
+        Dim maxLineLength As Integer
+        Dim fileLength As Long
         Dim Count As Integer
 
-        LineLenName = 0
-        NumLen = 0
+        maxLineLength = 0
+        fileLength = 0
         Count = 0
-        NumLen = Files_Renamed.FileLenght(File)
+        fileLength = Files_Renamed.FileLenght(File)
 
         ' File number 1 is also used by the load and save loops, so it must be closed here before
         ' they open it.
@@ -1271,18 +1246,18 @@ TaleTale:
         Do While Not EOF(1) AndAlso Count <= 50
             Line = LineInput(1)
             Count += 1
-            If Line.Length <= LineLenName Then
+            If Line.Length <= maxLineLength Then
                 Continue Do
             End If
 
-            LineLenName = Line.Length
+            maxLineLength = Line.Length
         Loop
         FileClose(1)
 
         ' The result is file length over the longest line, ignoring line breaks. For example,
         ' 10,000 bytes with a 250-character line gives 40. An empty file gives 0.
-        If LineLenName = 0 Then Return 0
-        Return NumLen \ LineLenName
+        If maxLineLength = 0 Then Return 0
+        Return fileLength \ maxLineLength
     End Function
 
     Private Sub BO_SAVE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_SAVE.Click
@@ -1301,15 +1276,12 @@ TaleTale:
         Dim v_SORAREA As New Compatibility.VB6.FixedLengthString(6)
         Dim v_SOALIN As New Compatibility.VB6.FixedLengthString(3)
         Dim v_SOPLIN As New Compatibility.VB6.FixedLengthString(225)
-        Dim CountSpool As Integer
-        Dim RecordIn As String
+        Dim outputLine As String
 
-        Dim lj As Integer = 0
         ' This path differs from the load path only in letter case, which Windows file names
         ' ignore, so the same file is read and written.
         Dim File As String = MainForm.Param.TempFolder & "\I4ISOP"
-        CountSpool = CountSpoolRecord(File)
-        lj = 0
+        CountSpoolRecord(File)
         System.Windows.Forms.Application.DoEvents()
 
         File = MainForm.Param.TempFolder & "\I4ISOP"
@@ -1331,8 +1303,8 @@ TaleTale:
             v_SORAREA.Value = DataSpool(i).SORAREA
             v_SOALIN.Value = DataSpool(i).SOALIN
             v_SOPLIN.Value = DataSpool(i).SOPLIN
-            RecordIn = v_SOPAGN.Value & v_SOPLNN.Value & v_SOFLNN.Value & v_SOGOTL.Value & v_SOSKIP.Value & v_SORAREA.Value & v_SOALIN.Value & v_SOPLIN.Value
-            PrintLine(1, RecordIn)
+            outputLine = v_SOPAGN.Value & v_SOPLNN.Value & v_SOFLNN.Value & v_SOGOTL.Value & v_SOSKIP.Value & v_SORAREA.Value & v_SOALIN.Value & v_SOPLIN.Value
+            PrintLine(1, outputLine)
         Next
         FileClose(1)
 
@@ -1465,7 +1437,6 @@ TaleTale:
     Public Sub LoadComboDesign()
 
         Try
-            Dim DSGId As Integer = -1
             Dim myList As New List(Of GUI.ComboBoxValue)
             Dim rowId = -1, selectedRow = -1
             FillingDesigns = True
@@ -1480,10 +1451,10 @@ TaleTale:
                     ' Records with a blank name are skipped in both lists, keeping their indexes
                     ' aligned.
                     If Trim(Record.Fields(0).Value).Length > 0 Then
-                        Dim val As New GUI.ComboBoxValue()
-                        val.DisplayValue = Record.Fields(0).Value
-                        val.DataValue = Convert.ToInt32(Record.Fields(1).Value)
-                        myList.Add(val)
+                        Dim designValue As New GUI.ComboBoxValue()
+                        designValue.DisplayValue = Record.Fields(0).Value
+                        designValue.DataValue = Convert.ToInt32(Record.Fields(1).Value)
+                        myList.Add(designValue)
                         Dim newItem As New Infragistics.Win.ValueListItem()
                         newItem.DataValue = Convert.ToInt32(Record.Fields(1).Value)
                         newItem.DisplayText = Record.Fields(0).Value
@@ -1491,7 +1462,7 @@ TaleTale:
                         rowId += 1
                         ' selectedRow stays -1 when DSGValue is 0 or not found, leaving no design
                         ' selected.
-                        If (DSGValue > 0) AndAlso (DSGValue = val.DataValue) Then
+                        If (DSGValue > 0) AndAlso (DSGValue = designValue.DataValue) Then
                             selectedRow = rowId
                         End If
                     End If
@@ -1519,8 +1490,8 @@ TaleTale:
 
     Private Sub BO_PROP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_PROP.Click
 
-        Dim Y As New FrmDesignOnly
-        Y.ShowDialog(Me)
+        Dim dialog As New FrmDesignOnly
+        dialog.ShowDialog(Me)
         LoadComboDesign()
 
     End Sub
@@ -1528,8 +1499,8 @@ TaleTale:
     Private Sub BO_DESIGN_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BO_DESIGN.Click
         Design_Renamed.RecordRead(CmbDesign.SelectedValue)
         DSGValue = Design_Renamed.Id
-        Dim Y As New GUI.FrmDesign
-        Y.ShowDialog(Me)
+        Dim dialog As New GUI.FrmDesign
+        dialog.ShowDialog(Me)
 
     End Sub
 
@@ -1592,7 +1563,7 @@ TaleTale:
         If n <= 0 Then Exit Sub
 
         FIValue = n
-        If Val(FIValue.ToString) <= 0 Then Exit Sub
+        If FIValue <= 0 Then Exit Sub
 
         If Not MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then Exit Sub
         identifyFieldsObj.RecordDeleteAllForField(DSGValue, ARValue, FIValue)
@@ -1612,11 +1583,11 @@ TaleTale:
     Private Sub SetGlobalsDueToRuler()
         If Ruler.SelectedCells.Count = 0 Then Exit Sub
         Dim columns = Ruler.SelectedCells.Cast(Of DataGridViewCell)().Select(Function(cell) cell.ColumnIndex)
-        Dim y As Integer = columns.Max() + 1
-        Dim x As Integer = columns.Min()
-        CurrCol = x
-        ColStart = x
-        ColEnd = y
+        Dim endColumn As Integer = columns.Max() + 1
+        Dim startColumn As Integer = columns.Min()
+        CurrCol = startColumn
+        ColStart = startColumn
+        ColEnd = endColumn
     End Sub
 
     Private pnt As System.Drawing.Point
@@ -1672,8 +1643,6 @@ TaleTale:
         If Not e.Button = Windows.Forms.MouseButtons.Right Then
             Return
         Else
-            Dim puntoTx As System.Drawing.Point
-            puntoTx = Ruler.PointToScreen(e.Location)
             RulerMenuStrip.Show(pnt)
         End If
     End Sub
@@ -1789,7 +1758,7 @@ TaleTale:
 
 
 
-    Private Sub button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         AutoSave()
         ' Toggling Check1 redraws the ruler with the saved values. It reads the area's fields
         ' again, so FieldIdIndex is put back on the field the panel shows, for the next Save.
