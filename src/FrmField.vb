@@ -8,7 +8,7 @@ Public Class FrmField
     ''' against it, and the save handlers fill it before writing.
     ''' </summary>
     Private ReadOnly identifyFields As IdentifyFields = New IdentifyFields()
-    Private ReadOnly _desAreaFields As DesignerAreasFileds = New DesignerAreasFileds()
+    Private ReadOnly _desAreaFields As DesignerAreasFields = New DesignerAreasFields()
     Private _fieldID As Integer = 0
 
 

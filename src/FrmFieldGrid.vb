@@ -73,7 +73,7 @@ Public Class FrmFieldGrid
 	End Sub
     Public Sub LoadGrid()
         Dim IDF As New CLS.IdentifyFields
-        Dim DAF As New CLS.DesignerAreasFileds
+        Dim DAF As New CLS.DesignerAreasFields
         Dim FGItem As ListViewItem
         IDF.RecordReadForArea(DSGValue, ARValue)
         ' Clearing first keeps repeated loads from duplicating rows.

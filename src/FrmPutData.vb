@@ -177,7 +177,7 @@ Public Class FrmPutData
             OutputDesign.ExportText()
 
             FuncName = "DesignerAreasFileds"
-            Dim DesignerAreasFileds As New DesignerAreasFileds
+            Dim DesignerAreasFileds As New DesignerAreasFields
             DesignerAreasFileds.RecordRead(DSGValue)
             DesignerAreasFileds.ExportText()
         Catch ex As Exception

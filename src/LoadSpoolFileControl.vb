@@ -55,7 +55,7 @@ Partial Public Class LoadSpoolFileControl
     Private areaDefObj As AreaDef
     Private DataSpool() As SpoolType
     Private Design_Renamed As Design
-    Private DesignerAreasFileds_Renamed As DesignerAreasFileds
+    Private DesignerAreasFileds_Renamed As DesignerAreasFields
     Private Files_Renamed As Files
     Private i As Integer
     Private Identify_Renamed As Identify
@@ -1375,7 +1375,7 @@ TaleTale:
         Me.ValidateString = New CLS.StringManipulation()
         Me.Files_Renamed = New CLS.Files()
         Me.areaDefObj = New CLS.AreaDef()
-        Me.DesignerAreasFileds_Renamed = New CLS.DesignerAreasFileds()
+        Me.DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields()
         Me.Identify_Renamed = New CLS.Identify()
         Me.identifyFieldsObj = New CLS.IdentifyFields()
         Me.IdentifyParent_Renamed = New CLS.IdentifyParent()

@@ -6,7 +6,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Public Class FrmFieldGridNoLine
     Private IdentifyFields As New IdentifyFields()
-    Private DesignerAreasFileds As New DesignerAreasFileds()
+    Private DesignerAreasFileds As New DesignerAreasFields()
     Private ReadOnly MainForm As MainForm
 
     Public Sub New()

@@ -6,7 +6,7 @@ Public Class DataTables
     Private Data As DataLayer
     Private mvarAreaDef As AreaDef
     Private mvarDesign As Design
-    Private mvarDesignerAreasFileds As DesignerAreasFileds
+    Private mvarDesignerAreasFields As DesignerAreasFields
     Private mvarIdentify As Identify
     Private mvarIdentifyFields As IdentifyFields
     Private mvarIdentifyParent As IdentifyParent
@@ -14,7 +14,7 @@ Public Class DataTables
 
     Private Sub Class_Initialize_Renamed()
         mvarAreaDef = New AreaDef
-        mvarDesignerAreasFileds = New DesignerAreasFileds
+        mvarDesignerAreasFields = New DesignerAreasFields
         mvarDesign = New Design
         mvarIdentify = New Identify
         mvarIdentifyFields = New IdentifyFields
@@ -29,7 +29,7 @@ Public Class DataTables
         mvarIdentifyFields = Nothing
         mvarIdentify = Nothing
         mvarDesign = Nothing
-        mvarDesignerAreasFileds = Nothing
+        mvarDesignerAreasFields = Nothing
         mvarAreaDef = Nothing
         Data = Nothing
     End Sub

@@ -9,14 +9,14 @@ Public Class FrmDesign
     Private AreaDef_Renamed As CLS.AreaDef
     Private CpyAreaDef As CLS.AreaDef
     Private CpyDesign As CLS.Design
-    Private CpyDesignerAreasFileds As CLS.DesignerAreasFileds
+    Private CpyDesignerAreasFileds As CLS.DesignerAreasFields
     Private CpyDesignIO As CLS.DesignIO
     Private CpyIdentify As CLS.Identify
     Private CpyIdentifyFields As CLS.IdentifyFields
     Private CpyIdentifyParent As CLS.IdentifyParent
     Private CpyOutputDesign As CLS.OutputDesign
     Private Design_Renamed As CLS.Design
-    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFileds
+    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFields
     Private DesignIO_Renamed As CLS.DesignIO
     Private Identify_Renamed As CLS.Identify
     Private IdentifyFields_Renamed As CLS.IdentifyFields
@@ -111,7 +111,7 @@ Public Class FrmDesign
         Design_Renamed = New CLS.Design
         DesignIO_Renamed = New CLS.DesignIO
         OutputDesign_Renamed = New CLS.OutputDesign
-        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFileds
+        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields
         AreaDef_Renamed = New CLS.AreaDef
         Identify_Renamed = New CLS.Identify
         IdentifyFields_Renamed = New CLS.IdentifyFields
@@ -385,7 +385,7 @@ Public Class FrmDesign
         CpyDesign = New CLS.Design
         CpyDesignIO = New CLS.DesignIO
         CpyOutputDesign = New CLS.OutputDesign
-        CpyDesignerAreasFileds = New CLS.DesignerAreasFileds
+        CpyDesignerAreasFileds = New CLS.DesignerAreasFields
         CpyAreaDef = New CLS.AreaDef
         CpyIdentify = New CLS.Identify
         CpyIdentifyFields = New CLS.IdentifyFields

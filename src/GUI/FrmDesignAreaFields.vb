@@ -9,7 +9,7 @@ Namespace GUI
 ''' </summary>
 Public Class FrmDesignAreaFields
     Private ReadOnly MainForm As MainForm
-    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFileds
+    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFields
     Private IdentifyFields_Renamed As CLS.IdentifyFields
 
     ''' <summary>
@@ -29,7 +29,7 @@ Public Class FrmDesignAreaFields
     End Sub
 
     Private Sub FrmDesignAreaFields_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFileds
+        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields
         IdentifyFields_Renamed = New CLS.IdentifyFields
 
         ODesignId.Text = FrmDesignODesignId
@@ -241,7 +241,7 @@ Public Class FrmDesignAreaFields
         If ARValue > 0 Then
             ' RecordInsert skips fields already in the output design. A sequence of 0 is stored
             ' as the field id.
-            Dim newField As New CLS.DesignerAreasFileds
+            Dim newField As New CLS.DesignerAreasFields
             newField.AreasFieldIndex = 1
             newField.AreasFieldCount = 1
             newField.SourceDesignID = DSGValue

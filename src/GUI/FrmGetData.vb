@@ -217,7 +217,7 @@ Public Class FrmGetData
             OutputDesign.ImportText(Design.Id)
 
             FuncName = "DesignerAreasFileds"
-            Dim DesignerAreasFileds As New DesignerAreasFileds
+            Dim DesignerAreasFileds As New DesignerAreasFields
             DesignerAreasFileds.ImportText(Design.Id)
 
         Catch ex As Exception

@@ -433,7 +433,7 @@ Partial Public Class NewXMLStructureDialog
                     End If
 
                     'second save for nodes
-                    Dim areaFiled As New DesignerAreasFileds()
+                    Dim areaFiled As New DesignerAreasFields()
                     Dim rsarea As ADODB.Recordset = areaFiled.RecordAreaForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID)
                     ' With no areas the structure keeps only its S and X rows.
                     If rsarea Is Nothing Then
@@ -448,7 +448,7 @@ Partial Public Class NewXMLStructureDialog
                         Dim areaName As String = rsarea.Fields(1).Value.ToString()
                         'save area node
                         Dim xid As Integer = SaveXMLStructure(areaName, currentXSID, "N")
-                        Dim af As New DesignerAreasFileds()
+                        Dim af As New DesignerAreasFields()
                         Dim rsFileds As ADODB.Recordset = af.RecordFieldsForAutoTree(XSDSGN, frmOutDesignOption.OutDesignID, areaID)
                         If rsFileds IsNot Nothing Then
                             rsFileds.MoveFirst()

@@ -88,7 +88,7 @@ Public Class DatabaseTests
                              fields.RecordRead(905)
                              fields.RecordRead(906)
                              fields.ExportText()
-                             Dim outputFields As New DesignerAreasFileds
+                             Dim outputFields As New DesignerAreasFields
                              outputFields.RecordReadForDesign(905, 1)
                              outputFields.ExportText()
                              Return {"I4IIFP", "I4IDFP"}.Select(Function(name)

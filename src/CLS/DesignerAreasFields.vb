@@ -8,7 +8,7 @@ Namespace CLS
 ''' properties at AreasFieldIndex. Every SQL statement is built by joining text; text values go
 ''' through SqlText.
 ''' </summary>
-Public Class DesignerAreasFileds
+Public Class DesignerAreasFields
     ''' <summary>
     ''' One buffered I4IDFP row, keyed by SourceDesignID, TargetDesignID, AreaNumber and FieldId.
     ''' AreaName and XMLStructureName come from lookups and are never written back.
