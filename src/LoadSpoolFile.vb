@@ -951,7 +951,7 @@ Public Partial Class LoadSpoolFile
         Dim maxlen As Integer = 0
         Dim filesize As Long = 0
         Dim record As Integer = 0
-        filesize = Files_Renamed.FileLenght(File)
+        filesize = Files_Renamed.FileLength(File)
 
         ' Uses file number 1, so it must run before the caller opens its own file 1, as the loader
         ' does.

@@ -1261,7 +1261,7 @@ TaleTale:
         LineLenName = 0
         NumLen = 0
         Count = 0
-        NumLen = Files_Renamed.FileLenght(File)
+        NumLen = Files_Renamed.FileLength(File)
 
         ' File number 1 is also used by the load and save loops, so it must be closed here before
         ' they open it.
@@ -1753,7 +1753,7 @@ TaleTale:
         End If
 
         ' Integer.Parse throws for non-numeric area text; blank cells are filtered out above.
-        areaDefObj.RecordCritria(DSGValue, Integer.Parse(dataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString()))
+        areaDefObj.RecordCriteria(DSGValue, Integer.Parse(dataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString()))
         areaDefObj.AreaIndex = 1
 
         If areaDefObj Is Nothing Then

@@ -347,7 +347,7 @@ Public Class AreaDef
     ''' Loads one slot per joined row, so an area with three criteria rows fills slots 1 to 3, each
     ''' repeating the area columns.
     ''' </summary>
-    Public Sub RecordCritria(ByVal DesignId As Integer, ByVal AreaNumber As Integer)
+    Public Sub RecordCriteria(ByVal DesignId As Integer, ByVal AreaNumber As Integer)
         AreaIndex = 0
         DataArea = Nothing
 

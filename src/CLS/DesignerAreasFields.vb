@@ -25,7 +25,7 @@ Public Class DesignerAreasFields
         ''' Each row gets its own format object, so the reads can set OutputFormat.ValueMember
         ''' without creating it first.
         ''' </summary>
-        Public outputOuputFormat As New OuputFormatFieldClass
+        Public OutputFormat As New OuputFormatFieldClass
         Public IgnoreFlag As String
         Public BreakLine As String
         Public NBreaklines As Integer
@@ -124,11 +124,11 @@ Public Class DesignerAreasFields
     Public Property OutputFormat() As OuputFormatFieldClass
         Get
             If DataAreasField(WInd) Is Nothing Then DataAreasField(WInd) = New AreasFieldType
-            OutputFormat = DataAreasField(WInd).outputOuputFormat
+            OutputFormat = DataAreasField(WInd).OutputFormat
         End Get
         Set(ByVal Value As OuputFormatFieldClass)
             If DataAreasField(WInd) Is Nothing Then DataAreasField(WInd) = New AreasFieldType
-            DataAreasField(WInd).outputOuputFormat = Value
+            DataAreasField(WInd).OutputFormat = Value
         End Set
     End Property
     Public Property IgnoreFlag() As String

@@ -20,10 +20,10 @@ Public Class Files
     End Function
 
     'Verifica Lughezza File
-    Function FileLenght(ByVal File As String) As Long
+    Function FileLength(ByVal File As String) As Long
         Dim FLE As New System.IO.FileInfo(File)
         ' A missing file throws rather than returning zero.
-        FileLenght = FLE.Length
+        FileLength = FLE.Length
     End Function
 
     'Cancella File

@@ -377,11 +377,11 @@ Public Class Identify
     ''' The database row is deleted first. The scan then starts from the slot after the current WInd
     ''' and blanks the slot with the same key.
     ''' </summary>
-    Public Sub RecordDelete(ByVal DesignId As Integer, ByVal AreaNumber As Integer, ByVal CrieriaSel As Integer)
-        Record = Data.Exec("delete from I4IIDP where IDDSGN = " & DesignId & " and IDARNR = " & AreaNumber & " and IDCRNR = " & CrieriaSel)
+    Public Sub RecordDelete(ByVal DesignId As Integer, ByVal AreaNumber As Integer, ByVal CriteriaSel As Integer)
+        Record = Data.Exec("delete from I4IIDP where IDDSGN = " & DesignId & " and IDARNR = " & AreaNumber & " and IDCRNR = " & CriteriaSel)
         Do While IdentifyCount > WInd
             WInd = WInd + 1
-            If Id = DesignId AndAlso Number = AreaNumber AndAlso CrieriaSel = Criteria Then
+            If Id = DesignId AndAlso Number = AreaNumber AndAlso CriteriaSel = Criteria Then
                 Id = 0
                 Number = 0
                 Criteria = 0
