@@ -615,12 +615,11 @@ Public Class AreaDef
         Dim FileName As String = ""
         Dim Buffer As String
 
-        ' This local hides the Id property, which is reached below as Me.Id.
-        Dim Id As New FixedLengthString(6)
-        Dim HEDITYD As New FixedLengthString(6)
-        Dim HFONOM As New FixedLengthString(20)
-        Dim HFPROPA As New FixedLengthString(6)
-        Dim HFMAXLI As New FixedLengthString(6)
+        Dim IdText As New FixedLengthString(6)
+        Dim NumberText As New FixedLengthString(6)
+        Dim NameText As New FixedLengthString(20)
+        Dim ParentText As New FixedLengthString(6)
+        Dim LinesText As New FixedLengthString(6)
 
         FileName = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\" & "I4IIHP"
 
@@ -631,28 +630,22 @@ Public Class AreaDef
         While AreaCount >= AreaIndex
 
             ' Numbers are right-aligned and zero-filled, so Number 30 becomes "000030".
-            Id.Value = RSet(Val(Me.Id.ToString).ToString, Id.Value.Length)
-            Id.Value = Id.Value.Replace(" ", "0")
+            IdText.Value = RSet(Val(Id.ToString).ToString, IdText.Value.Length)
+            IdText.Value = IdText.Value.Replace(" ", "0")
 
-            HEDITYD.Value = RSet(Val(Number.ToString).ToString, HEDITYD.Value.Length)
-            HEDITYD.Value = HEDITYD.Value.Replace(" ", "0")
+            NumberText.Value = RSet(Val(Number.ToString).ToString, NumberText.Value.Length)
+            NumberText.Value = NumberText.Value.Replace(" ", "0")
 
             ' FixedLengthString pads a shorter name with spaces and cuts a longer one to 20
             ' characters, which keeps the line width fixed.
-            HFONOM.Value = Name.Trim
+            NameText.Value = Name.Trim
 
-            HFPROPA.Value = RSet(Val(Parent.ToString).ToString, HFPROPA.Value.Length)
-            HFPROPA.Value = HFPROPA.Value.Replace(" ", "0")
+            ParentText.Value = RSet(Val(Parent.ToString).ToString, ParentText.Value.Length)
+            ParentText.Value = ParentText.Value.Replace(" ", "0")
 
-            HFMAXLI.Value = RSet(Val(Lines.ToString).ToString, HFMAXLI.Value.Length)
-            HFMAXLI.Value = HFMAXLI.Value.Replace(" ", "0")
-            'Write Result
-            ' Id
-            ' HEDITYD
-            ' HFONOM
-            ' HFPROPA
-            ' HFMAXLI
-            Buffer = Id.Value & HEDITYD.Value & HFONOM.Value & HFPROPA.Value & HFMAXLI.Value
+            LinesText.Value = RSet(Val(Lines.ToString).ToString, LinesText.Value.Length)
+            LinesText.Value = LinesText.Value.Replace(" ", "0")
+            Buffer = IdText.Value & NumberText.Value & NameText.Value & ParentText.Value & LinesText.Value
 
             PrintLine(1, Buffer)
             AreaIndex += 1

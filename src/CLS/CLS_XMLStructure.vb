@@ -52,7 +52,7 @@ Public Class CLS_XMLStructure
         Loop
         Dim auxLine As String
         Dim id As String
-        Dim rec As String
+        Dim dsgn As String
         Dim xmid As String
         Dim prtid As String
         Dim typ As String
@@ -62,14 +62,14 @@ Public Class CLS_XMLStructure
             ' Layout is XSID 6, XSDSGN 6, XSXMID 3 and XSPRTID 6 digits, zero-padded, then XSTYPE
             ' and XSDESC. E.g. 42, 7, 3, 15, "A", "Name" gives "000042000007003000015AName".
             id = item.XSID.ToString.PadLeft(6, "0"c)
-            rec = item.XSDSGN.ToString.PadLeft(6, "0"c)
+            dsgn = item.XSDSGN.ToString.PadLeft(6, "0"c)
             xmid = item.XSXMID.ToString.PadLeft(3, "0"c)
             prtid = item.XSPRTID.ToString.PadLeft(6, "0"c)
             typ = item.XSTYPE.ToString.PadRight(1)
             desc = item.XSDESC.ToString
             ' Import reads XSTYPE as one character at offset 21, so an empty type is written as a
             ' blank and a longer type shifts XSDESC.
-            auxLine = id + rec + xmid + prtid + typ + desc
+            auxLine = id + dsgn + xmid + prtid + typ + desc
             PrintLine(1, auxLine)
         Next
         FileClose(1)

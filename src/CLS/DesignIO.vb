@@ -257,11 +257,11 @@ Namespace CLS
       End Sub
       Public Sub ExportText()
          Dim StringOut As String
-         Dim ExportLine As New VB6.FixedLengthString(6)
+         Dim InputDesignLine As New VB6.FixedLengthString(6)
          Dim OutputDesignLine As New VB6.FixedLengthString(3)
-         Dim RowLine As New VB6.FixedLengthString(10)
-         Dim Description1 As New VB6.FixedLengthString(30)
-         Dim Description2 As New VB6.FixedLengthString(30)
+         Dim StyleNameLine As New VB6.FixedLengthString(10)
+         Dim StyleDescLine As New VB6.FixedLengthString(30)
+         Dim FontNameLine As New VB6.FixedLengthString(30)
          Dim FontSizeLine As New VB6.FixedLengthString(3)
          Dim FontTypeLine As New VB6.FixedLengthString(1)
 
@@ -273,21 +273,21 @@ Namespace CLS
          While DesignCount >= DesignIndex
             ' RSet right-aligns in the field's width, and the replace turns the leading spaces
             ' into zeros, so 42 becomes "000042".
-            ExportLine.Value = RSet(InputDesign.ToString(), ExportLine.Value.Length)
-            ExportLine.Value = ExportLine.Value.Replace(" ", "0")
+            InputDesignLine.Value = RSet(InputDesign.ToString(), InputDesignLine.Value.Length)
+            InputDesignLine.Value = InputDesignLine.Value.Replace(" ", "0")
             OutputDesignLine.Value = RSet(OutputDesign.ToString(), OutputDesignLine.Value.Length)
             OutputDesignLine.Value = OutputDesignLine.Value.Replace(" ", "0")
             ' FixedLengthString pads shorter text with spaces and cuts longer text to the field
             ' width, so every field keeps its column.
-            RowLine.Value = StyleName.Trim()
-            Description1.Value = StyleDesc.Trim()
-            Description2.Value = FontName.Trim()
+            StyleNameLine.Value = StyleName.Trim()
+            StyleDescLine.Value = StyleDesc.Trim()
+            FontNameLine.Value = FontName.Trim()
             FontSizeLine.Value = RSet(FontSize.ToString(), FontSizeLine.Value.Length)
             FontSizeLine.Value = FontSizeLine.Value.Replace(" ", "0")
             FontTypeLine.Value = FontType.Trim()
             ' Each record is 83 characters with no separators. For example, InputDesign 42 and
             ' OutputDesign 7 start the line with "000042007".
-            StringOut = ExportLine.Value & OutputDesignLine.Value & RowLine.Value & Description1.Value & Description2.Value & FontSizeLine.Value & FontTypeLine.Value
+            StringOut = InputDesignLine.Value & OutputDesignLine.Value & StyleNameLine.Value & StyleDescLine.Value & FontNameLine.Value & FontSizeLine.Value & FontTypeLine.Value
             FileSystem.PrintLine(1, StringOut)
             DesignIndex += 1
          End While

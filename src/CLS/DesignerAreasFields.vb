@@ -589,10 +589,10 @@ Public Class DesignerAreasFields
         Dim fieldIdText As New VB6.FixedLengthString(6)
         Dim ignoreFlagText As New VB6.FixedLengthString(1)
         Dim breakLineText As New VB6.FixedLengthString(1)
-        Dim oneOccFlag As New VB6.FixedLengthString(3)
-        Dim nBreakline As New VB6.FixedLengthString(2)
+        Dim columnNumText As New VB6.FixedLengthString(3)
+        Dim onlyOneOccText As New VB6.FixedLengthString(2)
         Dim sequenceText As New VB6.FixedLengthString(6)
-        Dim colNum As New VB6.FixedLengthString(2)
+        Dim nBreaklinesText As New VB6.FixedLengthString(2)
         Dim repeatParentText As New VB6.FixedLengthString(1)
         Dim styleNameText As New VB6.FixedLengthString(10)
 
@@ -624,20 +624,17 @@ Public Class DesignerAreasFields
 
             breakLineText.Value = BreakLine.Trim
 
-            ' The buffer names do not follow their contents: oneOccFlag carries ColumnNum,
-            ' nBreakline carries OnlyOneOcc and colNum carries NBreaklines. The widths (3, 2, 2)
-            ' belong to the value, not to the name.
-            oneOccFlag.Value = RSet(Val((ColumnNum.ToString())).ToString(), oneOccFlag.Value.Length)
-            oneOccFlag.Value = oneOccFlag.Value.Replace(" ", "0")
+            columnNumText.Value = RSet(Val((ColumnNum.ToString())).ToString(), columnNumText.Value.Length)
+            columnNumText.Value = columnNumText.Value.Replace(" ", "0")
 
-            nBreakline.Value = RSet(Val((OnlyOneOcc.ToString())).ToString(), nBreakline.Value.Length)
-            nBreakline.Value = nBreakline.Value.Replace(" ", "0")
+            onlyOneOccText.Value = RSet(Val((OnlyOneOcc.ToString())).ToString(), onlyOneOccText.Value.Length)
+            onlyOneOccText.Value = onlyOneOccText.Value.Replace(" ", "0")
 
             sequenceText.Value = RSet(Val((SequenceN.ToString())).ToString(), sequenceText.Value.Length)
             sequenceText.Value = sequenceText.Value.Replace(" ", "0")
 
-            colNum.Value = RSet(Val((NBreaklines.ToString())).ToString(), colNum.Value.Length)
-            colNum.Value = colNum.Value.Replace(" ", "0")
+            nBreaklinesText.Value = RSet(Val((NBreaklines.ToString())).ToString(), nBreaklinesText.Value.Length)
+            nBreaklinesText.Value = nBreaklinesText.Value.Replace(" ", "0")
 
             repeatParentText.Value = RepeatParent.Trim
 
@@ -647,7 +644,7 @@ Public Class DesignerAreasFields
             ' value widens the line and shifts every column after it.
             Dim xmlStructureID_local As Integer = XMLStructureID
 
-            RecordToWriteString = sourceDesignText.Value & targetDesignText.Value & areaNumberText.Value & fieldIdText.Value & sequenceText.Value & ignoreFlagText.Value & breakLineText.Value & colNum.Value & oneOccFlag.Value & repeatParentText.Value & nBreakline.Value & styleNameText.Value & xmlStructureID_local.ToString.PadLeft(6, "0"c) & OutputFormat.ValueMember.PadRight(6, " "c)
+            RecordToWriteString = sourceDesignText.Value & targetDesignText.Value & areaNumberText.Value & fieldIdText.Value & sequenceText.Value & ignoreFlagText.Value & breakLineText.Value & nBreaklinesText.Value & columnNumText.Value & repeatParentText.Value & onlyOneOccText.Value & styleNameText.Value & xmlStructureID_local.ToString.PadLeft(6, "0"c) & OutputFormat.ValueMember.PadRight(6, " "c)
             PrintLine(1, RecordToWriteString)
             AreasFieldIndex = AreasFieldIndex + 1
         Loop

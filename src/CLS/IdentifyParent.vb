@@ -303,7 +303,7 @@ Public Class IdentifyParent
     Public Sub ImportText(ByVal DsgId As Integer)
         Dim FileToOpen As String = ""
 
-        Dim OutputLine As String = ""
+        Dim InputLine As String = ""
 
         Files_Renamed = New Files
         FileToOpen = GlobalVar.GetGlobalVar().MainFormDisplay.Param.TempFolder & "\"c & "I4II2P"
@@ -328,15 +328,15 @@ Public Class IdentifyParent
         FileOpen(1, FileToOpen, OpenMode.Input)
 
         Do While Not EOF(1)
-            OutputLine = LineInput(1)
+            InputLine = LineInput(1)
 
             ' Blank lines are skipped. Every other line must hold at least 24 characters.
-            If Not OutputLine.Trim.Length > 0 Then Continue Do
+            If Not InputLine.Trim.Length > 0 Then Continue Do
 
-            Id = ValidateString.AnyNumber(OutputLine.Substring(0, 6))
-            Areaparent = ValidateString.AnyNumber(OutputLine.Substring(6, 6))
-            Priority = ValidateString.AnyNumber(OutputLine.Substring(12, 6))
-            AreaChild = ValidateString.AnyNumber(OutputLine.Substring(18, 6))
+            Id = ValidateString.AnyNumber(InputLine.Substring(0, 6))
+            Areaparent = ValidateString.AnyNumber(InputLine.Substring(6, 6))
+            Priority = ValidateString.AnyNumber(InputLine.Substring(12, 6))
+            AreaChild = ValidateString.AnyNumber(InputLine.Substring(18, 6))
 
             RecordInsert()
         Loop
