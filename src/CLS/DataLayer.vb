@@ -2,7 +2,7 @@
 Public Class DataLayer
 
 	#Region "Varaibles Globales"
-	Private cn_orcl as ADODB.Connection
+	Private Connection as ADODB.Connection
 	Private SQLINS As String
 	Private StringConeccion as String
 	#end region
@@ -16,14 +16,14 @@ Public Class DataLayer
 	''' </summary>
 	Public Sub Connect()
 		Try           
-            cn_orcl = new ADODB.Connection
-            cn_orcl.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False; Data Source=" & New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"
-			cn_orcl.ConnectionTimeout = 120
+            Connection = new ADODB.Connection
+            Connection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False; Data Source=" & New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"
+			Connection.ConnectionTimeout = 120
 			' Read before Open creates the file, so a missing Database.sql leaves no table-less file.
 			Dim Tables As String = If(System.IO.File.Exists(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.mdb"), "", System.IO.File.ReadAllText(New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().Info.DirectoryPath & "\Database.sql"))
-			cn_orcl.Open()
+			Connection.Open()
 			For Each Statement As String In Tables.Split(";"c)
-				If Statement.Trim.Length > 0 Then cn_orcl.Execute(Statement)
+				If Statement.Trim.Length > 0 Then Connection.Execute(Statement)
 			Next
 		Catch ex as Exception
 			Throw ex
@@ -32,7 +32,7 @@ Public Class DataLayer
 
     Public Sub DisConnect()
 		Try
-			cn_orcl.Close
+			Connection.Close
 		Catch ex as Exception
 			Throw ex
 		End Try
@@ -46,7 +46,7 @@ Public Class DataLayer
 	Public Function Exec(ByVal InstruccionSQL As String) As ADODB.Recordset
 		Dim rsSelect as ADODB.Recordset = Nothing
 		Try									
-			rsSelect = cn_orcl.Execute(InstruccionSQL)
+			rsSelect = Connection.Execute(InstruccionSQL)
 		Catch ex as Exception
 		End Try
 		return rsSelect
@@ -59,7 +59,7 @@ Public Class DataLayer
 		Dim rsSelect as ADODB.Recordset = Nothing
 		Try
 			Dim Command As New ADODB.Command
-			Command.ActiveConnection = cn_orcl
+			Command.ActiveConnection = Connection
 			Command.CommandText = InstruccionSQL
 			rsSelect = Command.Execute(Nothing, Values)
 		Catch ex as Exception
