@@ -48,7 +48,7 @@ Public Class AreaDef
 #Region "Properties"
     ''' <summary>
     ''' Every property reads or writes the slot at AreaIndex and creates that slot on first touch,
-    ''' so set AreaIndex before using any of them. Setters pass values through ValidateString.
+    ''' so set AreaIndex before using any of them. String setters pass values through ValidateString.
     ''' </summary>
     Public Property Id() As Integer
         Get
@@ -57,7 +57,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Id = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Id = Value
         End Set
     End Property
 
@@ -68,7 +68,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).PageFrom = ValidateString.AnyNumber(Value)
+            DataArea(WInd).PageFrom = Value
         End Set
     End Property
 
@@ -80,7 +80,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).PageTo = ValidateString.AnyNumber(Value)
+            DataArea(WInd).PageTo = Value
         End Set
     End Property
 
@@ -92,7 +92,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).LineFrom = ValidateString.AnyNumber(Value)
+            DataArea(WInd).LineFrom = Value
         End Set
     End Property
 
@@ -103,7 +103,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).LineTo = ValidateString.AnyNumber(Value)
+            DataArea(WInd).LineTo = Value
         End Set
     End Property
 
@@ -115,7 +115,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).LineOfPos = ValidateString.AnyNumber(Value)
+            DataArea(WInd).LineOfPos = Value
         End Set
     End Property
     Public Property IDFFMT() As String
@@ -148,7 +148,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).CriteriaNumber = ValidateString.AnyNumber(Value)
+            DataArea(WInd).CriteriaNumber = Value
         End Set
     End Property
 
@@ -160,7 +160,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Number = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Number = Value
         End Set
     End Property
 
@@ -184,7 +184,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Parent = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Parent = Value
         End Set
     End Property
 
@@ -196,7 +196,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Lines = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Lines = Value
         End Set
     End Property
 

@@ -112,9 +112,7 @@ Public Class Design
     End Function
 
     Public Function RecordReadForCombo() As ADODB.Recordset
-        Dim Rst As ADODB.Recordset
-        Rst = Data.Exec("select DSDESC, DSDSGN From I4IDSP order by I4IDSP.DSDESC")
-        Return Rst
+        Return Data.Exec("select DSDESC, DSDSGN From I4IDSP order by I4IDSP.DSDESC")
     End Function
 
     Public Function RecordReadFromCombo(ByVal Desc As String) As Integer

@@ -229,7 +229,7 @@ Public Class DesignerAreasFields
     ''' </summary>
     Public ReadOnly Property RowsTotal() As Integer
         Get
-            RowsTotal = Val(WTotalRows.ToString())
+            RowsTotal = WTotalRows
         End Get
     End Property
     Public Property AreasFieldCount() As Integer
@@ -508,16 +508,15 @@ Public Class DesignerAreasFields
         If Val(SequenceN.ToString()) = 0 Then
             SequenceN = Val(FieldId.ToString())
         End If
-        Dim XMLStructureIDLocal As Integer = XMLStructureID
         Dim str1 As String = ""
         ' With an XMLStructureID of 0, DFXMPS is left out of the insert and gets whatever the
         ' table gives an omitted column.
         If XMLStructureID = 0 Then
-            str1 = "insert into I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFCLMN,DFOCC1,DFSEQU," & "DFNRBL,DFRPPR,DFSTYL,DFOUTF" & ") values ( " & ValidateString.AnyNumber(SourceDesignID) & "," & ValidateString.AnyNumber(TargetDesignID) & "," & ValidateString.AnyNumber(AreaNumber) & "," & ValidateString.AnyNumber(FieldId) & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ValidateString.AnyNumber(ColumnNum) & "," & ValidateString.AnyNumber(OnlyOneOcc) & "," & ValidateString.AnyNumber(SequenceN) & "," & ValidateString.AnyNumber(NBreaklines) & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "','" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
+            str1 = "insert into I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFCLMN,DFOCC1,DFSEQU," & "DFNRBL,DFRPPR,DFSTYL,DFOUTF" & ") values ( " & SourceDesignID & "," & TargetDesignID & "," & AreaNumber & "," & FieldId & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ColumnNum & "," & OnlyOneOcc & "," & SequenceN & "," & NBreaklines & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "','" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
         Else
             str1 = "insert into I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFCLMN,DFOCC1,DFSEQU," & _
             "DFNRBL,DFRPPR,DFSTYL,DFXMPS," & _
-            "DFOUTF " & ") values ( " & ValidateString.AnyNumber(SourceDesignID) & "," & ValidateString.AnyNumber(TargetDesignID) & "," & ValidateString.AnyNumber(AreaNumber) & "," & ValidateString.AnyNumber(FieldId) & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ValidateString.AnyNumber(ColumnNum) & "," & ValidateString.AnyNumber(OnlyOneOcc) & "," & ValidateString.AnyNumber(SequenceN) & "," & ValidateString.AnyNumber(NBreaklines) & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "', " & XMLStructureIDLocal & ",'" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
+            "DFOUTF " & ") values ( " & SourceDesignID & "," & TargetDesignID & "," & AreaNumber & "," & FieldId & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ColumnNum & "," & OnlyOneOcc & "," & SequenceN & "," & NBreaklines & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "', " & XMLStructureID & ",'" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
 
         End If
 
@@ -642,9 +641,7 @@ Public Class DesignerAreasFields
 
             ' The XML id and the output format use PadLeft and PadRight, which never cut. A longer
             ' value widens the line and shifts every column after it.
-            Dim xmlStructureID_local As Integer = XMLStructureID
-
-            RecordToWriteString = sourceDesignText.Value & targetDesignText.Value & areaNumberText.Value & fieldIdText.Value & sequenceText.Value & ignoreFlagText.Value & breakLineText.Value & nBreaklinesText.Value & columnNumText.Value & repeatParentText.Value & onlyOneOccText.Value & styleNameText.Value & xmlStructureID_local.ToString.PadLeft(6, "0"c) & OutputFormat.ValueMember.PadRight(6, " "c)
+            RecordToWriteString = sourceDesignText.Value & targetDesignText.Value & areaNumberText.Value & fieldIdText.Value & sequenceText.Value & ignoreFlagText.Value & breakLineText.Value & nBreaklinesText.Value & columnNumText.Value & repeatParentText.Value & onlyOneOccText.Value & styleNameText.Value & XMLStructureID.ToString.PadLeft(6, "0"c) & OutputFormat.ValueMember.PadRight(6, " "c)
             PrintLine(1, RecordToWriteString)
             AreasFieldIndex = AreasFieldIndex + 1
         Loop
@@ -681,7 +678,6 @@ Public Class DesignerAreasFields
                     SourceDesignID = ValidateString.AnyNumber(RecordToRead.Substring(0, 6))
                     TargetDesignID = ValidateString.AnyNumber(RecordToRead.Substring(6, 3))
                     AreaNumber = ValidateString.AnyNumber(RecordToRead.Substring(9, 6))
-                    FieldId = ValidateString.AnyNumber(RecordToRead.Substring(15, 6))
                     FieldId = ValidateString.AnyNumber(RecordToRead.Substring(15, 6))
                     SequenceN = ValidateString.AnyNumber(RecordToRead.Substring(21, 6))
                     IgnoreFlag = ValidateString.AnyString(RecordToRead.Substring(27, 1))

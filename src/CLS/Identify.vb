@@ -17,7 +17,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).Id = ValidateString.AnyNumber(Value)
+            DataIdentify(WInd).Id = Value
         End Set
     End Property
     Public Property Number() As Integer
@@ -27,7 +27,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).Number = ValidateString.AnyNumber(Value)
+            DataIdentify(WInd).Number = Value
         End Set
     End Property
     Public Property Criteria() As Integer
@@ -37,7 +37,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).Criteria = ValidateString.AnyNumber(Value)
+            DataIdentify(WInd).Criteria = Value
         End Set
     End Property
     Public Property Content() As String

@@ -227,7 +227,7 @@ Public Class IdentifyFields
 
     Public ReadOnly Property RowsTotal() As Int32
         Get
-            Return Val(WTotalRows.ToString)
+            Return WTotalRows
         End Get
     End Property
 
@@ -391,17 +391,17 @@ Public Class IdentifyFields
 
     Public Sub RecordUpdate()
         ' update Designer 
-        Record = Data.Exec("update  I4IIFP set IFLINE = " & ValidateString.AnyNumber(Line) & ", IFPOSS = " & ValidateString.AnyNumber(PosStart) & ", IFPOSE = " & ValidateString.AnyNumber(PosEnd) & ", IFFLDI = " & ValidateString.AnyNumber(NewFieldId) & ", IFLNTH = " & ValidateString.AnyNumber(Length) & ", IFFRAC = " & ValidateString.AnyNumber(NumFraction) & ", IFTYPE = '" & ValidateString.AnyString(TypeField) & "', IFFRMT = '" & ValidateString.AnyString(FormatField) & "', IFNAME = '" & ValidateString.AnyString(FieldName) & "' where IFDSGN = " & DesignId & " and IFARNR = " & AreaNumber & " and IFFLDI = " & FieldId)
+        Record = Data.Exec("update  I4IIFP set IFLINE = " & Line & ", IFPOSS = " & PosStart & ", IFPOSE = " & PosEnd & ", IFFLDI = " & NewFieldId & ", IFLNTH = " & Length & ", IFFRAC = " & NumFraction & ", IFTYPE = '" & ValidateString.AnyString(TypeField) & "', IFFRMT = '" & ValidateString.AnyString(FormatField) & "', IFNAME = '" & ValidateString.AnyString(FieldName) & "' where IFDSGN = " & DesignId & " and IFARNR = " & AreaNumber & " and IFFLDI = " & FieldId)
 
         ' update Output
-        Record = Data.Exec("update  I4IDFP set DFFLDI = " & ValidateString.AnyNumber(NewFieldId) & ", DFSEQU=" & ValidateString.AnyNumber(NewFieldId) & " where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " and DFFLDI = " & FieldId)
+        Record = Data.Exec("update  I4IDFP set DFFLDI = " & NewFieldId & ", DFSEQU=" & NewFieldId & " where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " and DFFLDI = " & FieldId)
     End Sub
 
     Public Sub RecordInsert()
         Record = Data.Exec("select count(IFDSGN) From I4IIFP where IFDSGN = " & Val(DesignId.ToString) & " AND  IFARNR = " & Val(AreaNumber.ToString) & " AND  IFLINE = " & Val(Line.ToString) & " AND  IFFLDI = " & Val(FieldId.ToString) & ";")
         If Record.Fields(0).Value > 0 Then
         Else
-            Record = Data.Exec("Insert into I4IIFP (IFDSGN,IFARNR,IFLINE,IFPOSS,IFPOSE,IFFLDI,IFLNTH,IFFRAC,IFTYPE,IFFRMT, IFNAME) values (" & ValidateString.AnyNumber(DesignId) & "," & ValidateString.AnyNumber(AreaNumber) & "," & ValidateString.AnyNumber(Line) & "," & ValidateString.AnyNumber(PosStart) & "," & ValidateString.AnyNumber(PosEnd) & "," & ValidateString.AnyNumber(FieldId) & "," & ValidateString.AnyNumber(Length) & "," & ValidateString.AnyNumber(NumFraction) & ",'" & ValidateString.AnyString(TypeField) & "','" & ValidateString.AnyString(FormatField) & "','" & ValidateString.AnyString(FieldName) & "')")
+            Record = Data.Exec("Insert into I4IIFP (IFDSGN,IFARNR,IFLINE,IFPOSS,IFPOSE,IFFLDI,IFLNTH,IFFRAC,IFTYPE,IFFRMT, IFNAME) values (" & DesignId & "," & AreaNumber & "," & Line & "," & PosStart & "," & PosEnd & "," & FieldId & "," & Length & "," & NumFraction & ",'" & ValidateString.AnyString(TypeField) & "','" & ValidateString.AnyString(FormatField) & "','" & ValidateString.AnyString(FieldName) & "')")
         End If
     End Sub
 

@@ -110,7 +110,7 @@ Public Class IdentifyParent
     ''' </summary>
     Public ReadOnly Property RowsTotal() As Integer
         Get
-            RowsTotal = Val(WTotalRows.ToString)
+            RowsTotal = WTotalRows
         End Get
     End Property
 
@@ -317,7 +317,7 @@ Public Class IdentifyParent
 
 
         'delete Design before insert
-        RecordDeleteAllImport(Convert.ToInt32(DsgId.ToString))
+        RecordDeleteAllImport(DsgId)
 
         DataParent = Nothing
 

@@ -159,7 +159,6 @@ Public Class OutputDesign
     End Function
 
     Public Sub RecordRead(ByVal IDNumber As Integer)
-        Dim ReadTotalRow As String
         ' Ensures the default row (output design 0) exists, so the count below normally includes
         ' it. ORDER BY ODTDSG then puts it in slot 1.
         CheckDefault(IDNumber)
@@ -177,7 +176,6 @@ Public Class OutputDesign
         DesignIndex = 1
         Do While DesignCount >= DesignIndex
             InputDesign = ValidateString.AnyNumber(Record.Fields(0).Value)
-            ReadTotalRow = CType(Record.Collect(1), String)
             ShortName = ValidateString.AnyString(CType(Record.Fields(1).Value, String))
             OutputDesign_Renamed = ValidateString.AnyNumber(Record.Fields(2).Value)
             Description = ValidateString.AnyString(CType(Record.Fields(3).Value, String))
@@ -391,7 +389,6 @@ Public Class OutputDesign
         Dim ShortNameTemp As New VB6.FixedLengthString(10)
         Dim OutputDesignTemp As New VB6.FixedLengthString(3)
         Dim DescriptionTemp As New VB6.FixedLengthString(50)
-        Dim XMLStructureIDTemp As Integer
 
         FileSpec = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IODP"
         ' File number 1 is fixed, so no other file may be open on number 1 while this runs.
@@ -410,14 +407,12 @@ Public Class OutputDesign
             OutputDesignTemp.Value = OutputDesignTemp.Value.Replace(" ", "0")
             DescriptionTemp.Value = Description.Trim
 
-            XMLStructureIDTemp = XMLStructureID
-
 
             ' Fixed-width layout: 6-digit input design, 10-char short name, 3-digit output design,
             ' 50-char description, then the XML structure ID padded to at least 3 digits.
             ' ImportText reads the same offsets (0, 6, 16, 19, 69), so widths must change in both
             ' places together.
-            NewRecord = InputDesignTemp.Value & ShortNameTemp.Value & OutputDesignTemp.Value & DescriptionTemp.Value & XMLStructureIDTemp.ToString.PadLeft(3, "0"c)
+            NewRecord = InputDesignTemp.Value & ShortNameTemp.Value & OutputDesignTemp.Value & DescriptionTemp.Value & XMLStructureID.ToString.PadLeft(3, "0"c)
             PrintLine(1, NewRecord)
             DesignIndex += 1
         Loop

@@ -31,7 +31,6 @@ Public Class StringManipulation
     ''' and other text loses only trailing spaces.
     ''' </summary>
     Public Function AnyString(ByVal InputString_Renamed As String) As String
-        Dim result As Object
         If IsNumeric(InputString_Renamed) Then
             InputString_Renamed = Val(InputString_Renamed).ToString
         ElseIf IsDBNull(InputString_Renamed) Then
@@ -43,8 +42,7 @@ Public Class StringManipulation
                 InputString_Renamed = RTrim(InputString_Renamed)
             End If
         End If
-        result = InputString_Renamed
-        Return result.ToString
+        Return InputString_Renamed
     End Function
 
     ''' <summary>
@@ -52,12 +50,9 @@ Public Class StringManipulation
     ''' and "12ab" gives 12.
     ''' </summary>
     Public Function AnyNumber(ByVal InputNumber As Object) As Integer
-        Dim result As Object
-
         If IsDBNull(InputNumber) Then InputNumber = 0
-        If Double.Parse(Len(InputNumber).ToString.Trim) = 0 Then InputNumber = 0
-        result = Val(InputNumber)
-        Return Convert.ToInt32(result)
+        If Len(InputNumber) = 0 Then InputNumber = 0
+        Return Convert.ToInt32(Val(InputNumber))
 
     End Function
 
@@ -67,14 +62,11 @@ Public Class StringManipulation
     ''' throw.
     ''' </summary>
     Public Function DateFormat_Out(ByVal FDate As String) As String
-        Dim result As String
-
-        result = FDate.Substring(6, 2) & "/" & FDate.Substring(4, 2) & "/" & FDate.Substring(0, 4)
-        Return result
+        Return FDate.Substring(6, 2) & "/" & FDate.Substring(4, 2) & "/" & FDate.Substring(0, 4)
     End Function
 
     Public Function AnyString(ByVal field As ADODB.Field) As String
-        Return AnyString(CType(field, ADODB.Field).Value.ToString)
+        Return AnyString(field.Value.ToString)
     End Function
 End Class
 End Namespace
