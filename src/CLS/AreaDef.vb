@@ -395,7 +395,7 @@ Public Class AreaDef
     ''' </summary>
     Private Sub CheckDefault(ByVal DesignId As Integer)
 
-        Record = Data.Exec("select count(IHDSGN) From I4IIHP where IHDSGN = " & Val(DesignId.ToString) & " and IHARNR = 0")
+        Record = Data.Exec("select count(IHDSGN) From I4IIHP where IHDSGN = " & DesignId & " and IHARNR = 0")
 
         If CInt(Record.Fields(0).Value) > 0 Then
             WTotalRows = CInt(Record.Fields(0).Value)
@@ -403,7 +403,7 @@ Public Class AreaDef
         End If
         AreaIndex = 1
 
-        Record = Data.Exec("Insert into I4IIHP (IHDSGN,IHARNR,IHAREA,IHPRNT,IHFIXL) values ( " & Val(DesignId.ToString) & ",0,'DEFAULT AREA',0,0)")
+        Record = Data.Exec("Insert into I4IIHP (IHDSGN,IHARNR,IHAREA,IHPRNT,IHFIXL) values ( " & DesignId & ",0,'DEFAULT AREA',0,0)")
 
     End Sub
     ''' <summary>
@@ -630,20 +630,20 @@ Public Class AreaDef
         While AreaCount >= AreaIndex
 
             ' Numbers are right-aligned and zero-filled, so Number 30 becomes "000030".
-            IdText.Value = RSet(Val(Id.ToString).ToString, IdText.Value.Length)
+            IdText.Value = RSet(Id.ToString, IdText.Value.Length)
             IdText.Value = IdText.Value.Replace(" ", "0")
 
-            NumberText.Value = RSet(Val(Number.ToString).ToString, NumberText.Value.Length)
+            NumberText.Value = RSet(Number.ToString, NumberText.Value.Length)
             NumberText.Value = NumberText.Value.Replace(" ", "0")
 
             ' FixedLengthString pads a shorter name with spaces and cuts a longer one to 20
             ' characters, which keeps the line width fixed.
             NameText.Value = Name.Trim
 
-            ParentText.Value = RSet(Val(Parent.ToString).ToString, ParentText.Value.Length)
+            ParentText.Value = RSet(Parent.ToString, ParentText.Value.Length)
             ParentText.Value = ParentText.Value.Replace(" ", "0")
 
-            LinesText.Value = RSet(Val(Lines.ToString).ToString, LinesText.Value.Length)
+            LinesText.Value = RSet(Lines.ToString, LinesText.Value.Length)
             LinesText.Value = LinesText.Value.Replace(" ", "0")
             Buffer = IdText.Value & NumberText.Value & NameText.Value & ParentText.Value & LinesText.Value
 

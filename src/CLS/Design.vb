@@ -169,7 +169,7 @@ Public Class Design
         FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDSP"
         ' File number 1 is hard-coded, so it must not already be open elsewhere while this runs.
         FileOpen(1, FilePath, OpenMode.Output)
-        PrtStr.Value = RSet(Val(Id.ToString).ToString, PrtStr.Value.Length)
+        PrtStr.Value = RSet(Id.ToString, PrtStr.Value.Length)
         ' RSet pads on the left with spaces, so 120 becomes "   120" and then "000120".
         PrtStr.Value = PrtStr.Value.Replace(" ", "0")
         PrtStrShortName.Value = ShortName.Trim

@@ -490,9 +490,9 @@ Public Class DesignerAreasFields
         Dim str As String = ""
         ' An XMLStructureID of 0 leaves DFXMPS as stored instead of writing 0.
         If Not XMLStructureID = 0 Then
-            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & Val(ColumnNum.ToString()) & ", DFOCC1 = " & Val(OnlyOneOcc.ToString()) & ", DFSEQU = " & Val(SequenceN.ToString()) & ", DFNRBL = " & Val(NBreaklines.ToString()) & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFXMPS = " & XMLStructureID & ",  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
+            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & ColumnNum & ", DFOCC1 = " & OnlyOneOcc & ", DFSEQU = " & SequenceN & ", DFNRBL = " & NBreaklines & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFXMPS = " & XMLStructureID & ",  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
         Else
-            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & Val(ColumnNum.ToString()) & ", DFOCC1 = " & Val(OnlyOneOcc.ToString()) & ", DFSEQU = " & Val(SequenceN.ToString()) & ", DFNRBL = " & Val(NBreaklines.ToString()) & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
+            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & ColumnNum & ", DFOCC1 = " & OnlyOneOcc & ", DFSEQU = " & SequenceN & ", DFNRBL = " & NBreaklines & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
         End If
         Record = Data.Exec(str)
 
@@ -502,11 +502,11 @@ Public Class DesignerAreasFields
 
         ' The key is source design, target design, area and field. If that row already exists,
         ' nothing is written and no error is raised.
-        Record = Data.Exec("select count(DFDSGN) From I4IDFP " & " where DFDSGN = " & Val(SourceDesignID.ToString()) & " and DFARNR = " & Val(AreaNumber.ToString()) & " AND DFFLDI = " & Val(FieldId.ToString()) & " and DFTDSG = " & Val(TargetDesignID.ToString()))
+        Record = Data.Exec("select count(DFDSGN) From I4IDFP " & " where DFDSGN = " & SourceDesignID & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & TargetDesignID)
         If Record.Fields(0).Value > 0 Then Exit Sub
         ' A zero sequence falls back to the field id, so field 40 is stored with sequence 40.
-        If Val(SequenceN.ToString()) = 0 Then
-            SequenceN = Val(FieldId.ToString())
+        If SequenceN = 0 Then
+            SequenceN = FieldId
         End If
         Dim str1 As String = ""
         ' With an XMLStructureID of 0, DFXMPS is left out of the insert and gets whatever the
@@ -605,16 +605,16 @@ Public Class DesignerAreasFields
             ' RSet right-aligns into the width and the blanks become zeros, so area 7 in six
             ' columns is "000007". A longer value keeps only its leftmost characters, so 1234 in
             ' the three-column target becomes "123".
-            sourceDesignText.Value = RSet(Val(SourceDesignID.ToString()).ToString(), sourceDesignText.Value.Length)
+            sourceDesignText.Value = RSet(SourceDesignID.ToString(), sourceDesignText.Value.Length)
             sourceDesignText.Value = sourceDesignText.Value.Replace(" ", "0")
 
-            targetDesignText.Value = RSet(Val(TargetDesignID.ToString()).ToString(), targetDesignText.Value.Length)
+            targetDesignText.Value = RSet(TargetDesignID.ToString(), targetDesignText.Value.Length)
             targetDesignText.Value = targetDesignText.Value.Replace(" ", "0")
 
-            areaNumberText.Value = RSet(Val(AreaNumber.ToString()).ToString(), areaNumberText.Value.Length)
+            areaNumberText.Value = RSet(AreaNumber.ToString(), areaNumberText.Value.Length)
             areaNumberText.Value = areaNumberText.Value.Replace(" ", "0")
 
-            fieldIdText.Value = RSet(Val(FieldId.ToString()).ToString(), fieldIdText.Value.Length)
+            fieldIdText.Value = RSet(FieldId.ToString(), fieldIdText.Value.Length)
             fieldIdText.Value = fieldIdText.Value.Replace(" ", "0")
 
             ' A fixed-length buffer keeps the first characters of the trimmed text and pads with
@@ -623,16 +623,16 @@ Public Class DesignerAreasFields
 
             breakLineText.Value = BreakLine.Trim
 
-            columnNumText.Value = RSet(Val((ColumnNum.ToString())).ToString(), columnNumText.Value.Length)
+            columnNumText.Value = RSet(ColumnNum.ToString(), columnNumText.Value.Length)
             columnNumText.Value = columnNumText.Value.Replace(" ", "0")
 
-            onlyOneOccText.Value = RSet(Val((OnlyOneOcc.ToString())).ToString(), onlyOneOccText.Value.Length)
+            onlyOneOccText.Value = RSet(OnlyOneOcc.ToString(), onlyOneOccText.Value.Length)
             onlyOneOccText.Value = onlyOneOccText.Value.Replace(" ", "0")
 
-            sequenceText.Value = RSet(Val((SequenceN.ToString())).ToString(), sequenceText.Value.Length)
+            sequenceText.Value = RSet(SequenceN.ToString(), sequenceText.Value.Length)
             sequenceText.Value = sequenceText.Value.Replace(" ", "0")
 
-            nBreaklinesText.Value = RSet(Val((NBreaklines.ToString())).ToString(), nBreaklinesText.Value.Length)
+            nBreaklinesText.Value = RSet(NBreaklines.ToString(), nBreaklinesText.Value.Length)
             nBreaklinesText.Value = nBreaklinesText.Value.Replace(" ", "0")
 
             repeatParentText.Value = RepeatParent.Trim

@@ -67,7 +67,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).PageFrom = System.Convert.ToInt32(ValidateString.AnyString(Value.ToString))
+            DataIdentify(WInd).PageFrom = Value
         End Set
     End Property
     Public Property PageTo() As Integer
@@ -77,7 +77,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).PageTo = System.Convert.ToInt32(ValidateString.AnyString(Value.ToString))
+            DataIdentify(WInd).PageTo = Value
         End Set
     End Property
     Public Property LineFrom() As Integer
@@ -87,7 +87,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).LineFrom = System.Convert.ToInt32(ValidateString.AnyString(Value.ToString))
+            DataIdentify(WInd).LineFrom = Value
         End Set
     End Property
     Public Property LineTo() As Integer
@@ -97,7 +97,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            DataIdentify(WInd).LineTo = System.Convert.ToInt32(ValidateString.AnyString(Value.ToString))
+            DataIdentify(WInd).LineTo = Value
         End Set
     End Property
     Public Property PosInLine() As Integer
@@ -107,8 +107,7 @@ Public Class Identify
         End Get
         Set(ByVal Value As Integer)
             CreateNewDataIdentify()
-            Dim InputStr As Integer = System.Convert.ToInt32(ValidateString.AnyString(Value))
-            DataIdentify(WInd).PosInLine = InputStr
+            DataIdentify(WInd).PosInLine = Value
         End Set
     End Property
     Public Property Oriented() As String
@@ -426,25 +425,25 @@ Public Class Identify
         Do While Not (IdentifyCount < WInd)
             ' Numbers are right-aligned in 6 characters and the leading spaces become zeros, so 42
             ' is written as 000042.
-            StringId.Value = RSet(Val(Id.ToString).ToString, StringId.Value.Length)
+            StringId.Value = RSet(Id.ToString, StringId.Value.Length)
             StringId.Value = StringId.Value.Replace(" ", "0")
-            StringNumber.Value = RSet(Val(Number.ToString).ToString, StringNumber.Value.Length)
+            StringNumber.Value = RSet(Number.ToString, StringNumber.Value.Length)
             StringNumber.Value = StringNumber.Value.Replace(" ", "0")
-            StringCriteria.Value = RSet(Val(Criteria.ToString).ToString, StringCriteria.Value.Length)
+            StringCriteria.Value = RSet(Criteria.ToString, StringCriteria.Value.Length)
             StringCriteria.Value = StringCriteria.Value.Replace(" ", "0")
             ' A fixed-length string pads short text with spaces and cuts long text to its width,
             ' so Content keeps only its first 50 characters.
             StringContent.Value = Content.TrimEnd
             StringFormat.Value = Format_Renamed.Trim
-            StringPageFrom.Value = RSet(Val(PageFrom.ToString).ToString, StringPageFrom.Value.Length)
+            StringPageFrom.Value = RSet(PageFrom.ToString, StringPageFrom.Value.Length)
             StringPageFrom.Value = StringPageFrom.Value.Replace(" ", "0")
-            StringPageTo.Value = RSet(Val(PageTo.ToString).ToString, StringPageTo.Value.Length)
+            StringPageTo.Value = RSet(PageTo.ToString, StringPageTo.Value.Length)
             StringPageTo.Value = StringPageTo.Value.Replace(" ", "0")
-            StringLineFrom.Value = RSet(Val(LineFrom.ToString).ToString, StringLineFrom.Value.Length)
+            StringLineFrom.Value = RSet(LineFrom.ToString, StringLineFrom.Value.Length)
             StringLineFrom.Value = StringLineFrom.Value.Replace(" ", "0")
-            StringLineTo.Value = RSet(Val(LineTo.ToString).ToString, StringLineTo.Value.Length)
+            StringLineTo.Value = RSet(LineTo.ToString, StringLineTo.Value.Length)
             StringLineTo.Value = StringLineTo.Value.Replace(" ", "0")
-            StringPosInLine.Value = RSet(Val(PosInLine.ToString).ToString, StringPosInLine.Value.Length)
+            StringPosInLine.Value = RSet(PosInLine.ToString, StringPosInLine.Value.Length)
             StringPosInLine.Value = StringPosInLine.Value.Replace(" ", "0")
             StringOriented.Value = Oriented.Trim
             PrintText = StringId.Value & StringNumber.Value & StringCriteria.Value & StringContent.Value & StringFormat.Value & StringPageFrom.Value & StringPageTo.Value & StringLineFrom.Value & StringLineTo.Value & StringPosInLine.Value & StringOriented.Value
@@ -465,7 +464,7 @@ Public Class Identify
         End If
         ' The design's existing rows are removed before the file's rows are inserted, so the
         ' import replaces them rather than merging. The design taken here is DsgId.
-        RecordDeleteAllDesign(CInt(Fix(Val(DsgId.ToString))))
+        RecordDeleteAllDesign(DsgId)
         DataIdentify = Nothing
         ' Only slot 1 is used. Each line is loaded into it and inserted at once, so the buffer
         ' holds only the last line afterwards.

@@ -398,7 +398,7 @@ Public Class IdentifyFields
     End Sub
 
     Public Sub RecordInsert()
-        Record = Data.Exec("select count(IFDSGN) From I4IIFP where IFDSGN = " & Val(DesignId.ToString) & " AND  IFARNR = " & Val(AreaNumber.ToString) & " AND  IFLINE = " & Val(Line.ToString) & " AND  IFFLDI = " & Val(FieldId.ToString) & ";")
+        Record = Data.Exec("select count(IFDSGN) From I4IIFP where IFDSGN = " & DesignId & " AND  IFARNR = " & AreaNumber & " AND  IFLINE = " & Line & " AND  IFFLDI = " & FieldId & ";")
         If Record.Fields(0).Value > 0 Then
         Else
             Record = Data.Exec("Insert into I4IIFP (IFDSGN,IFARNR,IFLINE,IFPOSS,IFPOSE,IFFLDI,IFLNTH,IFFRAC,IFTYPE,IFFRMT, IFNAME) values (" & DesignId & "," & AreaNumber & "," & Line & "," & PosStart & "," & PosEnd & "," & FieldId & "," & Length & "," & NumFraction & ",'" & ValidateString.AnyString(TypeField) & "','" & ValidateString.AnyString(FormatField) & "','" & ValidateString.AnyString(FieldName) & "')")
@@ -442,21 +442,21 @@ Public Class IdentifyFields
         FileOpen(1, FileDest, OpenMode.Output)
         FieldIdIndex = 1
         Do Until (FieldIdCount < FieldIdIndex)
-            DesignIdValue.Value = RSet(Val(DesignId.ToString).ToString, DesignIdValue.Value.Length)
+            DesignIdValue.Value = RSet(DesignId.ToString, DesignIdValue.Value.Length)
             DesignIdValue.Value = DesignIdValue.Value.Replace(" ", "0")
-            AreaNumberValue.Value = RSet(Val(AreaNumber.ToString).ToString, AreaNumberValue.Value.Length)
+            AreaNumberValue.Value = RSet(AreaNumber.ToString, AreaNumberValue.Value.Length)
             AreaNumberValue.Value = AreaNumberValue.Value.Replace(" ", "0")
-            LineValue.Value = RSet(Val(Line.ToString).ToString, LineValue.Value.Length)
+            LineValue.Value = RSet(Line.ToString, LineValue.Value.Length)
             LineValue.Value = LineValue.Value.Replace(" ", "0")
-            PosStartValue.Value = RSet(Val(PosStart.ToString).ToString, PosStartValue.Value.Length)
+            PosStartValue.Value = RSet(PosStart.ToString, PosStartValue.Value.Length)
             PosStartValue.Value = PosStartValue.Value.Replace(" ", "0")
-            PosEndValue.Value = RSet(Val(PosEnd.ToString).ToString, PosEndValue.Value.Length)
+            PosEndValue.Value = RSet(PosEnd.ToString, PosEndValue.Value.Length)
             PosEndValue.Value = PosEndValue.Value.Replace(" ", "0")
-            FieldIdValue.Value = RSet(Val(FieldId.ToString).ToString, FieldIdValue.Value.Length)
+            FieldIdValue.Value = RSet(FieldId.ToString, FieldIdValue.Value.Length)
             FieldIdValue.Value = FieldIdValue.Value.Replace(" ", "0")
-            LengthValue.Value = RSet(Val(Length.ToString).ToString, LengthValue.Value.Length)
+            LengthValue.Value = RSet(Length.ToString, LengthValue.Value.Length)
             LengthValue.Value = LengthValue.Value.Replace(" ", "0")
-            NumFractionValue.Value = RSet(Val(NumFraction.ToString).ToString, NumFractionValue.Value.Length)
+            NumFractionValue.Value = RSet(NumFraction.ToString, NumFractionValue.Value.Length)
             NumFractionValue.Value = NumFractionValue.Value.Replace(" ", "0")
             TypeFieldValue.Value = TypeField.Trim
             FormatFieldValue.Value = FormatField.Trim
@@ -479,7 +479,7 @@ Public Class IdentifyFields
             Exit Sub
         End If
 
-        RecordDeleteAll(Val(DsgId.ToString))
+        RecordDeleteAll(DsgId)
 
         Erase DataFieldId
         FieldIdCount = 2

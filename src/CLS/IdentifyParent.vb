@@ -277,18 +277,18 @@ Public Class IdentifyParent
 
             ' Each field is right-aligned in 6 characters and zero-filled, so Id 42 becomes
             ' "000042" and each line is 24 characters long.
-            ParentId.Value = RSet(Val(Id.ToString).ToString, ParentId.Value.Length)
+            ParentId.Value = RSet(Id.ToString, ParentId.Value.Length)
             ParentId.Value = ParentId.Value.Replace(" ", "0")
 
-            AreaParentValue.Value = RSet(Val(Areaparent.ToString).ToString, AreaParentValue.Value.Length)
+            AreaParentValue.Value = RSet(Areaparent.ToString, AreaParentValue.Value.Length)
             AreaParentValue.Value = AreaParentValue.Value.Replace(" ", "0")
 
 
-            PriorityValue.Value = RSet(Val(Priority.ToString).ToString, PriorityValue.Value.Length)
+            PriorityValue.Value = RSet(Priority.ToString, PriorityValue.Value.Length)
             PriorityValue.Value = PriorityValue.Value.Replace(" ", "0")
 
 
-            AreaChildValue.Value = RSet(Val(AreaChild.ToString).ToString, AreaChildValue.Value.Length)
+            AreaChildValue.Value = RSet(AreaChild.ToString, AreaChildValue.Value.Length)
             AreaChildValue.Value = AreaChildValue.Value.Replace(" ", "0")
 
             OutputLine = ParentId.Value & AreaParentValue.Value & PriorityValue.Value & AreaChildValue.Value
