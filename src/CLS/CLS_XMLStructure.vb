@@ -29,10 +29,10 @@ Public Class CLS_XMLStructure
     End Sub
 
     Public Sub Export(ByVal dsgnId As Integer)
-        Dim StrTMP As String = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
+        Dim FilePath As String = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
 
         ' Uses file number 1. Output mode overwrites any earlier file.
-        FileOpen(1, StrTMP, OpenMode.Output)
+        FileOpen(1, FilePath, OpenMode.Output)
         Dim cmd As String = "select XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID FROM I4IXSP where XSDSGN = " & dsgnId & " order by XSDSGN, XSXMID, XSID;"
         Dim data_r As ADODB.Recordset = Data.Exec(cmd)
 
@@ -76,20 +76,20 @@ Public Class CLS_XMLStructure
     End Sub
     '
     Public Sub ImportText(ByVal DsgnID As Integer)
-        Dim StrTMP As String = ""
+        Dim FilePath As String = ""
         ' Rows for DsgnID are removed before the file is checked, so they stay deleted even when
         ' no file exists.
         RecordDelete(DsgnID) 'Borro el DSGN que voy a Cargar
 
-        Dim strTMP2 As String
+        Dim Sql As String
         Files_Renamed = New Files()
-        StrTMP = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
+        FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
 
-        If Not Files_Renamed.FileExist(StrTMP) Then
+        If Not Files_Renamed.FileExist(FilePath) Then
             Files_Renamed = Nothing : Exit Sub
         End If
 
-        FileOpen(1, StrTMP, OpenMode.Input)
+        FileOpen(1, FilePath, OpenMode.Input)
         Dim lineRead As String
         Dim PRTID As Integer
         Dim ID As Integer
@@ -114,16 +114,16 @@ Public Class CLS_XMLStructure
                 Desc = ValidateString.AnyString(lineRead.Substring(22))
                 Desc = Desc.Trim
                 ' Single quotes are doubled so the text stays inside its SQL literal.
-                strTMP2 = "INSERT INTO I4IXSP(XSID, XSDESC, XSTYPE,XSDSGN,XSXMID,XSPRTID) VALUES(" & ID & ",'" & Desc.Replace("'", "''") & "','" & Typ.Replace("'", "''") & "'," & DSGN & "," & XMID & "," & PRTID & ");"
+                Sql = "INSERT INTO I4IXSP(XSID, XSDESC, XSTYPE,XSDSGN,XSXMID,XSPRTID) VALUES(" & ID & ",'" & Desc.Replace("'", "''") & "','" & Typ.Replace("'", "''") & "'," & DSGN & "," & XMID & "," & PRTID & ");"
 
-                Data.Exec(strTMP2)
+                Data.Exec(Sql)
             End If
 
         Loop
         FileClose(1)
 
         ' The file is deleted only after every line has been inserted.
-        Files_Renamed.FileDelete(StrTMP)
+        Files_Renamed.FileDelete(FilePath)
     End Sub
 
 

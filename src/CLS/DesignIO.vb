@@ -16,7 +16,7 @@ Namespace CLS
          Public FontSize As Integer
          Public FontType As String
          Public InputDesign As Integer
-         Public OutputDesign_Renamed As Integer
+         Public OutputDesign As Integer
          Public StyleDesc As String
          Public StyleName As String
       End Class
@@ -36,13 +36,13 @@ Namespace CLS
         End Property
         Public Property OutputDesign() As Integer
             Get
-                OutputDesign = DataDesign(WInd).OutputDesign_Renamed
+                OutputDesign = DataDesign(WInd).OutputDesign
             End Get
             Set(ByVal Value As Integer)
                 If (DataDesign(WInd) Is Nothing) Then
                     DataDesign(WInd) = New DesignType
                 End If
-                DataDesign(WInd).OutputDesign_Renamed = Value
+                DataDesign(WInd).OutputDesign = Value
             End Set
         End Property
         Public Property StyleName() As String

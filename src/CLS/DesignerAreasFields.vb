@@ -580,7 +580,7 @@ Public Class DesignerAreasFields
         DataAreasField = Nothing
     End Sub
     Public Sub ExportText()
-        Dim TempS As String = ""
+        Dim FilePath As String = ""
         Dim RecordToWriteString As String
         Dim sourceDesignText As New VB6.FixedLengthString(6)
         Dim targetDesignText As New VB6.FixedLengthString(3)
@@ -597,8 +597,8 @@ Public Class DesignerAreasFields
 
         ' OpenMode.Output replaces any earlier file of that name. File number 1 stays in use until
         ' FileClose.
-        TempS = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
-        FileOpen(1, TempS, OpenMode.Output)
+        FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
+        FileOpen(1, FilePath, OpenMode.Output)
         AreasFieldIndex = 1
         ' Writes buffered rows 1 to AreasFieldCount, so one of the reads must come first.
         Do While AreasFieldCount >= AreasFieldIndex
@@ -650,12 +650,12 @@ Public Class DesignerAreasFields
     End Sub
     Dim Files_Renamed As Files
     Public Sub ImportText(ByVal DsgId As Integer)
-        Dim TempS As String = ""
+        Dim FilePath As String = ""
 
         Files_Renamed = New Files
         Try
-            TempS = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
-            If Not Files_Renamed.FileExist(TempS) Then
+            FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
+            If Not Files_Renamed.FileExist(FilePath) Then
                 Exit Sub
             End If
 
@@ -669,7 +669,7 @@ Public Class DesignerAreasFields
             AreasFieldIndex = 1
             AreasFieldCount = 2
 
-            FileOpen(1, TempS, OpenMode.Input)
+            FileOpen(1, FilePath, OpenMode.Input)
             Do While Not (EOF(1))
                 Dim RecordToRead As String = LineInput(1)
                 If RecordToRead.Trim().Length > 0 Then
@@ -712,9 +712,9 @@ Public Class DesignerAreasFields
         Finally
             ' The file is closed and deleted whenever it still exists, on success or failure. The
             ' early Exit Sub above also passes through here, with no file to close.
-            If Files_Renamed.FileExist(TempS) Then
+            If Files_Renamed.FileExist(FilePath) Then
                 FileClose(1)
-                Files_Renamed.FileDelete(TempS)
+                Files_Renamed.FileDelete(FilePath)
             End If
             Files_Renamed = Nothing
         End Try

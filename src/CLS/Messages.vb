@@ -57,7 +57,7 @@ Public Class Messages
     End Function
 
     Public Sub ProcessDone(ByVal parent As Control, ByVal StringMess As String)
-        Dim myResult As DialogResult = MessageBox.Show(parent, StringMess, "", MessageBoxButtons.OK, _
+        MessageBox.Show(parent, StringMess, "", MessageBoxButtons.OK, _
                                         MessageBoxIcon.Information)
     End Sub
 
