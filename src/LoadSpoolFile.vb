@@ -15,7 +15,7 @@ Public Partial Class LoadSpoolFile
     ''' </summary>
     Private DataSpool() As SpoolType
     Private Design_Renamed As CLS.Design
-    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFileds
+    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFields
     Private Files_Renamed As CLS.Files
     ''' <summary>
     ''' Shared loop counter, reset by DeleteTab, UpdateTab, SetFieldsDescription, SaveSpoolFile and
@@ -950,7 +950,7 @@ Public Partial Class LoadSpoolFile
         Dim maxlen As Integer = 0
         Dim filesize As Long = 0
         Dim record As Integer = 0
-        filesize = Files_Renamed.FileLenght(File)
+        filesize = Files_Renamed.FileLength(File)
 
         ' Uses file number 1, so it must run before the caller opens its own file 1, as the loader
         ' does.
@@ -1065,7 +1065,7 @@ Public Partial Class LoadSpoolFile
         ValidateString = New CLS.StringManipulation()
         Files_Renamed = New CLS.Files()
         AreaDef_Renamed = New CLS.AreaDef()
-        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFileds()
+        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields()
         Identify_Renamed = New CLS.Identify()
         IdentifyFields_Renamed = New CLS.IdentifyFields()
         IdentifyParent_Renamed = New CLS.IdentifyParent()

@@ -55,7 +55,7 @@ Partial Public Class LoadSpoolFileControl
     Private areaDefObj As AreaDef
     Private DataSpool() As SpoolType
     Private Design_Renamed As Design
-    Private DesignerAreasFileds_Renamed As DesignerAreasFileds
+    Private DesignerAreasFileds_Renamed As DesignerAreasFields
     Private Files_Renamed As Files
     Private i As Integer
     Private Identify_Renamed As Identify
@@ -1236,7 +1236,7 @@ NextLine:
         maxLineLength = 0
         fileLength = 0
         Count = 0
-        fileLength = Files_Renamed.FileLenght(File)
+        fileLength = Files_Renamed.FileLength(File)
 
         ' File number 1 is also used by the load and save loops, so it must be closed here before
         ' they open it.
@@ -1347,7 +1347,7 @@ NextLine:
         Me.ValidateString = New CLS.StringManipulation()
         Me.Files_Renamed = New CLS.Files()
         Me.areaDefObj = New CLS.AreaDef()
-        Me.DesignerAreasFileds_Renamed = New CLS.DesignerAreasFileds()
+        Me.DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields()
         Me.Identify_Renamed = New CLS.Identify()
         Me.identifyFieldsObj = New CLS.IdentifyFields()
         Me.IdentifyParent_Renamed = New CLS.IdentifyParent()
@@ -1722,7 +1722,7 @@ NextLine:
         End If
 
         ' Integer.Parse throws for non-numeric area text; blank cells are filtered out above.
-        areaDefObj.RecordCritria(DSGValue, Integer.Parse(dataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString()))
+        areaDefObj.RecordCriteria(DSGValue, Integer.Parse(dataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString()))
         areaDefObj.AreaIndex = 1
 
         If areaDefObj Is Nothing Then

@@ -48,7 +48,7 @@ Public Class AreaDef
 #Region "Properties"
     ''' <summary>
     ''' Every property reads or writes the slot at AreaIndex and creates that slot on first touch,
-    ''' so set AreaIndex before using any of them. Setters pass values through ValidateString.
+    ''' so set AreaIndex before using any of them. String setters pass values through ValidateString.
     ''' </summary>
     Public Property Id() As Integer
         Get
@@ -57,7 +57,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Id = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Id = Value
         End Set
     End Property
 
@@ -68,7 +68,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).PageFrom = ValidateString.AnyNumber(Value)
+            DataArea(WInd).PageFrom = Value
         End Set
     End Property
 
@@ -80,7 +80,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).PageTo = ValidateString.AnyNumber(Value)
+            DataArea(WInd).PageTo = Value
         End Set
     End Property
 
@@ -92,7 +92,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).LineFrom = ValidateString.AnyNumber(Value)
+            DataArea(WInd).LineFrom = Value
         End Set
     End Property
 
@@ -103,7 +103,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).LineTo = ValidateString.AnyNumber(Value)
+            DataArea(WInd).LineTo = Value
         End Set
     End Property
 
@@ -115,7 +115,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).LineOfPos = ValidateString.AnyNumber(Value)
+            DataArea(WInd).LineOfPos = Value
         End Set
     End Property
     Public Property IDFFMT() As String
@@ -148,7 +148,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).CriteriaNumber = ValidateString.AnyNumber(Value)
+            DataArea(WInd).CriteriaNumber = Value
         End Set
     End Property
 
@@ -160,7 +160,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Number = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Number = Value
         End Set
     End Property
 
@@ -184,7 +184,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Parent = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Parent = Value
         End Set
     End Property
 
@@ -196,7 +196,7 @@ Public Class AreaDef
         End Get
         Set(ByVal Value As Integer)
             If DataArea(WInd) Is Nothing Then DataArea(WInd) = New AreaType
-            DataArea(WInd).Lines = ValidateString.AnyNumber(Value)
+            DataArea(WInd).Lines = Value
         End Set
     End Property
 
@@ -347,7 +347,7 @@ Public Class AreaDef
     ''' Loads one slot per joined row, so an area with three criteria rows fills slots 1 to 3, each
     ''' repeating the area columns.
     ''' </summary>
-    Public Sub RecordCritria(ByVal DesignId As Integer, ByVal AreaNumber As Integer)
+    Public Sub RecordCriteria(ByVal DesignId As Integer, ByVal AreaNumber As Integer)
         AreaIndex = 0
         DataArea = Nothing
 
@@ -395,7 +395,7 @@ Public Class AreaDef
     ''' </summary>
     Private Sub CheckDefault(ByVal DesignId As Integer)
 
-        Record = Data.Exec("select count(IHDSGN) From I4IIHP where IHDSGN = " & Val(DesignId.ToString) & " and IHARNR = 0")
+        Record = Data.Exec("select count(IHDSGN) From I4IIHP where IHDSGN = " & DesignId & " and IHARNR = 0")
 
         If CInt(Record.Fields(0).Value) > 0 Then
             WTotalRows = CInt(Record.Fields(0).Value)
@@ -403,7 +403,7 @@ Public Class AreaDef
         End If
         AreaIndex = 1
 
-        Record = Data.Exec("Insert into I4IIHP (IHDSGN,IHARNR,IHAREA,IHPRNT,IHFIXL) values ( " & Val(DesignId.ToString) & ",0,'DEFAULT AREA',0,0)")
+        Record = Data.Exec("Insert into I4IIHP (IHDSGN,IHARNR,IHAREA,IHPRNT,IHFIXL) values ( " & DesignId & ",0,'DEFAULT AREA',0,0)")
 
     End Sub
     ''' <summary>
@@ -615,12 +615,11 @@ Public Class AreaDef
         Dim FileName As String = ""
         Dim Buffer As String
 
-        ' This local hides the Id property, which is reached below as Me.Id.
-        Dim Id As New FixedLengthString(6)
-        Dim HEDITYD As New FixedLengthString(6)
-        Dim HFONOM As New FixedLengthString(20)
-        Dim HFPROPA As New FixedLengthString(6)
-        Dim HFMAXLI As New FixedLengthString(6)
+        Dim IdText As New FixedLengthString(6)
+        Dim NumberText As New FixedLengthString(6)
+        Dim NameText As New FixedLengthString(20)
+        Dim ParentText As New FixedLengthString(6)
+        Dim LinesText As New FixedLengthString(6)
 
         FileName = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\" & "I4IIHP"
 
@@ -631,28 +630,22 @@ Public Class AreaDef
         While AreaCount >= AreaIndex
 
             ' Numbers are right-aligned and zero-filled, so Number 30 becomes "000030".
-            Id.Value = RSet(Val(Me.Id.ToString).ToString, Id.Value.Length)
-            Id.Value = Id.Value.Replace(" ", "0")
+            IdText.Value = RSet(Id.ToString, IdText.Value.Length)
+            IdText.Value = IdText.Value.Replace(" ", "0")
 
-            HEDITYD.Value = RSet(Val(Number.ToString).ToString, HEDITYD.Value.Length)
-            HEDITYD.Value = HEDITYD.Value.Replace(" ", "0")
+            NumberText.Value = RSet(Number.ToString, NumberText.Value.Length)
+            NumberText.Value = NumberText.Value.Replace(" ", "0")
 
             ' FixedLengthString pads a shorter name with spaces and cuts a longer one to 20
             ' characters, which keeps the line width fixed.
-            HFONOM.Value = Name.Trim
+            NameText.Value = Name.Trim
 
-            HFPROPA.Value = RSet(Val(Parent.ToString).ToString, HFPROPA.Value.Length)
-            HFPROPA.Value = HFPROPA.Value.Replace(" ", "0")
+            ParentText.Value = RSet(Parent.ToString, ParentText.Value.Length)
+            ParentText.Value = ParentText.Value.Replace(" ", "0")
 
-            HFMAXLI.Value = RSet(Val(Lines.ToString).ToString, HFMAXLI.Value.Length)
-            HFMAXLI.Value = HFMAXLI.Value.Replace(" ", "0")
-            'Write Result
-            ' Id
-            ' HEDITYD
-            ' HFONOM
-            ' HFPROPA
-            ' HFMAXLI
-            Buffer = Id.Value & HEDITYD.Value & HFONOM.Value & HFPROPA.Value & HFMAXLI.Value
+            LinesText.Value = RSet(Lines.ToString, LinesText.Value.Length)
+            LinesText.Value = LinesText.Value.Replace(" ", "0")
+            Buffer = IdText.Value & NumberText.Value & NameText.Value & ParentText.Value & LinesText.Value
 
             PrintLine(1, Buffer)
             AreaIndex += 1

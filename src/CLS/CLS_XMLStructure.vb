@@ -29,10 +29,10 @@ Public Class CLS_XMLStructure
     End Sub
 
     Public Sub Export(ByVal dsgnId As Integer)
-        Dim StrTMP As String = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
+        Dim FilePath As String = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
 
         ' Uses file number 1. Output mode overwrites any earlier file.
-        FileOpen(1, StrTMP, OpenMode.Output)
+        FileOpen(1, FilePath, OpenMode.Output)
         Dim cmd As String = "select XSID,XSDESC,XSTYPE,XSDSGN,XSXMID,XSPRTID FROM I4IXSP where XSDSGN = " & dsgnId & " order by XSDSGN, XSXMID, XSID;"
         Dim data_r As ADODB.Recordset = Data.Exec(cmd)
 
@@ -52,7 +52,7 @@ Public Class CLS_XMLStructure
         Loop
         Dim auxLine As String
         Dim id As String
-        Dim rec As String
+        Dim dsgn As String
         Dim xmid As String
         Dim prtid As String
         Dim typ As String
@@ -62,34 +62,34 @@ Public Class CLS_XMLStructure
             ' Layout is XSID 6, XSDSGN 6, XSXMID 3 and XSPRTID 6 digits, zero-padded, then XSTYPE
             ' and XSDESC. E.g. 42, 7, 3, 15, "A", "Name" gives "000042000007003000015AName".
             id = item.XSID.ToString.PadLeft(6, "0"c)
-            rec = item.XSDSGN.ToString.PadLeft(6, "0"c)
+            dsgn = item.XSDSGN.ToString.PadLeft(6, "0"c)
             xmid = item.XSXMID.ToString.PadLeft(3, "0"c)
             prtid = item.XSPRTID.ToString.PadLeft(6, "0"c)
             typ = item.XSTYPE.ToString.PadRight(1)
             desc = item.XSDESC.ToString
             ' Import reads XSTYPE as one character at offset 21, so an empty type is written as a
             ' blank and a longer type shifts XSDESC.
-            auxLine = id + rec + xmid + prtid + typ + desc
+            auxLine = id + dsgn + xmid + prtid + typ + desc
             PrintLine(1, auxLine)
         Next
         FileClose(1)
     End Sub
     '
     Public Sub ImportText(ByVal DsgnID As Integer)
-        Dim StrTMP As String = ""
+        Dim FilePath As String = ""
         ' Rows for DsgnID are removed before the file is checked, so they stay deleted even when
         ' no file exists.
         RecordDelete(DsgnID) 'Borro el DSGN que voy a Cargar
 
-        Dim strTMP2 As String
+        Dim Sql As String
         Files_Renamed = New Files()
-        StrTMP = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
+        FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IXSP"
 
-        If Not Files_Renamed.FileExist(StrTMP) Then
+        If Not Files_Renamed.FileExist(FilePath) Then
             Files_Renamed = Nothing : Exit Sub
         End If
 
-        FileOpen(1, StrTMP, OpenMode.Input)
+        FileOpen(1, FilePath, OpenMode.Input)
         Dim lineRead As String
         Dim PRTID As Integer
         Dim ID As Integer
@@ -114,16 +114,16 @@ Public Class CLS_XMLStructure
                 Desc = ValidateString.AnyString(lineRead.Substring(22))
                 Desc = Desc.Trim
                 ' Single quotes are doubled so the text stays inside its SQL literal.
-                strTMP2 = "INSERT INTO I4IXSP(XSID, XSDESC, XSTYPE,XSDSGN,XSXMID,XSPRTID) VALUES(" & ID & ",'" & Desc.Replace("'", "''") & "','" & Typ.Replace("'", "''") & "'," & DSGN & "," & XMID & "," & PRTID & ");"
+                Sql = "INSERT INTO I4IXSP(XSID, XSDESC, XSTYPE,XSDSGN,XSXMID,XSPRTID) VALUES(" & ID & ",'" & Desc.Replace("'", "''") & "','" & Typ.Replace("'", "''") & "'," & DSGN & "," & XMID & "," & PRTID & ");"
 
-                Data.Exec(strTMP2)
+                Data.Exec(Sql)
             End If
 
         Loop
         FileClose(1)
 
         ' The file is deleted only after every line has been inserted.
-        Files_Renamed.FileDelete(StrTMP)
+        Files_Renamed.FileDelete(FilePath)
     End Sub
 
 

@@ -110,7 +110,7 @@ Public Class IdentifyParent
     ''' </summary>
     Public ReadOnly Property RowsTotal() As Integer
         Get
-            RowsTotal = Val(WTotalRows.ToString)
+            RowsTotal = WTotalRows
         End Get
     End Property
 
@@ -277,18 +277,18 @@ Public Class IdentifyParent
 
             ' Each field is right-aligned in 6 characters and zero-filled, so Id 42 becomes
             ' "000042" and each line is 24 characters long.
-            ParentId.Value = RSet(Val(Id.ToString).ToString, ParentId.Value.Length)
+            ParentId.Value = RSet(Id.ToString, ParentId.Value.Length)
             ParentId.Value = ParentId.Value.Replace(" ", "0")
 
-            AreaParentValue.Value = RSet(Val(Areaparent.ToString).ToString, AreaParentValue.Value.Length)
+            AreaParentValue.Value = RSet(Areaparent.ToString, AreaParentValue.Value.Length)
             AreaParentValue.Value = AreaParentValue.Value.Replace(" ", "0")
 
 
-            PriorityValue.Value = RSet(Val(Priority.ToString).ToString, PriorityValue.Value.Length)
+            PriorityValue.Value = RSet(Priority.ToString, PriorityValue.Value.Length)
             PriorityValue.Value = PriorityValue.Value.Replace(" ", "0")
 
 
-            AreaChildValue.Value = RSet(Val(AreaChild.ToString).ToString, AreaChildValue.Value.Length)
+            AreaChildValue.Value = RSet(AreaChild.ToString, AreaChildValue.Value.Length)
             AreaChildValue.Value = AreaChildValue.Value.Replace(" ", "0")
 
             OutputLine = ParentId.Value & AreaParentValue.Value & PriorityValue.Value & AreaChildValue.Value
@@ -303,7 +303,7 @@ Public Class IdentifyParent
     Public Sub ImportText(ByVal DsgId As Integer)
         Dim FileToOpen As String = ""
 
-        Dim OutputLine As String = ""
+        Dim InputLine As String = ""
 
         Files_Renamed = New Files
         FileToOpen = GlobalVar.GetGlobalVar().MainFormDisplay.Param.TempFolder & "\"c & "I4II2P"
@@ -317,7 +317,7 @@ Public Class IdentifyParent
 
 
         'delete Design before insert
-        RecordDeleteAllImport(Convert.ToInt32(DsgId.ToString))
+        RecordDeleteAllImport(DsgId)
 
         DataParent = Nothing
 
@@ -328,15 +328,15 @@ Public Class IdentifyParent
         FileOpen(1, FileToOpen, OpenMode.Input)
 
         Do While Not EOF(1)
-            OutputLine = LineInput(1)
+            InputLine = LineInput(1)
 
             ' Blank lines are skipped. Every other line must hold at least 24 characters.
-            If Not OutputLine.Trim.Length > 0 Then Continue Do
+            If Not InputLine.Trim.Length > 0 Then Continue Do
 
-            Id = ValidateString.AnyNumber(OutputLine.Substring(0, 6))
-            Areaparent = ValidateString.AnyNumber(OutputLine.Substring(6, 6))
-            Priority = ValidateString.AnyNumber(OutputLine.Substring(12, 6))
-            AreaChild = ValidateString.AnyNumber(OutputLine.Substring(18, 6))
+            Id = ValidateString.AnyNumber(InputLine.Substring(0, 6))
+            Areaparent = ValidateString.AnyNumber(InputLine.Substring(6, 6))
+            Priority = ValidateString.AnyNumber(InputLine.Substring(12, 6))
+            AreaChild = ValidateString.AnyNumber(InputLine.Substring(18, 6))
 
             RecordInsert()
         Loop

@@ -8,7 +8,7 @@ Namespace CLS
 ''' properties at AreasFieldIndex. Every SQL statement is built by joining text; text values go
 ''' through SqlText.
 ''' </summary>
-Public Class DesignerAreasFileds
+Public Class DesignerAreasFields
     ''' <summary>
     ''' One buffered I4IDFP row, keyed by SourceDesignID, TargetDesignID, AreaNumber and FieldId.
     ''' AreaName and XMLStructureName come from lookups and are never written back.
@@ -25,7 +25,7 @@ Public Class DesignerAreasFileds
         ''' Each row gets its own format object, so the reads can set OutputFormat.ValueMember
         ''' without creating it first.
         ''' </summary>
-        Public outputOuputFormat As New OutputFormatFieldClass
+        Public OutputFormat As New OutputFormatFieldClass
         Public IgnoreFlag As String
         Public BreakLine As String
         Public NBreaklines As Integer
@@ -124,11 +124,11 @@ Public Class DesignerAreasFileds
     Public Property OutputFormat() As OutputFormatFieldClass
         Get
             If DataAreasField(WInd) Is Nothing Then DataAreasField(WInd) = New AreasFieldType
-            OutputFormat = DataAreasField(WInd).outputOuputFormat
+            OutputFormat = DataAreasField(WInd).OutputFormat
         End Get
         Set(ByVal Value As OutputFormatFieldClass)
             If DataAreasField(WInd) Is Nothing Then DataAreasField(WInd) = New AreasFieldType
-            DataAreasField(WInd).outputOuputFormat = Value
+            DataAreasField(WInd).OutputFormat = Value
         End Set
     End Property
     Public Property IgnoreFlag() As String
@@ -229,7 +229,7 @@ Public Class DesignerAreasFileds
     ''' </summary>
     Public ReadOnly Property RowsTotal() As Integer
         Get
-            RowsTotal = Val(WTotalRows.ToString())
+            RowsTotal = WTotalRows
         End Get
     End Property
     Public Property AreasFieldCount() As Integer
@@ -490,9 +490,9 @@ Public Class DesignerAreasFileds
         Dim str As String = ""
         ' An XMLStructureID of 0 leaves DFXMPS as stored instead of writing 0.
         If Not XMLStructureID = 0 Then
-            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & Val(ColumnNum.ToString()) & ", DFOCC1 = " & Val(OnlyOneOcc.ToString()) & ", DFSEQU = " & Val(SequenceN.ToString()) & ", DFNRBL = " & Val(NBreaklines.ToString()) & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFXMPS = " & XMLStructureID & ",  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
+            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & ColumnNum & ", DFOCC1 = " & OnlyOneOcc & ", DFSEQU = " & SequenceN & ", DFNRBL = " & NBreaklines & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFXMPS = " & XMLStructureID & ",  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
         Else
-            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & Val(ColumnNum.ToString()) & ", DFOCC1 = " & Val(OnlyOneOcc.ToString()) & ", DFSEQU = " & Val(SequenceN.ToString()) & ", DFNRBL = " & Val(NBreaklines.ToString()) & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
+            str = "Update I4IDFP set DFIGNR = '" & SqlText(IgnoreFlag) & "', DFBRKL = '" & SqlText(BreakLine) & "', DFCLMN = " & ColumnNum & ", DFOCC1 = " & OnlyOneOcc & ", DFSEQU = " & SequenceN & ", DFNRBL = " & NBreaklines & ", DFRPPR = '" & SqlText(RepeatParent) & "', DFSTYL = '" & SqlText(StyleName) & "',  DFOUTF = '" & SqlText(OutputFormat.ValueMember) & "' where DFDSGN = " & DesignId & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & DesignOut
         End If
         Record = Data.Exec(str)
 
@@ -502,22 +502,21 @@ Public Class DesignerAreasFileds
 
         ' The key is source design, target design, area and field. If that row already exists,
         ' nothing is written and no error is raised.
-        Record = Data.Exec("select count(DFDSGN) From I4IDFP " & " where DFDSGN = " & Val(SourceDesignID.ToString()) & " and DFARNR = " & Val(AreaNumber.ToString()) & " AND DFFLDI = " & Val(FieldId.ToString()) & " and DFTDSG = " & Val(TargetDesignID.ToString()))
+        Record = Data.Exec("select count(DFDSGN) From I4IDFP " & " where DFDSGN = " & SourceDesignID & " and DFARNR = " & AreaNumber & " AND DFFLDI = " & FieldId & " and DFTDSG = " & TargetDesignID)
         If Record.Fields(0).Value > 0 Then Exit Sub
         ' A zero sequence falls back to the field id, so field 40 is stored with sequence 40.
-        If Val(SequenceN.ToString()) = 0 Then
-            SequenceN = Val(FieldId.ToString())
+        If SequenceN = 0 Then
+            SequenceN = FieldId
         End If
-        Dim XMLStructureIDLocal As Integer = XMLStructureID
         Dim str1 As String = ""
         ' With an XMLStructureID of 0, DFXMPS is left out of the insert and gets whatever the
         ' table gives an omitted column.
         If XMLStructureID = 0 Then
-            str1 = "insert into I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFCLMN,DFOCC1,DFSEQU," & "DFNRBL,DFRPPR,DFSTYL,DFOUTF" & ") values ( " & ValidateString.AnyNumber(SourceDesignID) & "," & ValidateString.AnyNumber(TargetDesignID) & "," & ValidateString.AnyNumber(AreaNumber) & "," & ValidateString.AnyNumber(FieldId) & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ValidateString.AnyNumber(ColumnNum) & "," & ValidateString.AnyNumber(OnlyOneOcc) & "," & ValidateString.AnyNumber(SequenceN) & "," & ValidateString.AnyNumber(NBreaklines) & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "','" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
+            str1 = "insert into I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFCLMN,DFOCC1,DFSEQU," & "DFNRBL,DFRPPR,DFSTYL,DFOUTF" & ") values ( " & SourceDesignID & "," & TargetDesignID & "," & AreaNumber & "," & FieldId & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ColumnNum & "," & OnlyOneOcc & "," & SequenceN & "," & NBreaklines & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "','" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
         Else
             str1 = "insert into I4IDFP (DFDSGN,DFTDSG,DFARNR,DFFLDI,DFIGNR,DFBRKL,DFCLMN,DFOCC1,DFSEQU," & _
             "DFNRBL,DFRPPR,DFSTYL,DFXMPS," & _
-            "DFOUTF " & ") values ( " & ValidateString.AnyNumber(SourceDesignID) & "," & ValidateString.AnyNumber(TargetDesignID) & "," & ValidateString.AnyNumber(AreaNumber) & "," & ValidateString.AnyNumber(FieldId) & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ValidateString.AnyNumber(ColumnNum) & "," & ValidateString.AnyNumber(OnlyOneOcc) & "," & ValidateString.AnyNumber(SequenceN) & "," & ValidateString.AnyNumber(NBreaklines) & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "', " & XMLStructureIDLocal & ",'" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
+            "DFOUTF " & ") values ( " & SourceDesignID & "," & TargetDesignID & "," & AreaNumber & "," & FieldId & ",'" & SqlText(ValidateString.AnyString(IgnoreFlag)) & "','" & SqlText(ValidateString.AnyString(BreakLine)) & "'," & ColumnNum & "," & OnlyOneOcc & "," & SequenceN & "," & NBreaklines & ",'" & SqlText(ValidateString.AnyString(RepeatParent)) & "','" & SqlText(ValidateString.AnyString(StyleName)) & "', " & XMLStructureID & ",'" & SqlText(ValidateString.AnyString(OutputFormat.ValueMember)) & "')"
 
         End If
 
@@ -581,7 +580,7 @@ Public Class DesignerAreasFileds
         DataAreasField = Nothing
     End Sub
     Public Sub ExportText()
-        Dim TempS As String = ""
+        Dim FilePath As String = ""
         Dim RecordToWriteString As String
         Dim sourceDesignText As New VB6.FixedLengthString(6)
         Dim targetDesignText As New VB6.FixedLengthString(3)
@@ -589,33 +588,33 @@ Public Class DesignerAreasFileds
         Dim fieldIdText As New VB6.FixedLengthString(6)
         Dim ignoreFlagText As New VB6.FixedLengthString(1)
         Dim breakLineText As New VB6.FixedLengthString(1)
-        Dim oneOccFlag As New VB6.FixedLengthString(3)
-        Dim nBreakline As New VB6.FixedLengthString(2)
+        Dim columnNumText As New VB6.FixedLengthString(3)
+        Dim onlyOneOccText As New VB6.FixedLengthString(2)
         Dim sequenceText As New VB6.FixedLengthString(6)
-        Dim colNum As New VB6.FixedLengthString(2)
+        Dim nBreaklinesText As New VB6.FixedLengthString(2)
         Dim repeatParentText As New VB6.FixedLengthString(1)
         Dim styleNameText As New VB6.FixedLengthString(10)
 
         ' OpenMode.Output replaces any earlier file of that name. File number 1 stays in use until
         ' FileClose.
-        TempS = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
-        FileOpen(1, TempS, OpenMode.Output)
+        FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
+        FileOpen(1, FilePath, OpenMode.Output)
         AreasFieldIndex = 1
         ' Writes buffered rows 1 to AreasFieldCount, so one of the reads must come first.
         Do While AreasFieldCount >= AreasFieldIndex
             ' RSet right-aligns into the width and the blanks become zeros, so area 7 in six
             ' columns is "000007". A longer value keeps only its leftmost characters, so 1234 in
             ' the three-column target becomes "123".
-            sourceDesignText.Value = RSet(Val(SourceDesignID.ToString()).ToString(), sourceDesignText.Value.Length)
+            sourceDesignText.Value = RSet(SourceDesignID.ToString(), sourceDesignText.Value.Length)
             sourceDesignText.Value = sourceDesignText.Value.Replace(" ", "0")
 
-            targetDesignText.Value = RSet(Val(TargetDesignID.ToString()).ToString(), targetDesignText.Value.Length)
+            targetDesignText.Value = RSet(TargetDesignID.ToString(), targetDesignText.Value.Length)
             targetDesignText.Value = targetDesignText.Value.Replace(" ", "0")
 
-            areaNumberText.Value = RSet(Val(AreaNumber.ToString()).ToString(), areaNumberText.Value.Length)
+            areaNumberText.Value = RSet(AreaNumber.ToString(), areaNumberText.Value.Length)
             areaNumberText.Value = areaNumberText.Value.Replace(" ", "0")
 
-            fieldIdText.Value = RSet(Val(FieldId.ToString()).ToString(), fieldIdText.Value.Length)
+            fieldIdText.Value = RSet(FieldId.ToString(), fieldIdText.Value.Length)
             fieldIdText.Value = fieldIdText.Value.Replace(" ", "0")
 
             ' A fixed-length buffer keeps the first characters of the trimmed text and pads with
@@ -624,20 +623,17 @@ Public Class DesignerAreasFileds
 
             breakLineText.Value = BreakLine.Trim
 
-            ' The buffer names do not follow their contents: oneOccFlag carries ColumnNum,
-            ' nBreakline carries OnlyOneOcc and colNum carries NBreaklines. The widths (3, 2, 2)
-            ' belong to the value, not to the name.
-            oneOccFlag.Value = RSet(Val((ColumnNum.ToString())).ToString(), oneOccFlag.Value.Length)
-            oneOccFlag.Value = oneOccFlag.Value.Replace(" ", "0")
+            columnNumText.Value = RSet(ColumnNum.ToString(), columnNumText.Value.Length)
+            columnNumText.Value = columnNumText.Value.Replace(" ", "0")
 
-            nBreakline.Value = RSet(Val((OnlyOneOcc.ToString())).ToString(), nBreakline.Value.Length)
-            nBreakline.Value = nBreakline.Value.Replace(" ", "0")
+            onlyOneOccText.Value = RSet(OnlyOneOcc.ToString(), onlyOneOccText.Value.Length)
+            onlyOneOccText.Value = onlyOneOccText.Value.Replace(" ", "0")
 
-            sequenceText.Value = RSet(Val((SequenceN.ToString())).ToString(), sequenceText.Value.Length)
+            sequenceText.Value = RSet(SequenceN.ToString(), sequenceText.Value.Length)
             sequenceText.Value = sequenceText.Value.Replace(" ", "0")
 
-            colNum.Value = RSet(Val((NBreaklines.ToString())).ToString(), colNum.Value.Length)
-            colNum.Value = colNum.Value.Replace(" ", "0")
+            nBreaklinesText.Value = RSet(NBreaklines.ToString(), nBreaklinesText.Value.Length)
+            nBreaklinesText.Value = nBreaklinesText.Value.Replace(" ", "0")
 
             repeatParentText.Value = RepeatParent.Trim
 
@@ -645,9 +641,7 @@ Public Class DesignerAreasFileds
 
             ' The XML id and the output format use PadLeft and PadRight, which never cut. A longer
             ' value widens the line and shifts every column after it.
-            Dim xmlStructureID_local As Integer = XMLStructureID
-
-            RecordToWriteString = sourceDesignText.Value & targetDesignText.Value & areaNumberText.Value & fieldIdText.Value & sequenceText.Value & ignoreFlagText.Value & breakLineText.Value & colNum.Value & oneOccFlag.Value & repeatParentText.Value & nBreakline.Value & styleNameText.Value & xmlStructureID_local.ToString.PadLeft(6, "0"c) & OutputFormat.ValueMember.PadRight(6, " "c)
+            RecordToWriteString = sourceDesignText.Value & targetDesignText.Value & areaNumberText.Value & fieldIdText.Value & sequenceText.Value & ignoreFlagText.Value & breakLineText.Value & nBreaklinesText.Value & columnNumText.Value & repeatParentText.Value & onlyOneOccText.Value & styleNameText.Value & XMLStructureID.ToString.PadLeft(6, "0"c) & OutputFormat.ValueMember.PadRight(6, " "c)
             PrintLine(1, RecordToWriteString)
             AreasFieldIndex = AreasFieldIndex + 1
         Loop
@@ -656,12 +650,12 @@ Public Class DesignerAreasFileds
     End Sub
     Dim Files_Renamed As Files
     Public Sub ImportText(ByVal DsgId As Integer)
-        Dim TempS As String = ""
+        Dim FilePath As String = ""
 
         Files_Renamed = New Files
         Try
-            TempS = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
-            If Not Files_Renamed.FileExist(TempS) Then
+            FilePath = GlobalVar.GetGlobalVar.MainFormDisplay.Param.TempFolder & "\I4IDFP"
+            If Not Files_Renamed.FileExist(FilePath) Then
                 Exit Sub
             End If
 
@@ -675,7 +669,7 @@ Public Class DesignerAreasFileds
             AreasFieldIndex = 1
             AreasFieldCount = 2
 
-            FileOpen(1, TempS, OpenMode.Input)
+            FileOpen(1, FilePath, OpenMode.Input)
             Do While Not (EOF(1))
                 Dim RecordToRead As String = LineInput(1)
                 If RecordToRead.Trim().Length > 0 Then
@@ -684,7 +678,6 @@ Public Class DesignerAreasFileds
                     SourceDesignID = ValidateString.AnyNumber(RecordToRead.Substring(0, 6))
                     TargetDesignID = ValidateString.AnyNumber(RecordToRead.Substring(6, 3))
                     AreaNumber = ValidateString.AnyNumber(RecordToRead.Substring(9, 6))
-                    FieldId = ValidateString.AnyNumber(RecordToRead.Substring(15, 6))
                     FieldId = ValidateString.AnyNumber(RecordToRead.Substring(15, 6))
                     SequenceN = ValidateString.AnyNumber(RecordToRead.Substring(21, 6))
                     IgnoreFlag = ValidateString.AnyString(RecordToRead.Substring(27, 1))
@@ -719,9 +712,9 @@ Public Class DesignerAreasFileds
         Finally
             ' The file is closed and deleted whenever it still exists, on success or failure. The
             ' early Exit Sub above also passes through here, with no file to close.
-            If Files_Renamed.FileExist(TempS) Then
+            If Files_Renamed.FileExist(FilePath) Then
                 FileClose(1)
-                Files_Renamed.FileDelete(TempS)
+                Files_Renamed.FileDelete(FilePath)
             End If
             Files_Renamed = Nothing
         End Try
