@@ -177,9 +177,9 @@ Public Class FrmPutData
             OutputDesign.ExportText()
 
             FuncName = "DesignerAreasFileds"
-            Dim DesignerAreasFileds As New DesignerAreasFields
-            DesignerAreasFileds.RecordRead(DSGValue)
-            DesignerAreasFileds.ExportText()
+            Dim DesignerAreasFields As New DesignerAreasFields
+            DesignerAreasFields.RecordRead(DSGValue)
+            DesignerAreasFields.ExportText()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error from FileExport Proc: " & FuncName)
             Throw

@@ -15,7 +15,7 @@ Public Partial Class LoadSpoolFile
     ''' </summary>
     Private DataSpool() As SpoolType
     Private Design_Renamed As CLS.Design
-    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFields
+    Private DesignerAreasFields_Renamed As CLS.DesignerAreasFields
     Private Files_Renamed As CLS.Files
     ''' <summary>
     ''' Shared loop counter, reset by DeleteTab, UpdateTab, SetFieldsDescription, SaveSpoolFile and
@@ -1065,7 +1065,7 @@ Public Partial Class LoadSpoolFile
         ValidateString = New CLS.StringManipulation()
         Files_Renamed = New CLS.Files()
         AreaDef_Renamed = New CLS.AreaDef()
-        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields()
+        DesignerAreasFields_Renamed = New CLS.DesignerAreasFields()
         Identify_Renamed = New CLS.Identify()
         IdentifyFields_Renamed = New CLS.IdentifyFields()
         IdentifyParent_Renamed = New CLS.IdentifyParent()

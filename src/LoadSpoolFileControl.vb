@@ -55,7 +55,7 @@ Partial Public Class LoadSpoolFileControl
     Private areaDefObj As AreaDef
     Private DataSpool() As SpoolType
     Private Design_Renamed As Design
-    Private DesignerAreasFileds_Renamed As DesignerAreasFields
+    Private DesignerAreasFields_Renamed As DesignerAreasFields
     Private Files_Renamed As Files
     Private i As Integer
     Private Identify_Renamed As Identify
@@ -981,7 +981,7 @@ Partial Public Class LoadSpoolFileControl
         ' the design from the database. The spool file changes only when BO_SAVE is used.
         areaDefObj.RecordDelete(DSGValue, ARValue)
         Identify_Renamed.RecordDeleteAll(DSGValue, ARValue)
-        DesignerAreasFileds_Renamed.RecordDeleteFromArea(DSGValue, ARValue)
+        DesignerAreasFields_Renamed.RecordDeleteFromArea(DSGValue, ARValue)
         identifyFieldsObj.RecordDeleteAllForArea(DSGValue, ARValue)
         IdentifyParent_Renamed.RecordDeleteAllForArea(DSGValue, ARValue)
     End Sub
@@ -1347,7 +1347,7 @@ NextLine:
         Me.ValidateString = New CLS.StringManipulation()
         Me.Files_Renamed = New CLS.Files()
         Me.areaDefObj = New CLS.AreaDef()
-        Me.DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields()
+        Me.DesignerAreasFields_Renamed = New CLS.DesignerAreasFields()
         Me.Identify_Renamed = New CLS.Identify()
         Me.identifyFieldsObj = New CLS.IdentifyFields()
         Me.IdentifyParent_Renamed = New CLS.IdentifyParent()
@@ -1567,7 +1567,7 @@ NextLine:
 
         If Not MainForm.Messages.Confirmation(MainForm, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then Exit Sub
         identifyFieldsObj.RecordDeleteAllForField(DSGValue, ARValue, FIValue)
-        DesignerAreasFileds_Renamed.RecordDeleteFromField(DSGValue, ARValue, FIValue)
+        DesignerAreasFields_Renamed.RecordDeleteFromField(DSGValue, ARValue, FIValue)
         identifyFieldsObj.RecordRead(DSGValue)
         ' The ruler is redrawn from the database so the deleted field's colors disappear, and the
         ' panel then shows what the ruler holds under the selection.

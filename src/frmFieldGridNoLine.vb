@@ -6,7 +6,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Public Class FrmFieldGridNoLine
     Private IdentifyFields As New IdentifyFields()
-    Private DesignerAreasFileds As New DesignerAreasFields()
+    Private DesignerAreasFields As New DesignerAreasFields()
     Private ReadOnly MainForm As MainForm
 
     Public Sub New()
@@ -24,7 +24,7 @@ Public Class FrmFieldGridNoLine
         If MainForm.Messages.Confirmation(MainForm, "Supress Field from Design ? ") Then
             ' Val takes the leading number of the hidden id text, and text with no number gives 0.
             FIValue = Val(FieldGrid.FocusedItem.Text)
-            DesignerAreasFileds.RecordDeleteOne(DSGValue, DSGOutValue, ARValue, FIValue)
+            DesignerAreasFields.RecordDeleteOne(DSGValue, DSGOutValue, ARValue, FIValue)
             ' Resets the shared field id once the delete is done.
             FIValue = 0
             LoadGrid()
@@ -38,20 +38,20 @@ Public Class FrmFieldGridNoLine
         FIValue = Val(FieldGrid.FocusedItem.Text)
 
         ' If the link already exists, an error is shown and nothing is inserted.
-        If DesignerAreasFileds.RecordExist(DSGValue, DSGOutValue, ARValue, FIValue) Then
+        If DesignerAreasFields.RecordExist(DSGValue, DSGOutValue, ARValue, FIValue) Then
             MainForm.Messages.Error_Renamed(MainForm, MainForm.RegionalSettings.StringOutput(2, 22, "", ""))
         Else
-            DesignerAreasFileds.AreasFieldIndex = 1
-            DesignerAreasFileds.AreasFieldCount = 1
-            DesignerAreasFileds.SourceDesignID = DSGValue
-            DesignerAreasFileds.TargetDesignID = DSGOutValue
-            DesignerAreasFileds.AreaNumber = ARValue
-            DesignerAreasFileds.FieldId = Val(FieldGrid.FocusedItem.Text)
-            DesignerAreasFileds.IgnoreFlag = " "
-            DesignerAreasFileds.BreakLine = " "
-            DesignerAreasFileds.ColumnNum = 0
-            DesignerAreasFileds.OnlyOneOcc = 0
-            DesignerAreasFileds.RecordInsert()
+            DesignerAreasFields.AreasFieldIndex = 1
+            DesignerAreasFields.AreasFieldCount = 1
+            DesignerAreasFields.SourceDesignID = DSGValue
+            DesignerAreasFields.TargetDesignID = DSGOutValue
+            DesignerAreasFields.AreaNumber = ARValue
+            DesignerAreasFields.FieldId = Val(FieldGrid.FocusedItem.Text)
+            DesignerAreasFields.IgnoreFlag = " "
+            DesignerAreasFields.BreakLine = " "
+            DesignerAreasFields.ColumnNum = 0
+            DesignerAreasFields.OnlyOneOcc = 0
+            DesignerAreasFields.RecordInsert()
             LoadGrid()
         End If
     End Sub
@@ -63,17 +63,17 @@ Public Class FrmFieldGridNoLine
     ''' </summary>
     Private Sub BO_DEFAULTFIELD_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BO_DEFAULTFIELD.Click
         'Create Field with Default value
-        DesignerAreasFileds.AreasFieldIndex = 1
-        DesignerAreasFileds.AreasFieldCount = 1
-        DesignerAreasFileds.SourceDesignID = DSGValue
-        DesignerAreasFileds.TargetDesignID = DSGOutValue
-        DesignerAreasFileds.AreaNumber = ARValue
-        DesignerAreasFileds.FieldId = 0
-        DesignerAreasFileds.IgnoreFlag = " "
-        DesignerAreasFileds.BreakLine = " "
-        DesignerAreasFileds.ColumnNum = 0
-        DesignerAreasFileds.OnlyOneOcc = 0
-        DesignerAreasFileds.RecordInsert()
+        DesignerAreasFields.AreasFieldIndex = 1
+        DesignerAreasFields.AreasFieldCount = 1
+        DesignerAreasFields.SourceDesignID = DSGValue
+        DesignerAreasFields.TargetDesignID = DSGOutValue
+        DesignerAreasFields.AreaNumber = ARValue
+        DesignerAreasFields.FieldId = 0
+        DesignerAreasFields.IgnoreFlag = " "
+        DesignerAreasFields.BreakLine = " "
+        DesignerAreasFields.ColumnNum = 0
+        DesignerAreasFields.OnlyOneOcc = 0
+        DesignerAreasFields.RecordInsert()
 
         'ADD INFORMATION IN THE IDENTIFY FIELD TABLE
         IdentifyFields.FieldIdCount = 1
@@ -103,16 +103,16 @@ Public Class FrmFieldGridNoLine
         End If
 
 
-        DesignerAreasFileds.AreasFieldIndex = 1
-        DesignerAreasFileds.AreasFieldCount = 1
-        DesignerAreasFileds.SourceDesignID = DSGValue
-        DesignerAreasFileds.TargetDesignID = DSGOutValue
-        DesignerAreasFileds.AreaNumber = ARValue
-        DesignerAreasFileds.FieldId = Val(FieldGrid.FocusedItem.Text)
-        DesignerAreasFileds.IgnoreFlag = " "
-        DesignerAreasFileds.BreakLine = " "
-        DesignerAreasFileds.ColumnNum = 0
-        DesignerAreasFileds.OnlyOneOcc = 0
+        DesignerAreasFields.AreasFieldIndex = 1
+        DesignerAreasFields.AreasFieldCount = 1
+        DesignerAreasFields.SourceDesignID = DSGValue
+        DesignerAreasFields.TargetDesignID = DSGOutValue
+        DesignerAreasFields.AreaNumber = ARValue
+        DesignerAreasFields.FieldId = Val(FieldGrid.FocusedItem.Text)
+        DesignerAreasFields.IgnoreFlag = " "
+        DesignerAreasFields.BreakLine = " "
+        DesignerAreasFields.ColumnNum = 0
+        DesignerAreasFields.OnlyOneOcc = 0
         IdentifyFields.RecordReadForArea(DSGValue, ARValue)
         IdentifyFields.FieldIdIndex = 1
         ' Field indices are 1-based and run up to FieldIdCount inclusive. A count of zero inserts
@@ -120,10 +120,10 @@ Public Class FrmFieldGridNoLine
         While IdentifyFields.FieldIdIndex <= IdentifyFields.FieldIdCount
             ' FieldId is read after each index change, so every insert takes the field at the
             ' current index. The FieldId set above is replaced on the first pass.
-            DesignerAreasFileds.FieldId = IdentifyFields.FieldId
+            DesignerAreasFields.FieldId = IdentifyFields.FieldId
             ' RecordInsert turns a zero sequence into the field id, so each field starts from zero.
-            DesignerAreasFileds.SequenceN = 0
-            DesignerAreasFileds.RecordInsert()
+            DesignerAreasFields.SequenceN = 0
+            DesignerAreasFields.RecordInsert()
             IdentifyFields.FieldIdIndex += 1
         End While
         LoadGrid()
@@ -187,8 +187,8 @@ Public Class FrmFieldGridNoLine
 
             ' Loads the link record for this field to get its sequence. Index 1 selects the first
             ' record read.
-            DesignerAreasFileds.RecordReadOne(DSGValue, DSGOutValue, ARValue, IdentifyFields.FieldId)
-            DesignerAreasFileds.AreasFieldIndex = 1
+            DesignerAreasFields.RecordReadOne(DSGValue, DSGOutValue, ARValue, IdentifyFields.FieldId)
+            DesignerAreasFields.AreasFieldIndex = 1
             ' Adds eight placeholder sub-items so that, with the item text, the row holds nine
             ' cells, one per column. The checks below then overwrite cells 1 to 8.
             For nn = 0 To 7
@@ -197,9 +197,9 @@ Public Class FrmFieldGridNoLine
             If li.SubItems.Count > 1 Then
                 ' A sequence of zero or less shows as a single space instead of "0". The line,
                 ' start, end and length cells follow the same rule.
-                li.SubItems(1).Text = If(DesignerAreasFileds.SequenceN > 0, DesignerAreasFileds.SequenceN.ToString(), " ")
+                li.SubItems(1).Text = If(DesignerAreasFields.SequenceN > 0, DesignerAreasFields.SequenceN.ToString(), " ")
             Else
-                li.SubItems.Insert(1, New ListViewItem.ListViewSubItem(Nothing, If(DesignerAreasFileds.SequenceN > 0, DesignerAreasFileds.SequenceN.ToString(), " ")))
+                li.SubItems.Insert(1, New ListViewItem.ListViewSubItem(Nothing, If(DesignerAreasFields.SequenceN > 0, DesignerAreasFields.SequenceN.ToString(), " ")))
             End If
             If li.SubItems.Count > 2 Then
                 li.SubItems(2).Text = IdentifyFields.FieldName
@@ -243,7 +243,7 @@ Public Class FrmFieldGridNoLine
             End If
             ' A row is red when the field already has a link for this source design, output design
             ' and area.
-            If DesignerAreasFileds.RecordExist(DSGValue, DSGOutValue, ARValue, IdentifyFields.FieldId) Then
+            If DesignerAreasFields.RecordExist(DSGValue, DSGOutValue, ARValue, IdentifyFields.FieldId) Then
                 li.ForeColor = ColorTranslator.FromOle(RGB(255, 0, 0))
                 li.SubItems(1).ForeColor = ColorTranslator.FromOle(RGB(255, 0, 0))
                 li.SubItems(2).ForeColor = ColorTranslator.FromOle(RGB(255, 0, 0))

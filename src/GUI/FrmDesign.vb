@@ -9,14 +9,14 @@ Public Class FrmDesign
     Private AreaDef_Renamed As CLS.AreaDef
     Private CpyAreaDef As CLS.AreaDef
     Private CpyDesign As CLS.Design
-    Private CpyDesignerAreasFileds As CLS.DesignerAreasFields
+    Private CpyDesignerAreasFields As CLS.DesignerAreasFields
     Private CpyDesignIO As CLS.DesignIO
     Private CpyIdentify As CLS.Identify
     Private CpyIdentifyFields As CLS.IdentifyFields
     Private CpyIdentifyParent As CLS.IdentifyParent
     Private CpyOutputDesign As CLS.OutputDesign
     Private Design_Renamed As CLS.Design
-    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFields
+    Private DesignerAreasFields_Renamed As CLS.DesignerAreasFields
     Private DesignIO_Renamed As CLS.DesignIO
     Private Identify_Renamed As CLS.Identify
     Private IdentifyFields_Renamed As CLS.IdentifyFields
@@ -110,7 +110,7 @@ Public Class FrmDesign
         Design_Renamed = New CLS.Design
         DesignIO_Renamed = New CLS.DesignIO
         OutputDesign_Renamed = New CLS.OutputDesign
-        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields
+        DesignerAreasFields_Renamed = New CLS.DesignerAreasFields
         AreaDef_Renamed = New CLS.AreaDef
         Identify_Renamed = New CLS.Identify
         IdentifyFields_Renamed = New CLS.IdentifyFields
@@ -309,7 +309,7 @@ Public Class FrmDesign
             ' id and output id.
             OutputDesign_Renamed.RecordDeleteOne(CInt(Fix(Val(Id.Text))), outputId)
             DesignIO_Renamed.RecordDeleteOutput(CInt(Fix(Val(Id.Text))), outputId)
-            DesignerAreasFileds_Renamed.RecordDeleteFromOutDesign(CInt(Fix(Val(Id.Text))), outputId)
+            DesignerAreasFields_Renamed.RecordDeleteFromOutDesign(CInt(Fix(Val(Id.Text))), outputId)
 
         End If
 
@@ -384,7 +384,7 @@ Public Class FrmDesign
         CpyDesign = New CLS.Design
         CpyDesignIO = New CLS.DesignIO
         CpyOutputDesign = New CLS.OutputDesign
-        CpyDesignerAreasFileds = New CLS.DesignerAreasFields
+        CpyDesignerAreasFields = New CLS.DesignerAreasFields
         CpyAreaDef = New CLS.AreaDef
         CpyIdentify = New CLS.Identify
         CpyIdentifyFields = New CLS.IdentifyFields
@@ -519,36 +519,36 @@ SearchCopy_AreaField:
         Do While OutputDesign_Renamed.DesignCount >= OutputDesign_Renamed.DesignIndex
             ' Area fields are read for the source output selected in the grid. The read repeats
             ' for each output row found above.
-            DesignerAreasFileds_Renamed.RecordReadForDesign(CInt(Fix(Val(Id.Text))), Globals.DSGOutValue)
-            If DesignerAreasFileds_Renamed.RowsTotal <= 0 Then
+            DesignerAreasFields_Renamed.RecordReadForDesign(CInt(Fix(Val(Id.Text))), Globals.DSGOutValue)
+            If DesignerAreasFields_Renamed.RowsTotal <= 0 Then
                 GoTo SearchCopyNext_AreaField
             End If
-            DesignerAreasFileds_Renamed.AreasFieldIndex = 1
-            Do While DesignerAreasFileds_Renamed.AreasFieldCount >= DesignerAreasFileds_Renamed.AreasFieldIndex
+            DesignerAreasFields_Renamed.AreasFieldIndex = 1
+            Do While DesignerAreasFields_Renamed.AreasFieldCount >= DesignerAreasFields_Renamed.AreasFieldIndex
                 ' Rows with no positive area number are skipped and not copied.
-                If DesignerAreasFileds_Renamed.AreaNumber <= 0 Then
+                If DesignerAreasFields_Renamed.AreaNumber <= 0 Then
                     GoTo SearchCopyNext_AreaField_2
                 End If
-                CpyDesignerAreasFileds.AreasFieldIndex = 1
-                CpyDesignerAreasFileds.AreasFieldCount = 1
+                CpyDesignerAreasFields.AreasFieldIndex = 1
+                CpyDesignerAreasFields.AreasFieldCount = 1
 
-                CpyDesignerAreasFileds.AreaNumber = DesignerAreasFileds_Renamed.AreaNumber
-                CpyDesignerAreasFileds.BreakLine = DesignerAreasFileds_Renamed.BreakLine
-                CpyDesignerAreasFileds.ColumnNum = DesignerAreasFileds_Renamed.ColumnNum
-                CpyDesignerAreasFileds.FieldId = DesignerAreasFileds_Renamed.FieldId
-                CpyDesignerAreasFileds.IgnoreFlag = DesignerAreasFileds_Renamed.IgnoreFlag
-                CpyDesignerAreasFileds.NBreaklines = DesignerAreasFileds_Renamed.NBreaklines
-                CpyDesignerAreasFileds.OnlyOneOcc = DesignerAreasFileds_Renamed.OnlyOneOcc
-                CpyDesignerAreasFileds.RepeatParent = DesignerAreasFileds_Renamed.RepeatParent
-                CpyDesignerAreasFileds.SequenceN = DesignerAreasFileds_Renamed.SequenceN
-                CpyDesignerAreasFileds.SourceDesignID = DesignerAreasFileds_Renamed.SourceDesignID
-                CpyDesignerAreasFileds.StyleName = DesignerAreasFileds_Renamed.StyleName
+                CpyDesignerAreasFields.AreaNumber = DesignerAreasFields_Renamed.AreaNumber
+                CpyDesignerAreasFields.BreakLine = DesignerAreasFields_Renamed.BreakLine
+                CpyDesignerAreasFields.ColumnNum = DesignerAreasFields_Renamed.ColumnNum
+                CpyDesignerAreasFields.FieldId = DesignerAreasFields_Renamed.FieldId
+                CpyDesignerAreasFields.IgnoreFlag = DesignerAreasFields_Renamed.IgnoreFlag
+                CpyDesignerAreasFields.NBreaklines = DesignerAreasFields_Renamed.NBreaklines
+                CpyDesignerAreasFields.OnlyOneOcc = DesignerAreasFields_Renamed.OnlyOneOcc
+                CpyDesignerAreasFields.RepeatParent = DesignerAreasFields_Renamed.RepeatParent
+                CpyDesignerAreasFields.SequenceN = DesignerAreasFields_Renamed.SequenceN
+                CpyDesignerAreasFields.SourceDesignID = DesignerAreasFields_Renamed.SourceDesignID
+                CpyDesignerAreasFields.StyleName = DesignerAreasFields_Renamed.StyleName
                 ' Source and flags are kept as they are; only the target is switched to the new
                 ' output.
-                CpyDesignerAreasFileds.TargetDesignID = Integer.Parse(ODesignId.Text)
-                CpyDesignerAreasFileds.RecordInsert()
+                CpyDesignerAreasFields.TargetDesignID = Integer.Parse(ODesignId.Text)
+                CpyDesignerAreasFields.RecordInsert()
 SearchCopyNext_AreaField_2:
-                DesignerAreasFileds_Renamed.AreasFieldIndex += 1
+                DesignerAreasFields_Renamed.AreasFieldIndex += 1
             Loop
 SearchCopyNext_AreaField:
             OutputDesign_Renamed.DesignIndex += 1

@@ -9,7 +9,7 @@ Namespace GUI
 ''' </summary>
 Public Class FrmDesignAreaFields
     Private ReadOnly MainForm As MainForm
-    Private DesignerAreasFileds_Renamed As CLS.DesignerAreasFields
+    Private DesignerAreasFields_Renamed As CLS.DesignerAreasFields
     Private IdentifyFields_Renamed As CLS.IdentifyFields
 
     ''' <summary>
@@ -29,7 +29,7 @@ Public Class FrmDesignAreaFields
     End Sub
 
     Private Sub FrmDesignAreaFields_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        DesignerAreasFileds_Renamed = New CLS.DesignerAreasFields
+        DesignerAreasFields_Renamed = New CLS.DesignerAreasFields
         IdentifyFields_Renamed = New CLS.IdentifyFields
 
         ODesignId.Text = FrmDesignODesignId
@@ -136,30 +136,30 @@ Public Class FrmDesignAreaFields
         Next
 
         Dim item As ListViewItem
-        DesignerAreasFileds_Renamed.RecordReadForDesign(DSGValue, DSGOutValue)
-        DesignerAreasFileds_Renamed.AreasFieldIndex = 1
+        DesignerAreasFields_Renamed.RecordReadForDesign(DSGValue, DSGOutValue)
+        DesignerAreasFields_Renamed.AreasFieldIndex = 1
         ' A slot the read left empty (no rows) has no source design and ends the list.
-        Do While DesignerAreasFileds_Renamed.AreasFieldCount >= DesignerAreasFileds_Renamed.AreasFieldIndex AndAlso DesignerAreasFileds_Renamed.SourceDesignID > 0
+        Do While DesignerAreasFields_Renamed.AreasFieldCount >= DesignerAreasFields_Renamed.AreasFieldIndex AndAlso DesignerAreasFields_Renamed.SourceDesignID > 0
             ' The field names come from the area's identify fields.
-            IdentifyFields_Renamed.RecordReadOneRecord(DSGValue, DesignerAreasFileds_Renamed.AreaNumber, DesignerAreasFileds_Renamed.FieldId)
+            IdentifyFields_Renamed.RecordReadOneRecord(DSGValue, DesignerAreasFields_Renamed.AreaNumber, DesignerAreasFields_Renamed.FieldId)
             IdentifyFields_Renamed.FieldIdIndex = 1
 
-            item = AreaFieldGrid.Items.Add(DesignerAreasFileds_Renamed.AreaNumber.ToString)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.AreaName)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.FieldId.ToString)
+            item = AreaFieldGrid.Items.Add(DesignerAreasFields_Renamed.AreaNumber.ToString)
+            item.SubItems.Add(DesignerAreasFields_Renamed.AreaName)
+            item.SubItems.Add(DesignerAreasFields_Renamed.FieldId.ToString)
             item.SubItems.Add(IdentifyFields_Renamed.FieldName)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.SequenceN.ToString)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.IgnoreFlag)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.BreakLine)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.NBreaklines.ToString)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.ColumnNum.ToString)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.RepeatParent)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.OnlyOneOcc.ToString)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.StyleName)
-            item.SubItems.Add(DesignerAreasFileds_Renamed.XMLStructureName)
-            item.SubItems.Add(If(DesignerAreasFileds_Renamed.OutputFormat.DisplayMember, ""))
+            item.SubItems.Add(DesignerAreasFields_Renamed.SequenceN.ToString)
+            item.SubItems.Add(DesignerAreasFields_Renamed.IgnoreFlag)
+            item.SubItems.Add(DesignerAreasFields_Renamed.BreakLine)
+            item.SubItems.Add(DesignerAreasFields_Renamed.NBreaklines.ToString)
+            item.SubItems.Add(DesignerAreasFields_Renamed.ColumnNum.ToString)
+            item.SubItems.Add(DesignerAreasFields_Renamed.RepeatParent)
+            item.SubItems.Add(DesignerAreasFields_Renamed.OnlyOneOcc.ToString)
+            item.SubItems.Add(DesignerAreasFields_Renamed.StyleName)
+            item.SubItems.Add(DesignerAreasFields_Renamed.XMLStructureName)
+            item.SubItems.Add(If(DesignerAreasFields_Renamed.OutputFormat.DisplayMember, ""))
 
-            DesignerAreasFileds_Renamed.AreasFieldIndex += 1
+            DesignerAreasFields_Renamed.AreasFieldIndex += 1
         Loop
     End Sub
 
@@ -171,25 +171,25 @@ Public Class FrmDesignAreaFields
             Exit Sub
         End If
         Dim item As ListViewItem = AreaFieldGrid.SelectedItems(0)
-        DesignerAreasFileds_Renamed.RecordReadOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
-        DesignerAreasFileds_Renamed.AreasFieldIndex = 1
+        DesignerAreasFields_Renamed.RecordReadOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
+        DesignerAreasFields_Renamed.AreasFieldIndex = 1
 
         AreaText.Text = item.Text & " " & item.SubItems(1).Text
         FieldText.Text = item.SubItems(2).Text & " " & item.SubItems(3).Text
-        Sequence.Text = DesignerAreasFileds_Renamed.SequenceN.ToString
-        ColumnNum.Text = DesignerAreasFileds_Renamed.ColumnNum.ToString
-        BlankLines.Text = DesignerAreasFileds_Renamed.NBreaklines.ToString
+        Sequence.Text = DesignerAreasFields_Renamed.SequenceN.ToString
+        ColumnNum.Text = DesignerAreasFields_Renamed.ColumnNum.ToString
+        BlankLines.Text = DesignerAreasFields_Renamed.NBreaklines.ToString
         ' The flags are stored as "Y" when set and a blank otherwise.
-        IgnoreFlag.Checked = DesignerAreasFileds_Renamed.IgnoreFlag = "Y"
-        BreakLine.Checked = DesignerAreasFileds_Renamed.BreakLine = "Y"
-        RepeatParent.Checked = DesignerAreasFileds_Renamed.RepeatParent = "Y"
-        OnlyOneOcc.Checked = DesignerAreasFileds_Renamed.OnlyOneOcc <> 0
-        StyleCombo.SelectedIndex = Math.Max(0, StyleCombo.FindStringExact(DesignerAreasFileds_Renamed.StyleName.Trim))
+        IgnoreFlag.Checked = DesignerAreasFields_Renamed.IgnoreFlag = "Y"
+        BreakLine.Checked = DesignerAreasFields_Renamed.BreakLine = "Y"
+        RepeatParent.Checked = DesignerAreasFields_Renamed.RepeatParent = "Y"
+        OnlyOneOcc.Checked = DesignerAreasFields_Renamed.OnlyOneOcc <> 0
+        StyleCombo.SelectedIndex = Math.Max(0, StyleCombo.FindStringExact(DesignerAreasFields_Renamed.StyleName.Trim))
         ' RecordReadOne does not read the position, so the name the grid shows selects it.
         XmlPositionCombo.SelectedIndex = Math.Max(0, XmlPositionCombo.FindStringExact(item.SubItems(12).Text.Trim))
         FormatCombo.SelectedIndex = 0
         For Each format As OutputFormatFieldClass In FormatCombo.Items
-            If format.ValueMember = DesignerAreasFileds_Renamed.OutputFormat.ValueMember.Trim Then
+            If format.ValueMember = DesignerAreasFields_Renamed.OutputFormat.ValueMember.Trim Then
                 FormatCombo.SelectedItem = format
             End If
         Next
@@ -202,19 +202,19 @@ Public Class FrmDesignAreaFields
         End If
         Dim item As ListViewItem = AreaFieldGrid.SelectedItems(0)
         ' RecordUpdateOne writes buffered row 1, so the row is read first and then changed.
-        DesignerAreasFileds_Renamed.RecordReadOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
-        DesignerAreasFileds_Renamed.AreasFieldIndex = 1
-        DesignerAreasFileds_Renamed.SequenceN = CInt(Val(Sequence.Text))
-        DesignerAreasFileds_Renamed.ColumnNum = CInt(Val(ColumnNum.Text))
-        DesignerAreasFileds_Renamed.NBreaklines = CInt(Val(BlankLines.Text))
-        DesignerAreasFileds_Renamed.IgnoreFlag = If(IgnoreFlag.Checked, "Y", " ")
-        DesignerAreasFileds_Renamed.BreakLine = If(BreakLine.Checked, "Y", " ")
-        DesignerAreasFileds_Renamed.RepeatParent = If(RepeatParent.Checked, "Y", " ")
-        DesignerAreasFileds_Renamed.OnlyOneOcc = If(OnlyOneOcc.Checked, 1, 0)
-        DesignerAreasFileds_Renamed.StyleName = StyleCombo.Text
-        DesignerAreasFileds_Renamed.XMLStructureID = CInt(XmlPositionCombo.SelectedValue)
-        DesignerAreasFileds_Renamed.OutputFormat.ValueMember = If(CStr(FormatCombo.SelectedValue), "")
-        DesignerAreasFileds_Renamed.RecordUpdateOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
+        DesignerAreasFields_Renamed.RecordReadOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
+        DesignerAreasFields_Renamed.AreasFieldIndex = 1
+        DesignerAreasFields_Renamed.SequenceN = CInt(Val(Sequence.Text))
+        DesignerAreasFields_Renamed.ColumnNum = CInt(Val(ColumnNum.Text))
+        DesignerAreasFields_Renamed.NBreaklines = CInt(Val(BlankLines.Text))
+        DesignerAreasFields_Renamed.IgnoreFlag = If(IgnoreFlag.Checked, "Y", " ")
+        DesignerAreasFields_Renamed.BreakLine = If(BreakLine.Checked, "Y", " ")
+        DesignerAreasFields_Renamed.RepeatParent = If(RepeatParent.Checked, "Y", " ")
+        DesignerAreasFields_Renamed.OnlyOneOcc = If(OnlyOneOcc.Checked, 1, 0)
+        DesignerAreasFields_Renamed.StyleName = StyleCombo.Text
+        DesignerAreasFields_Renamed.XMLStructureID = CInt(XmlPositionCombo.SelectedValue)
+        DesignerAreasFields_Renamed.OutputFormat.ValueMember = If(CStr(FormatCombo.SelectedValue), "")
+        DesignerAreasFields_Renamed.RecordUpdateOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
 
         LoadGrid()
     End Sub
@@ -267,7 +267,7 @@ Public Class FrmDesignAreaFields
         End If
         Dim item As ListViewItem = AreaFieldGrid.SelectedItems(0)
         If MainForm.Messages.Confirmation(Me, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then
-            DesignerAreasFileds_Renamed.RecordDeleteOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
+            DesignerAreasFields_Renamed.RecordDeleteOne(DSGValue, DSGOutValue, CInt(item.Text), CInt(item.SubItems(2).Text))
         End If
         LoadGrid()
     End Sub
@@ -281,7 +281,7 @@ Public Class FrmDesignAreaFields
         End If
         Dim item As ListViewItem = AreaFieldGrid.SelectedItems(0)
         If MainForm.Messages.Confirmation(Me, MainForm.RegionalSettings.StringOutput(2, 13, "", "")) Then
-            DesignerAreasFileds_Renamed.RecordDeleteFromOutDesignArea(DSGValue, DSGOutValue, CInt(item.Text))
+            DesignerAreasFields_Renamed.RecordDeleteFromOutDesignArea(DSGValue, DSGOutValue, CInt(item.Text))
         End If
         LoadGrid()
     End Sub

@@ -217,8 +217,8 @@ Public Class FrmGetData
             OutputDesign.ImportText(Design.Id)
 
             FuncName = "DesignerAreasFileds"
-            Dim DesignerAreasFileds As New DesignerAreasFields
-            DesignerAreasFileds.ImportText(Design.Id)
+            Dim DesignerAreasFields As New DesignerAreasFields
+            DesignerAreasFields.ImportText(Design.Id)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error from FileImport Proc: " & FuncName)
