@@ -41,7 +41,7 @@ Public Class FrmDesignOnly
     End Sub
     Private Sub ProcessInsert()
 
-        ' The next free ID is proposed, and Save stays disabled until CheckSeleccion enables it.
+        ' The next free ID is proposed, and Save stays disabled until CheckSelection enables it.
         Id.Text = Design_Renamed.RetrieveNextID.ToString
         ShortName.Text = ""
         Description.Text = ""
@@ -61,7 +61,7 @@ Public Class FrmDesignOnly
     ''' This runs only on Leave, so Save enables after focus leaves a field. Once enabled, it is
     ''' never disabled here.
     ''' </summary>
-    Private Sub CheckSeleccion()
+    Private Sub CheckSelection()
         ' When editing, Save enables only when a field differs from the loaded record.
         If DSGValue > 0 AndAlso BO_SAVE.Enabled = False Then
             If ShortName.Text <> Design_Renamed.ShortName Then
@@ -83,11 +83,11 @@ Public Class FrmDesignOnly
     End Sub
 
     Private Sub ShortName_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShortName.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub Description_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Description.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub FrmDesignOnly_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

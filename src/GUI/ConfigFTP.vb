@@ -14,7 +14,7 @@ Public Class ConfigFTP
 
 
     Private Sub InicializaForm()
-        ' Save is disabled first because the assignments below fire TextChanged. CheckSeleccion
+        ' Save is disabled first because the assignments below fire TextChanged. CheckSelection
         ' then re-enables it only if a loaded value differs from Param.
         BO_SAVE.Enabled = False
         RemoteHost.Text = MainForm.Param.RemoteHostIP
@@ -56,7 +56,7 @@ Public Class ConfigFTP
     ''' Save is enabled while a non-empty field differs from Param. An emptied field does not
     ''' enable Save.
     ''' </summary>
-    Private Sub CheckSeleccion()
+    Private Sub CheckSelection()
         With MainForm.Param
             BO_SAVE.Enabled = False
 
@@ -104,19 +104,19 @@ Public Class ConfigFTP
     End Sub
 
     Private Sub RemoteHost_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub RemoteHostUser_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub RemoteHostPass_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub RemoteHostPath_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
 End Class

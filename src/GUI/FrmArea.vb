@@ -237,7 +237,7 @@ Public Class FrmArea
         If (result = System.Windows.Forms.DialogResult.OK) Then
             Content.Text = contentForm.Content
             PosInLine.Text = contentForm.PosInLine.ToString()
-            CheckSeleccion()
+            CheckSelection()
         End If
 
     End Sub
@@ -348,7 +348,7 @@ Public Class FrmArea
         LineTo.Text = CStr(100)
         PosInLine.Text = ""
         Oriented.Checked = False
-        ' Stays disabled because PosInLine is empty and CheckSeleccion keeps it off.
+        ' Stays disabled because PosInLine is empty and CheckSelection keeps it off.
         BO_SAVECR.Enabled = False
 
         'Place Criteria
@@ -403,7 +403,7 @@ Public Class FrmArea
     ''' and PosInLine is filled. Only lengths are checked, so text like "abc" passes here and is
     ''' stored as 0 through Val.
     ''' </summary>
-    Private Sub CheckSeleccion()
+    Private Sub CheckSelection()
         Dim Save As Boolean = False
         'Content or Content Format, and all of PageFrom - PageTo - LineFrom - LineTo must be filled so we can update
         If (CrFormat.Text.Length > 0 Or Content.Text.Length > 0) And _
@@ -498,80 +498,80 @@ Public Class FrmArea
     End Sub
 
     Private Sub Oriented_Leave(eventSender As System.Object, eventArgs As System.EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
     Private Sub Oriented_ClickEvent(eventSender As System.Object, eventArgs As System.EventArgs)
-        CheckSeleccion()
+        CheckSelection()
     End Sub
     Private Sub Oriented_CheckedChanged(sender As Object, e As EventArgs) Handles Oriented.CheckedChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub AName_Leave(sender As Object, e As EventArgs) Handles AName.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub CmbParent_Leave(sender As Object, e As EventArgs) Handles CmbParent.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub Lines_Leave(sender As Object, e As EventArgs) Handles Lines.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub CmbCriteria_Leave(sender As Object, e As EventArgs) Handles CmbCriteria.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub Criteria_Leave(sender As Object, e As EventArgs) Handles Criteria.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub Content_Leave(sender As Object, e As EventArgs) Handles Content.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub CrFormat_Leave(sender As Object, e As EventArgs) Handles CrFormat.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub PageLineBounds_Leave(sender As Object, e As EventArgs) Handles PageFrom.Leave, PageTo.Leave, LineFrom.Leave, LineTo.Leave, PosInLine.Leave
-        CheckSeleccion()
+        CheckSelection()
     End Sub
 
     Private Sub Content_TextChanged(sender As Object, e As EventArgs) Handles Content.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub CrFormat_TextChanged(sender As Object, e As EventArgs) Handles CrFormat.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub PageFrom_TextChanged(sender As Object, e As EventArgs) Handles PageFrom.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub PageTo_TextChanged(sender As Object, e As EventArgs) Handles PageTo.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub LineFrom_TextChanged(sender As Object, e As EventArgs) Handles LineFrom.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub LineTo_TextChanged(sender As Object, e As EventArgs) Handles LineTo.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
     Private Sub PosInLine_TextChanged(sender As Object, e As EventArgs) Handles PosInLine.TextChanged
-        CheckSeleccion()
+        CheckSelection()
         isTextChanged = True
     End Sub
 
